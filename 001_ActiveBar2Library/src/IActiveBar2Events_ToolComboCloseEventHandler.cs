@@ -1,0 +1,7 @@
+namespace ActiveBar2Library
+{
+    using System.Runtime.InteropServices;
+
+    [ComVisible(false)]
+    public delegate void IActiveBar2Events_ToolComboCloseEventHandler([In, MarshalAs(UnmanagedType.Interface)] Tool Tool);
+}

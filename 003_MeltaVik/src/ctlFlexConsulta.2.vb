@@ -1,0 +1,12 @@
+Partial Public Class ctlFlexConsulta
+    Inherits System.Windows.Forms.UserControl
+
+#Region "Declaraciones"
+
+#End Region
+
+#Region "Controles"
+
+#End Region
+
+End Class
