@@ -111,5 +111,8 @@ namespace ActiveBar2Library
 
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime), DispId(341)]
         void ApplyAll([In, MarshalAs(UnmanagedType.Interface)] Tool Tool);
+
+        // Added: the bands of the bar (missing from the shipped source; dispatch id not known here).
+        Bands Bands { [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
 }

@@ -511,8 +511,9 @@ namespace ActiveBar2Library
             }
         }
         
-        public void QueryUnload(ref short cancel)
+        public void QueryUnload(out short cancel)
         {
+            cancel = 0;
              if((m_QueryUnloadDelegate != null))
             {
                 m_QueryUnloadDelegate(out cancel);

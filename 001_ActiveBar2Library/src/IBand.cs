@@ -55,5 +55,9 @@ namespace ActiveBar2Library
         void DragDropExchange([In, MarshalAs(UnmanagedType.IUnknown)] object pStream, [In] bool vbSave);
         [DispId(0x14d), MethodImpl(MethodImplOptions.InternalCall)]
         short GetToolIndex([In, MarshalAs(UnmanagedType.Struct)] ref object Tool);
+        // Added: name, caption and tools of the band (missing from the shipped source; dispatch ids not known here).
+        string Name { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        string Caption { [return: MarshalAs(UnmanagedType.BStr)] get; [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        Tools Tools { [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
 }

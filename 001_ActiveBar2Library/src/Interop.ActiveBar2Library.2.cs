@@ -7,7 +7,7 @@ namespace ActiveBar2Library
     using System.Runtime.InteropServices;
 
     [TypeLibType((short) 2), Guid("89541531-2D31-11D2-A166-0060081C43D9"), ClassInterface((short) 0), ComImport]
-    public class BandClass : IBand, Band
+    public partial class BandClass : IBand, Band
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(17), SpecialName][return: MarshalAs(UnmanagedType.Interface)]
         public virtual extern Tool get_ActiveTool();
@@ -235,7 +235,7 @@ namespace ActiveBar2Library
     }
 
     [TypeLibType((short) 34), ComImport, ClassInterface((short) 0), ComSourceInterfaces("ActiveBar2Library.ICustomizeListboxEvents\0\0"), Guid("8954153B-2D31-11D2-A166-0060081C43D9")]
-    public class CustomizeListboxClass : ICustomizeListbox, CustomizeListbox, ICustomizeListboxEvents_Event
+    public partial class CustomizeListboxClass : ICustomizeListbox, CustomizeListbox, ICustomizeListboxEvents_Event
     {
         [DispId(0xbc), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void Add([MarshalAs(UnmanagedType.BStr)] string strName, BandTypes btType);

@@ -352,5 +352,12 @@ namespace ActiveBar2Library
 		[DispId(363)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		void CBAddItem([In, MarshalAs(UnmanagedType.BStr)] string Item, [Optional, In, MarshalAs(UnmanagedType.Struct)] object Index);
+
+		// Added: id, name, caption and state of the tool (missing from the shipped source; dispatch ids not known here).
+		int ID { get; }
+		string Name { [return: MarshalAs(UnmanagedType.BStr)] get; }
+		string Caption { [return: MarshalAs(UnmanagedType.BStr)] get; [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+		bool Enabled { get; set; }
+		bool Visible { get; set; }
 	}
 }

@@ -245,7 +245,7 @@ namespace ActiveBar2Library
     }
 
     [ComImport, ClassInterface((short) 0), TypeLibType((short) 2), Guid("89541532-2D31-11D2-A166-0060081C43D9")]
-    public class ToolClass : ITool, Tool
+    public partial class ToolClass : ITool, Tool
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), SpecialName, DispId(0x22)]
         [return: MarshalAs(UnmanagedType.IDispatch)]

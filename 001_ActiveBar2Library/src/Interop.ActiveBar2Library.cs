@@ -279,9 +279,9 @@ namespace ActiveBar2Library
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("4932CEF4-2CAA-11D2-A165-0060081C43D9")]
     [System.Runtime.InteropServices.TypeLibType(((System.Int16)(38)))]
-    [System.Runtime.InteropServices.ComSourceInterfaces(((System.Type)(typeof(IActiveBar2Events))))]
+    [System.Runtime.InteropServices.ComSourceInterfaces(typeof(IActiveBar2Events))]
     [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
-    public class ActiveBar2Class : IActiveBar2, ActiveBar2, IActiveBar2Events_Event
+    public partial class ActiveBar2Class : IActiveBar2, ActiveBar2, IActiveBar2Events_Event
     {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]

@@ -127,6 +127,19 @@ Module ModFlexGrid
         EnumTipoOperacionFormula = EnumFlexTipoOper.EnumFlexTipoOperFormula
     End Enum
 
+    Public Enum EnumAlinear
+        EnumAlinearCentroInferior = 5
+    End Enum
+    Public Enum EnumTipoOrigen
+        EnumTipoOrigenNinguno = 0
+    End Enum
+    Public Enum EnumOrientacion
+        EnumOrientacionColumna = 0
+    End Enum
+    Public Enum EnumTotalOperacion
+        EnumTotalOperacionNinguno = 0
+    End Enum
+
     Public Enum EnumTab
         enumTabTitulo = 1
         enumTabGrupo = 2

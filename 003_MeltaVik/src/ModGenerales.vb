@@ -31,7 +31,7 @@ Public Module ModGenerales
     ''' Keyed by the string built in RowColChangeAdicionarHandle, and emptied per key by
     ''' RowColChangeProcesarDisparar.
     ''' </summary>
-    Friend publstControlesTrueDbGrid As New Dictionary(Of String, List(Of RenvoZaTrueDbGridVb6))
+    Friend publstControlesTrueDbGrid As New Dictionary(Of String, List(Of UnoEETrueDbGridVb6))
     Friend pubValidateTxt As Boolean = False
 #End Region
     Private frmPreparando As frmPreparando
@@ -61,7 +61,7 @@ Public Module ModGenerales
         If pvObjControlElegido.Controls IsNot Nothing Then
             If pvValorPropiedadTag > -1 Then
                 For Each ctlTecla In pvObjControlElegido.Controls
-                    If (TypeOf ctlTecla Is RenvoZaLabel Or TypeOf ctlTecla Is RenvoZaCheckBox) And ctlTecla.Tag IsNot Nothing Then
+                    If (TypeOf ctlTecla Is UnoEELabel Or TypeOf ctlTecla Is UnoEECheckBox) And ctlTecla.Tag IsNot Nothing Then
                         ' Tag is compared as a number through late binding, so a Tag that is not
                         ' numeric throws.
                         If ctlTecla.Tag < pvValorPropiedadTag And pvTipoComparacion = 0 Then
@@ -81,14 +81,14 @@ Public Module ModGenerales
                 ' Without a filter, every label or check box that has a Tag is set, at any depth.
                 ' Recursion enters every child.
                 For Each ctlTeclaHija As Control In pvObjControlElegido.Controls
-                    If (TypeOf ctlTeclaHija Is RenvoZaLabel Or TypeOf ctlTeclaHija Is RenvoZaCheckBox) And ctlTeclaHija.Tag IsNot Nothing Then CallByName(ctlTeclaHija, pvStrNombrePropiedad, CallType.Set, pvObjNuevoValorPropiedad)
+                    If (TypeOf ctlTeclaHija Is UnoEELabel Or TypeOf ctlTeclaHija Is UnoEECheckBox) And ctlTeclaHija.Tag IsNot Nothing Then CallByName(ctlTeclaHija, pvStrNombrePropiedad, CallType.Set, pvObjNuevoValorPropiedad)
                     CambiarPropiedadTeclasDisponibles(ctlTeclaHija, pvStrNombrePropiedad, pvObjNuevoValorPropiedad)
                 Next
             End If
         End If
     End Sub
 
-    Friend Sub AlternarIconoCheckBox(ByRef pvObjCheckBoxSolicitado As RenvoZaCheckBox, ByVal pvIconoCuandoEstadoNormal As Image, ByVal pvIconoCuandoEstadoPresionado As Image)
+    Friend Sub AlternarIconoCheckBox(ByRef pvObjCheckBoxSolicitado As UnoEECheckBox, ByVal pvIconoCuandoEstadoNormal As Image, ByVal pvIconoCuandoEstadoPresionado As Image)
         If pvObjCheckBoxSolicitado.Checked Then
             pvObjCheckBoxSolicitado.Image = pvIconoCuandoEstadoPresionado
         Else
@@ -202,8 +202,8 @@ Public Module ModGenerales
 
             ' With no decimals, a display format of ";;;" rebuilds to ";;;" again. In that case
             ' the display uses the edit format, unless that is blank.
-            If RenvoZaGeneral.clsGenerales.GblCadenasIguales(strFormatoGrupo, ";;;") Then
-                If Not RenvoZaGeneral.clsGenerales.GblEsBlanco(strFormato) Then .DisplayFormat.CustomFormat = strSimbolo + strFormato
+            If UnoEEGeneral.clsGenerales.GblCadenasIguales(strFormatoGrupo, ";;;") Then
+                If Not UnoEEGeneral.clsGenerales.GblEsBlanco(strFormato) Then .DisplayFormat.CustomFormat = strSimbolo + strFormato
             Else
                 .DisplayFormat.CustomFormat = strSimbolo + strFormatoGrupo
             End If
@@ -559,19 +559,19 @@ Err_AnchoTexto2:
         Select Case pvEnumEstilo
             Case clsGeneral.pubEnumEstilo.Ninguno, clsGeneral.pubEnumEstilo.RenvoZa
                 'Si el estilo es automatico puede hacer el manejo para cada control del MeltaVik
-                If TypeOf pvControl Is RenvoZaLabel Then
-                ElseIf TypeOf pvControl Is RenvoZaButton Then
-                    With DirectCast(pvControl, RenvoZaButton)
+                If TypeOf pvControl Is UnoEELabel Then
+                ElseIf TypeOf pvControl Is UnoEEButton Then
+                    With DirectCast(pvControl, UnoEEButton)
                         .BackColor = SystemColors.ButtonFace
                         .ForeColor = SystemColors.WindowText
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaGroupBox Then
-                    With DirectCast(pvControl, RenvoZaGroupBox)
+                ElseIf TypeOf pvControl Is UnoEEGroupBox Then
+                    With DirectCast(pvControl, UnoEEGroupBox)
                         .BackColor = SystemColors.ButtonFace
                         .ForeColor = SystemColors.WindowText
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaGroupBoxDXVb6 Then
-                    With DirectCast(pvControl, RenvoZaGroupBoxDXVb6)
+                ElseIf TypeOf pvControl Is UnoEEGroupBoxDXVb6 Then
+                    With DirectCast(pvControl, UnoEEGroupBoxDXVb6)
                         .LookAndFeel.UseDefaultLookAndFeel = False
                         .GroupStyle = DevExpress.Utils.GroupStyle.Light
                         .LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.Flat
@@ -579,37 +579,37 @@ Err_AnchoTexto2:
                         ' Fixed3D.
                         If .BorderStyle <> MeltaVik.clsGeneralDX.pubEnumBorderStyle.None Then .BorderStyle = MeltaVik.clsGeneralDX.pubEnumBorderStyle.Fixed3D
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaTextBox Then
-                    With DirectCast(pvControl, RenvoZaTextBox)
+                ElseIf TypeOf pvControl Is UnoEETextBox Then
+                    With DirectCast(pvControl, UnoEETextBox)
                         .BackColor = SystemColors.Window
                         .ForeColor = SystemColors.WindowText
                         .BorderStyle = BorderStyle.FixedSingle
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaCheckBox Then
-                    With DirectCast(pvControl, RenvoZaCheckBox)
+                ElseIf TypeOf pvControl Is UnoEECheckBox Then
+                    With DirectCast(pvControl, UnoEECheckBox)
                         .BackColor = SystemColors.ButtonFace
                         .ForeColor = SystemColors.WindowText
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaComboBox Then
-                    With DirectCast(pvControl, RenvoZaComboBox)
+                ElseIf TypeOf pvControl Is UnoEEComboBox Then
+                    With DirectCast(pvControl, UnoEEComboBox)
                         .BackColor = SystemColors.Window
                         .ForeColor = SystemColors.WindowText
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaTabControl Then
-                    With DirectCast(pvControl, RenvoZaTabControl)
+                ElseIf TypeOf pvControl Is UnoEETabControl Then
+                    With DirectCast(pvControl, UnoEETabControl)
                         .BackColor = SystemColors.ButtonFace
                         .ForeColor = SystemColors.WindowText
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaTabControlDXVb6 Then
-                    ' The DirectCast succeeds only if RenvoZaTabControlDXVb6 derives from
-                    ' RenvoZaTabControlDX.
-                    With DirectCast(pvControl, RenvoZaTabControlDX)
+                ElseIf TypeOf pvControl Is UnoEETabControlDXVb6 Then
+                    ' The DirectCast succeeds only if UnoEETabControlDXVb6 derives from
+                    ' UnoEETabControlDX.
+                    With DirectCast(pvControl, UnoEETabControlDX)
                         .LookAndFeel.UseDefaultLookAndFeel = False
                         .LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.Style3D
                         .BorderStylePage = DevExpress.XtraEditors.Controls.BorderStyles.HotFlat
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaRadioButton Then
-                    With DirectCast(pvControl, RenvoZaRadioButton)
+                ElseIf TypeOf pvControl Is UnoEERadioButton Then
+                    With DirectCast(pvControl, UnoEERadioButton)
                         .BackColor = SystemColors.ButtonFace
                         .ForeColor = SystemColors.WindowText
                     End With
@@ -618,16 +618,16 @@ Err_AnchoTexto2:
                         .BackColor = SystemColors.ButtonFace
                         .ForeColor = SystemColors.WindowText
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaMaskedTextBox Then
-                    With DirectCast(pvControl, RenvoZaMaskedTextBox)
+                ElseIf TypeOf pvControl Is UnoEEMaskedTextBox Then
+                    With DirectCast(pvControl, UnoEEMaskedTextBox)
                         .ForeColor = SystemColors.WindowText
                     End With
                 End If
 
             Case clsGeneral.pubEnumEstilo.PDV
                 'Si el estilo es automatico puede hacer el manejo para cada control del MeltaVik
-                If TypeOf pvControl Is RenvoZaButton Then
-                    With DirectCast(pvControl, RenvoZaButton)
+                If TypeOf pvControl Is UnoEEButton Then
+                    With DirectCast(pvControl, UnoEEButton)
 
                         .BackgroundImage = My.Resources.botonGeneral
                         .BackgroundImageLayout = ImageLayout.Stretch
@@ -639,13 +639,13 @@ Err_AnchoTexto2:
                         .ForeColor = Color.White
                         .UseVisualStyleBackColor = True
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaTextBox Then
-                    With DirectCast(pvControl, RenvoZaTextBox)
+                ElseIf TypeOf pvControl Is UnoEETextBox Then
+                    With DirectCast(pvControl, UnoEETextBox)
                         .BackColor = Color.FromArgb(CType(170, Byte), CType(193, Byte), CType(227, Byte))
                         .ForeColor = System.Drawing.Color.White
                     End With
-                ElseIf TypeOf pvControl Is RenvozaDataGridView Then
-                    With DirectCast(pvControl, RenvozaDataGridView)
+                ElseIf TypeOf pvControl Is UnoEEDataGridView Then
+                    With DirectCast(pvControl, UnoEEDataGridView)
                         Dim DataGridViewCellStyle1 As New DataGridViewCellStyle()
                         Dim DataGridViewCellStyle3 As New DataGridViewCellStyle()
                         Dim dataGridViewCellStyle2 As New DataGridViewCellStyle()
@@ -697,8 +697,8 @@ Err_AnchoTexto2:
                         .ShowEditingIcon = False
                         .ShowRowErrors = False
                     End With
-                ElseIf TypeOf pvControl Is RenvoZaDateTimePicker Then
-                    With DirectCast(pvControl, RenvoZaDateTimePicker)
+                ElseIf TypeOf pvControl Is UnoEEDateTimePicker Then
+                    With DirectCast(pvControl, UnoEEDateTimePicker)
                         .CalendarForeColor = System.Drawing.SystemColors.ControlDarkDark
                         .CalendarMonthBackground = System.Drawing.SystemColors.Control
                         .CalendarTitleBackColor = System.Drawing.SystemColors.ControlDark
@@ -712,8 +712,8 @@ Err_AnchoTexto2:
             ' WINRT styles only buttons. Other controls keep their look.
             Case clsGeneral.pubEnumEstilo.WINRT
                 'Si el estilo es automatico puede hacer el manejo para cada control del MeltaVik
-                If TypeOf pvControl Is RenvoZaButton Then
-                    With DirectCast(pvControl, RenvoZaButton)
+                If TypeOf pvControl Is UnoEEButton Then
+                    With DirectCast(pvControl, UnoEEButton)
 
                         .BackgroundImage = Nothing
                         .BackColor = Color.DarkGray
@@ -1198,8 +1198,8 @@ Err_AnchoTexto2:
                     Case clsGeneral.pubEnumTipoPropiedad.pubEnumTipoPropiedadTop
                         pvsngTamanoPrimordial = .Top
                         'tab page dx
-                        If TypeOf .Parent Is RenvoZaTabPageDXVb6 Then
-                            With DirectCast(.Parent, RenvoZaTabPageDXVb6)
+                        If TypeOf .Parent Is UnoEETabPageDXVb6 Then
+                            With DirectCast(.Parent, UnoEETabPageDXVb6)
                                 If Not (.TabControl.HeaderOrientation = DevExpress.XtraTab.TabOrientation.Vertical) And (.TabControl.HeaderLocation = DevExpress.XtraTab.TabHeaderLocation.Left) Then
                                     ' Inside a tab page, Top is reported from the tab control's
                                     ' own top, so the header height is added. For DX pages this
@@ -1210,11 +1210,11 @@ Err_AnchoTexto2:
                                 End If
                             End With
                             'tab page
-                        ElseIf TypeOf .Parent Is RenvoZaTabPageVb6 Then
+                        ElseIf TypeOf .Parent Is UnoEETabPageVb6 Then
                             ' For plain tab pages, the header counts only when tabs are on the top
-                            ' or bottom. The page's parent must be an RenvoZaTabControlVb6. If the
+                            ' or bottom. The page's parent must be an UnoEETabControlVb6. If the
                             ' cast fails, the Catch keeps Top without the header.
-                            With DirectCast(.Parent.Parent, RenvoZaTabControlVb6)
+                            With DirectCast(.Parent.Parent, UnoEETabControlVb6)
                                 If Not (.Alignment = TabAlignment.Left Or .Alignment = TabAlignment.Right) Then
                                     pvsngTamanoPrimordial = pvsngTamanoPrimordial + TwipsToPixelsYVb6(pvobjControl, pubIntTabHeight)
                                 End If
@@ -1248,16 +1248,16 @@ Err_AnchoTexto2:
                 Select Case pvintTipoPropiedad
                     Case clsGeneral.pubEnumTipoPropiedad.pubEnumTipoPropiedadTop
                         'Top
-                        If TypeOf .Parent Is RenvoZaTabPageDXVb6 Then
-                            With DirectCast(.Parent, RenvoZaTabPageDXVb6)
+                        If TypeOf .Parent Is UnoEETabPageDXVb6 Then
+                            With DirectCast(.Parent, UnoEETabPageDXVb6)
                                 If Not (.TabControl.HeaderOrientation = DevExpress.XtraTab.TabOrientation.Vertical) And (.TabControl.HeaderLocation = DevExpress.XtraTab.TabHeaderLocation.Left) Then
                                     ' This mirrors the getter in twips: 525 - 375 = 150 twips,
                                     ' which is 10 px at 96 DPI.
                                     pvsngTamanoAAsignar = pvsngTamanoAAsignar - pubIntTabHeight
                                 End If
                             End With
-                        ElseIf TypeOf .Parent Is RenvoZaTabPageVb6 Then
-                            With DirectCast(.Parent.Parent, RenvoZaTabControlVb6)
+                        ElseIf TypeOf .Parent Is UnoEETabPageVb6 Then
+                            With DirectCast(.Parent.Parent, UnoEETabControlVb6)
                                 If Not (.Alignment = TabAlignment.Left Or .Alignment = TabAlignment.Right) Then
                                     pvsngTamanoAAsignar = pvsngTamanoAAsignar - pubIntTabHeight
                                 End If
@@ -1294,7 +1294,7 @@ Err_AnchoTexto2:
             Select Case pvintTipoPropiedad
                 Case clsGeneral.pubEnumTipoPropiedad.pubEnumTipoPropiedadVisible
                     'verifica si el padre es 'GroupBox' no es 'label' y devuelve su visibilidad real
-                    If (TypeOf pvobjControl.Parent Is RenvoZaGroupBoxDXVb6 Or TypeOf pvobjControl.Parent Is RenvoZaGroupBoxDX) And Not TypeOf pvobjControl Is RenvoZaLabelVb6 Then
+                    If (TypeOf pvobjControl.Parent Is UnoEEGroupBoxDXVb6 Or TypeOf pvobjControl.Parent Is UnoEEGroupBoxDX) And Not TypeOf pvobjControl Is UnoEELabelVb6 Then
                         pvObjParentControl = pvobjControl.Parent
                         If Not pvObjParentControl.Visible Then
                             pvblnValor = False
@@ -1319,7 +1319,7 @@ Err_AnchoTexto2:
                 Case clsGeneral.pubEnumTipoPropiedad.pubEnumTipoPropiedadContainer
 
                     'evaluar controles CaJaTab con label u otro control
-                    If TypeOf pvobjValorAAsignar Is RenvoZaTabControlDXVb6 Or TypeOf pvobjValorAAsignar Is RenvoZaTabControlDX Then
+                    If TypeOf pvobjValorAAsignar Is UnoEETabControlDXVb6 Or TypeOf pvobjValorAAsignar Is UnoEETabControlDX Then
                         ' A DX tab control cannot take the control directly, so the control goes
                         ' into the currently selected page.
                         pvobjControl.Parent = DirectCast(pvobjValorAAsignar.SelectedTabPage, System.Windows.Forms.Control)
@@ -1328,11 +1328,11 @@ Err_AnchoTexto2:
                     End If
 
                     '-- GROUPBOX --
-                    'RenvoZaGroupBoxDX - RenvoZaGroupBoxDXVb6 - RenvoZaGroupBox
-                    If TypeOf pvobjControl Is RenvoZaGroupBoxDX Or TypeOf pvobjControl Is RenvoZaGroupBoxDXVb6 Or TypeOf pvobjControl Is RenvoZaGroupBoxVb6 Or TypeOf pvobjControl Is RenvoZaGroupBox Then
+                    'UnoEEGroupBoxDX - UnoEEGroupBoxDXVb6 - UnoEEGroupBox
+                    If TypeOf pvobjControl Is UnoEEGroupBoxDX Or TypeOf pvobjControl Is UnoEEGroupBoxDXVb6 Or TypeOf pvobjControl Is UnoEEGroupBoxVb6 Or TypeOf pvobjControl Is UnoEEGroupBox Then
                         'Restablecer propiedad autosize en los labels
                         For Each ctl As Object In pvobjControl.Controls
-                            If TypeOf ctl Is RenvoZaLabelVb6 Or TypeOf ctl Is RenvoZaLabelDX Or TypeOf ctl Is RenvoZaLabel Then
+                            If TypeOf ctl Is UnoEELabelVb6 Or TypeOf ctl Is UnoEELabelDX Or TypeOf ctl Is UnoEELabel Then
                                 ' AutoSize is switched off and on so each label measures itself
                                 ' again under its new parent.
                                 If ctl.AutoSize Then
@@ -1398,14 +1398,14 @@ Err_AnchoTexto2:
         frmPreparando = New frmPreparando
 
         If strMensaje = "" Then
-            strMensaje = RenvoZaGeneral.clsGenerales.GblLeerRecursoCadenaCliente(1050, False)
+            strMensaje = UnoEEGeneral.clsGenerales.GblLeerRecursoCadenaCliente(1050, False)
         End If
 
         frmPreparando.lblMensaje.LeftVb6 = 60
         frmPreparando.lblMensaje.TextAlign = ContentAlignment.TopCenter
         frmPreparando.lblMensaje.Text = strMensaje
 
-        If RenvoZaGeneral.clsGenerales.GblEsBlanco(pvStrTitulo) Then
+        If UnoEEGeneral.clsGenerales.GblEsBlanco(pvStrTitulo) Then
             frmPreparando.Caption = strMensaje
         Else
             frmPreparando.Caption = pvStrTitulo
@@ -1450,7 +1450,7 @@ Err_AnchoTexto2:
 
         End If
 
-        If Not RenvoZaGeneral.clsGenerales.GblEsBlanco(pvStrMensaje2) Then
+        If Not UnoEEGeneral.clsGenerales.GblEsBlanco(pvStrMensaje2) Then
             frmPreparando.lblMensaje2.Visible = True
             frmPreparando.lblMensaje2.Caption = pvStrMensaje2
 
@@ -1515,7 +1515,7 @@ Err_AnchoTexto2:
     ''' <remarks></remarks>
     Public Sub AsignaRecordsetAdodc(ByRef prCtlAdodc As ctlAdodcVb6, ByRef prObjControl As Object, pvBlnAsinar As Boolean)
         'vinculo datasource - datasourcevb6
-        If TypeName(prObjControl).Equals("RenvoZaTrueDbGridVb6") Then prObjControl.DataSourceVb6 = prCtlAdodc.Name
+        If TypeName(prObjControl).Equals("UnoEETrueDbGridVb6") Then prObjControl.DataSourceVb6 = prCtlAdodc.Name
 
         ' True makes the data control take the bound control's source. False binds the control to
         ' the data control's recordset.
@@ -1534,8 +1534,8 @@ Err_AnchoTexto2:
     ''' <remarks></remarks>
     Friend Sub RowColChangeProcesarDisparar(ByVal pvstrHandle As String)
         'inicializa parametros
-        Dim pvobjMemCtlTDBVb6 As RenvoZaTrueDbGridVb6
-        Dim pvlstMemCtlTDBVb6 As List(Of RenvoZaTrueDbGridVb6)
+        Dim pvobjMemCtlTDBVb6 As UnoEETrueDbGridVb6
+        Dim pvlstMemCtlTDBVb6 As List(Of UnoEETrueDbGridVb6)
 
         'valida si la lista tiene objetos para liberar memoria
         Try
@@ -1588,7 +1588,7 @@ Err_AnchoTexto2:
             'crea icono de handle al control (container)            
             pubStrHandleControlActivo = pvobjControl.getcontainercontrol.ToString & CStr("-") & pvobjControl.Handle.ToString
             'libera el handle en la coleccion con referencia al grid            
-            If Not publstControlesTrueDbGrid.ContainsKey(pubStrHandleControlActivo) Then publstControlesTrueDbGrid.Add(pubStrHandleControlActivo, New List(Of RenvoZaTrueDbGridVb6))
+            If Not publstControlesTrueDbGrid.ContainsKey(pubStrHandleControlActivo) Then publstControlesTrueDbGrid.Add(pubStrHandleControlActivo, New List(Of UnoEETrueDbGridVb6))
             'retorna el handle
             Return pubStrHandleControlActivo
         Catch ex As Exception

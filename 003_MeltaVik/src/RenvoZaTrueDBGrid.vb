@@ -25,14 +25,14 @@ Public Class RenvoZaTrueDBGrid
     Dim prvBlnConfigurarStandar As Boolean
 
     Dim MenuStrip As New ContextMenuStrip
-    Dim prvDataSourceExt As New RenvoZaDatos.clsRecordset
+    Dim prvDataSourceExt As New UnoEEDatos.clsRecordset
     <Browsable(False)>
-    Property DataSourceExt() As RenvoZaDatos.clsRecordset
+    Property DataSourceExt() As UnoEEDatos.clsRecordset
         Get
             DataSourceExt = prvDataSourceExt
         End Get
 
-        Set(ByVal value As RenvoZaDatos.clsRecordset)
+        Set(ByVal value As UnoEEDatos.clsRecordset)
 
             ' A Nothing value is ignored and keeps the current recordset. The currency manager is
             ' only taken when the view has a table and the control already has a BindingContext.
@@ -51,12 +51,12 @@ Public Class RenvoZaTrueDBGrid
         End Set
     End Property
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-    Public Property DataSourceExt(ByVal vBlnSinFormat As Boolean) As RenvoZaDatos.clsRecordset
+    Public Property DataSourceExt(ByVal vBlnSinFormat As Boolean) As UnoEEDatos.clsRecordset
         Get
             DataSourceExt = prvDataSourceExt
         End Get
 
-        Set(ByVal value As RenvoZaDatos.clsRecordset)
+        Set(ByVal value As UnoEEDatos.clsRecordset)
 
             prvDataSourceExt = value
             MyBase.DataSource = prvDataSourceExt.pubOjbDtView
@@ -311,6 +311,10 @@ Public Class RenvoZaTrueDBGrid
     Friend pubIntDestinoRow As Integer = -1
     Friend pubBlnRowNothing As Boolean = False
     Friend pubCambiarEOF As Boolean = False
+
+    Public Overridable Overloads Sub Delete()
+        MyBase.Delete()
+    End Sub
 
     Private Sub OnDBGridClick(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Click
         ' Any error in this handler is skipped. A Click without mouse data sets pubBlnRowNothing

@@ -256,7 +256,7 @@ Partial Public Class UnoEEC1SizerVB6
 
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden), _
      System.ComponentModel.Browsable(False)> _
-    Public Shadows Property Grid(Optional ByVal pEnum As GridSettings = GridSettings.gsDefecto, Optional ByVal pItem As Integer = -1) As Object
+    Default Public Shadows Property Grid(ByVal pEnum As GridSettings, Optional ByVal pItem As Integer = -1) As Object
         Get
             ' Any failure here, such as a pItem with no matching band, leaves Grid as Nothing
             ' instead of throwing. Settings with no Case also return Nothing.

@@ -68,6 +68,22 @@ Public Class UnoEEFlexGridVb6
         AddHandler MyBase.BeforeSort, AddressOf UnoEEFlexGridVb6_BeforeSort
     End Sub
 
+    ''' <summary>
+    ''' The order goes as a Short; in BeforeSort a handler may change it for the sort that follows.
+    ''' </summary>
+    Private Sub UnoEEFlexGridVb6_BeforeSort(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.SortColEventArgs)
+        Dim intOrden As Short = CShort(e.Order)
+        RaiseEvent BeforeSort_Vb6(e.Col, intOrden)
+        RaiseEvent BeforeSortArray_Vb6(Index, e.Col, intOrden)
+        e.Order = CType(intOrden, C1.Win.C1FlexGrid.SortFlags)
+    End Sub
+
+    Private Sub UnoEEFlexGridVb6_AfterSort(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.SortColEventArgs)
+        Dim intOrden As Short = CShort(e.Order)
+        RaiseEvent AfterSort_Vb6(e.Col, intOrden)
+        RaiseEvent AfterSortArray_Vb6(Index, e.Col, intOrden)
+    End Sub
+
     Private Sub UnoEEFlexGridVb6_AfterRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles MyBase.AfterRowColChange
         RaiseEvent AfterRowColChange_Vb6(e.OldRange.r1, e.OldRange.c1, e.NewRange.r1, e.NewRange.c1)
     End Sub

@@ -9,7 +9,7 @@ Imports System.Drawing.Design
 
 Public Class UnoEEGroupBoxDXVb6
     Inherits UnoEEGroupBoxDX
-    Implements UNOEEGeneral.IControlVb6
+    Implements IControlVb6
 
     Private prvLngIDAyuda As Long
     Private prvIntIndex As Int16
@@ -39,7 +39,7 @@ Public Class UnoEEGroupBoxDXVb6
         Me.UseDisabledStatePainter = False
     End Sub
 
-    Public Property BackColor() As Long Implements UNOEEGeneral.IControlVb6.BackColor
+    Public Property BackColor() As Long Implements IControlVb6.BackColor
 
         Get
             ' The value is an OLE color in BGR order, e.g. Color.Red reads back as 255 (&HFF).
@@ -51,7 +51,7 @@ Public Class UnoEEGroupBoxDXVb6
 
         End Set
     End Property
-    Public Property ForeColor() As Long Implements UNOEEGeneral.IControlVb6.ForeColor
+    Public Property ForeColor() As Long Implements IControlVb6.ForeColor
 
         Get
             Return ColorTranslator.ToOle(MyBase.ForeColor)
@@ -63,7 +63,7 @@ Public Class UnoEEGroupBoxDXVb6
         End Set
     End Property
   
-    Public Property Font() As Drawing.Font Implements UNOEEGeneral.IControlVb6.Font
+    Public Property Font() As Drawing.Font Implements IControlVb6.Font
         Get
             Return MyBase.Font
 
@@ -75,7 +75,7 @@ Public Class UnoEEGroupBoxDXVb6
 
         End Set
     End Property
-    Public Property Enabled() As Boolean Implements UNOEEGeneral.IControlVb6.Enabled
+    Public Property Enabled() As Boolean Implements IControlVb6.Enabled
         Get
             Return MyBase.Enabled
 

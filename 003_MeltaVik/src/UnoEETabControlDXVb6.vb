@@ -16,7 +16,7 @@ Partial Public Class UnoEETabControlDXVb6
     Private prvBlnValidarAcomodar As Boolean
     Private Const prvIntTabHeight As Short = 375
     Private prvshtTabPerRow As Short
-    Private prvintAppareance As Appearance = Appearance.Normal
+    Private prvintAppareance As Appearance = System.Windows.Forms.Appearance.Normal
     Private Const prvIntTamanoMinimoPorTab As Integer = 615
     Private prvStrTooltip As String
     ''' <summary>

@@ -1,5 +1,5 @@
 Partial Class UnoEETreeViewVb6
-    Inherits UnoEETreeView
+    Inherits RenvoZaTreeView
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overloads Overrides Sub _

@@ -1,5 +1,5 @@
 Partial Class UnoEETrueDBDropdownVb6
-    Inherits UnoEETrueDBDropdown
+    Inherits RenvoZaTrueDBDropdown
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>

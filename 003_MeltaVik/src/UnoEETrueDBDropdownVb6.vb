@@ -2,7 +2,7 @@ Imports UnoEEDatos
 Imports UnoEEGeneral
 
 Public Class UnoEETrueDBDropdownVb6
-    Inherits UnoEETrueDBDropdown
+    Inherits RenvoZaTrueDBDropdown
     Public Event DataSourceChanged_vb6() 'DataSource (al Cambiar el origen de Datos)
     Public Event DropDownClose_vb6()
     Public Event DropDownOpen_vb6()

@@ -8,8 +8,9 @@ Imports UnoEEGeneral
 Imports System.ComponentModel
 
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
     Implements IControlVb6
+    Private av As Boolean
 
 #Region "Eventos"
 

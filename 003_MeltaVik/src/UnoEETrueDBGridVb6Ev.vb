@@ -2,12 +2,11 @@ Option Strict Off
 Imports UnoEEDatos
 Imports UnoEEGeneral.clsGenerales
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
 #Region "Declaraciones Objetos bindings y datasourceExt"
 
     'bug 10529 - se corrigio el llamado Change_Vb6Event dado que no estaba para el UnoeeTrueDbGrid
 
-    Private prvDataSourceExt As New clsRecordset
 
     ''Properties para Colocar atributos de UnoeeGrilla para representar a DataSource
     ''visibles desde el Visual.
@@ -34,7 +33,6 @@ Partial Public Class UnoEETrueDbGridVb6
 
     Private prvBlnDatasourceExtNothing As Boolean = False
 
-    Public pubblnDesdeRecordset As Boolean = False
 
     'SE AGREGO LA BANDERA PARA RESOLVER EL BUG 4028
     Private prvBlnDesdeBeforeDelete As Boolean = False

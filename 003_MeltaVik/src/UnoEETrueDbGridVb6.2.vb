@@ -3,7 +3,7 @@ Imports UnoEEGeneral
 
 Imports C1.Win.C1TrueDBGrid
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
     Implements IControlVb6
 
     ''' <summary>

@@ -5,11 +5,11 @@ Imports UnoEE.Reflexion_Vb6
 Imports UnoEE.Serializacion_Vb6
 Imports UnoEE.StringFuntions_Vb6
 
-#If (_MyType = "WindowsForms") Or (_MyType = "Empty") Then
+#If (_MyType = "WindowsForms") Or (_MyType = "Empty") Or (_MyType = "Windows") Then
 
 
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
     Implements IControlVb6
 
 #Region "       Eventos Compatibilidad Vb6      "

@@ -2,7 +2,7 @@ Imports System.IO
 
 
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
     Implements IControlVb6
 
 #Region "Variables"
@@ -10,7 +10,6 @@ Partial Public Class UnoEETrueDbGridVb6
 #End Region
 
 #Region "Propiedades Compatibles con VB6"
-    Dim _ColumnsVb6 As clsCollectionColumnVb6
 
     <System.ComponentModel.Browsable(False)>
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
@@ -406,17 +405,6 @@ Partial Public Class UnoEETrueDbGridVb6
         End Set
     End Property
 
-    <System.ComponentModel.Browsable(False)>
-    <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
-    Public Shadows Property ColumnsVb6 As clsCollectionColumnVb6
-        Get
-            Return _ColumnsVb6
-
-        End Get
-        Set(value As clsCollectionColumnVb6)
-            _ColumnsVb6 = value
-        End Set
-    End Property
     ''' <summary>
     ''' Crea un objeto clsColumnVb6
     ''' </summary>

@@ -3,7 +3,7 @@ Imports UNOEEGeneral.clsGenerales
 Imports UNOEEDatos
 Imports System.ComponentModel
 
-Partial Public Class UnoEETrueDbGridVb6 : Inherits UnoEETrueDBGrid
+Partial Public Class UnoEETrueDbGridVb6 : Inherits RenvoZaTrueDBGrid
     Implements IControlVb6
 
     Public Shared Sub asignarStyles(ByRef pvObjStyle As Style, ByVal pvStyleNew As Style)
@@ -128,7 +128,7 @@ Partial Public Class UnoEETrueDbGridVb6 : Inherits UnoEETrueDBGrid
     ' para traer el valor original desde el servidor y reestablece los valores edidados en el datatable
     ' , y como en la presente estrategia siempre se actualiza el recordSet manteniendo el mismo 
     ' datatable, no es posible reestablecer el valor original.
-    Public Shadows Sub Rebind()
+    Public Overloads Sub Rebind()
         If prvBlnDesdeArray Then
             ' Entonces no está vinculado por bindsource, toca manejarlo aca
             If TypeName(prvArray).Equals("IXArrayDB") Then
@@ -736,8 +736,6 @@ Partial Public Class UnoEETrueDbGridVb6 : Inherits UnoEETrueDBGrid
         Partial Public Class clsColumnVb6
             Inherits C1DataColumn
 
-            Private prvBlnSetColumn As Boolean = False
-            Private prvIntColumn As Integer = -1
 
 
             Public Sub New(ByRef prObjParent As UnoEETrueDbGridVb6, ByVal pvIntColumn As Integer, ByVal pvBlnSetColumn As Boolean)

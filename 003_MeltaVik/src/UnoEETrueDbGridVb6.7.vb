@@ -2,7 +2,7 @@
 Imports UnoEEDatos
 Imports UnoEEGeneral
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
     Implements IControlVb6
     Partial Public Class clsCollectionColumnVb6
         ''' <summary>

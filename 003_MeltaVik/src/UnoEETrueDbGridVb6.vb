@@ -9,7 +9,7 @@ Imports UnoEEGeneral
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class UnoEETrueDbGridVb6
-	Inherits UnoEETrueDBGrid
+	Inherits RenvoZaTrueDBGrid
 	Implements IControlVb6
 
 	'Requerido por el Diseñador de Windows Forms

@@ -1,5 +1,5 @@
 Partial Class UnoEEUserControlVb6
-    Inherits UnoEEUserControl
+    Inherits RenvoZaUserControl
 
     Private components As System.ComponentModel.IContainer
 

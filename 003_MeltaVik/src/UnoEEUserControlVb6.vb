@@ -296,7 +296,7 @@ Imports System.Reflection
 
     Private prvBlnVisibilidad As Boolean
     Private Const prvIntTabHeight As Short = 375
-    <ComponentModel.DefaultValue(True)>
+    <DefaultValue(True)>
     Public Overloads Property Visible As Boolean
         Get
             Return DeducirPropiedadGetVb6(Me, clsGeneral.pubEnumTipoPropiedad.pubEnumTipoPropiedadVisible, prvblnVisible)

@@ -69,7 +69,7 @@ Public Class UnoeeDataGridView
     ''' <summary>
     ''' Binds without touching prvObjCurr; the Boolean argument is never read.
     ''' </summary>
-    Default Public Property DataSourceExt(ByVal pvBlnGenerarCurrency As Boolean) As clsRecordset
+    Public Property DataSourceExt(ByVal pvBlnGenerarCurrency As Boolean) As clsRecordset
         Get
             Return prvDataSourceExt
         End Get

@@ -5,7 +5,7 @@ Imports UnoEEGeneral
 Imports UnoEEDatos
 
 Partial Public Class UnoEETrueDbGridVb6
-    Inherits UnoEETrueDBGrid
+    Inherits RenvoZaTrueDBGrid
     Implements MeltaVik.IControlVb6
 
     Partial Public Class clsCollectionColumnVb6

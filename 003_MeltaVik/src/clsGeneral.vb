@@ -6,6 +6,7 @@ Public Class clsGeneral
         WINRT = 3
         Teclado = 4
         VB6 = 5
+        RenvoZa = 6
     End Enum
 
     ''' <summary>

@@ -52,7 +52,7 @@ Partial Class ctlDineroMask
         'tdbn
         '
         Me.tdbn.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.tdbn.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.tdbn.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.tdbn.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tdbn.HelpContextId = 0
         Me.tdbn.Location = New System.Drawing.Point(2, 2)

@@ -256,9 +256,9 @@ Partial Public Class ctlDineroVb6
     End Property
 
     ''' <summary>
-    ''' A VB default property must take a parameter, hence the optional pTooltip. It is not used.
+    ''' The optional pTooltip is not used.
     ''' </summary>
-    Default Public Overloads Property ToolTipText(Optional pTooltip As UnoEEToolTip = Nothing) As String
+    Public Overloads Property ToolTipText(Optional pTooltip As UnoEEToolTip = Nothing) As String
         Get
             ToolTipText = MyBase.ToolTipText
         End Get

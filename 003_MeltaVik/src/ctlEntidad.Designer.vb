@@ -122,7 +122,7 @@ Partial Class ctlEntidad
         Me.picMarco.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.picMarco.Controls.Add(Me.cmdLista)
         Me.picMarco.Cursor = System.Windows.Forms.Cursors.Default
-        Me.picMarco.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.picMarco.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.picMarco.ForeColor = System.Drawing.SystemColors.ControlText
         Me.picMarco.HelpContextId = 0
         Me.picMarco.Location = New System.Drawing.Point(132, 1)

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports UnoEEGeneral.clsGeneral
+Imports MeltaVik.clsGeneral
 Imports UnoEEGeneral.clsGenerales
 Imports System.Windows.Forms
 Imports DevExpress.XtraEditors

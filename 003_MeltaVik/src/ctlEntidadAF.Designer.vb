@@ -50,7 +50,7 @@ Partial Class ctlEntidadAF
         Me.txtDesc.DataMember = ""
         Me.txtDesc.DataSource = Nothing
         Me.txtDesc.DataSourceVb6 = Nothing
-        Me.txtDesc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtDesc.HelpContextId = 0
         Me.txtDesc.Index = 0
@@ -70,7 +70,7 @@ Partial Class ctlEntidadAF
         Me.txtIdAdicion.DataMember = ""
         Me.txtIdAdicion.DataSource = Nothing
         Me.txtIdAdicion.DataSourceVb6 = Nothing
-        Me.txtIdAdicion.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtIdAdicion.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtIdAdicion.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtIdAdicion.HelpContextId = 0
         Me.txtIdAdicion.Index = 0
@@ -90,7 +90,7 @@ Partial Class ctlEntidadAF
         Me.txtID.DataMember = ""
         Me.txtID.DataSource = Nothing
         Me.txtID.DataSourceVb6 = Nothing
-        Me.txtID.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtID.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtID.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtID.HelpContextId = 0
         Me.txtID.Index = 0
@@ -107,7 +107,7 @@ Partial Class ctlEntidadAF
         '
         Me.cmdCambiarEntidad.BackgroundImage = My.Resources.Resources.icon_right
         Me.cmdCambiarEntidad.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
-        Me.cmdCambiarEntidad.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCambiarEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCambiarEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdCambiarEntidad.HelpContextId = 0
         Me.cmdCambiarEntidad.Index = 0
@@ -120,7 +120,7 @@ Partial Class ctlEntidadAF
         '
         'cmdEntidad
         '
-        Me.cmdEntidad.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdEntidad.HelpContextId = 0
         Me.cmdEntidad.Index = 0
@@ -142,7 +142,7 @@ Partial Class ctlEntidadAF
         Me.lblDesc.DataMember = ""
         Me.lblDesc.DataSource = Nothing
         Me.lblDesc.DataSourceVb6 = Nothing
-        Me.lblDesc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDesc.HelpContextId = 0
         Me.lblDesc.Index = 0

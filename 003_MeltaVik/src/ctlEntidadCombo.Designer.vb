@@ -36,7 +36,7 @@ Partial Class ctlEntidadCombo
         '
         'cboCombo
         '
-        Me.cboCombo.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboCombo.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboCombo.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboCombo.FormattingEnabled = True
         Me.cboCombo.HelpContextId = 0
@@ -48,7 +48,7 @@ Partial Class ctlEntidadCombo
         'picMarco
         '
         Me.picMarco.Controls.Add(Me.cmdLista)
-        Me.picMarco.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.picMarco.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.picMarco.HelpContextId = 0
         Me.picMarco.Location = New System.Drawing.Point(182, 1)
         Me.picMarco.Name = "picMarco"
@@ -59,7 +59,7 @@ Partial Class ctlEntidadCombo
         '
         Me.cmdLista.BackgroundImage = My.Resources.Resources.arrow_down1
         Me.cmdLista.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
-        Me.cmdLista.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdLista.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdLista.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdLista.HelpContextId = 0
         Me.cmdLista.Location = New System.Drawing.Point(0, -1)
@@ -70,7 +70,7 @@ Partial Class ctlEntidadCombo
         '
         'txtDesc
         '
-        Me.txtDesc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtDesc.HelpContextId = 0
         Me.txtDesc.Location = New System.Drawing.Point(189, 1)
@@ -82,7 +82,7 @@ Partial Class ctlEntidadCombo
         '
         'txtID
         '
-        Me.txtID.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtID.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtID.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtID.HelpContextId = 0
         Me.txtID.Location = New System.Drawing.Point(134, 1)
@@ -94,7 +94,7 @@ Partial Class ctlEntidadCombo
         '
         'cmdEntidad
         '
-        Me.cmdEntidad.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdEntidad.HelpContextId = 0
         Me.cmdEntidad.Location = New System.Drawing.Point(0, 0)
@@ -107,7 +107,7 @@ Partial Class ctlEntidadCombo
         'lblDesc
         '
         Me.lblDesc.AutoSize = True
-        Me.lblDesc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDesc.HelpContextId = 0
         Me.lblDesc.Location = New System.Drawing.Point(4, 5)

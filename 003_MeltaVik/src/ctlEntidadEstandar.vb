@@ -58,7 +58,7 @@ Public Class ctlEntidadEstandar
     Private prvIntRowid As Integer
     Private prvStrPropAuxiliar As String
     Public pubParent As Object
-    Private prvEnumEstilo As UNOEEGeneral.clsGeneral.pubEnumEstilo
+    Private prvEnumEstilo As clsGeneral.pubEnumEstilo
     Private prvBlnLostFocus As Boolean
     Private prvBlnNavegarKeyUP As Boolean
     Private prvBlnNavegarKeyDown As Boolean
@@ -542,11 +542,11 @@ Err_Renamed:
         End Set
     End Property
 
-    Public Property Estilo() As UNOEEGeneral.clsGeneral.pubEnumEstilo
+    Public Property Estilo() As clsGeneral.pubEnumEstilo
         Get
             Estilo = prvEnumEstilo
         End Get
-        Set(ByVal NewEstilo As UNOEEGeneral.clsGeneral.pubEnumEstilo)
+        Set(ByVal NewEstilo As clsGeneral.pubEnumEstilo)
             prvEnumEstilo = NewEstilo
             cmdEntidad.Estilo = prvEnumEstilo
             txtID.Estilo = prvEnumEstilo

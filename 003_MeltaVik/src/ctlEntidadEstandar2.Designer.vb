@@ -35,7 +35,7 @@ Partial Class ctlEntidadEstandar
         '
         'cmdDesc
         '
-        Me.cmdDesc.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdDesc.HelpContextId = 0
         Me.cmdDesc.Image = CType(resources.GetObject("cmdDesc.Image"), System.Drawing.Image)
@@ -47,7 +47,7 @@ Partial Class ctlEntidadEstandar
         '
         'cmdEntidad
         '
-        Me.cmdEntidad.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdEntidad.FlatAppearance.BorderColor = System.Drawing.SystemColors.Control
         Me.cmdEntidad.FlatAppearance.BorderSize = 0
         Me.cmdEntidad.FlatStyle = System.Windows.Forms.FlatStyle.Flat
@@ -65,7 +65,7 @@ Partial Class ctlEntidadEstandar
         '
         'lblDesc
         '
-        Me.lblDesc.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDesc.HelpContextId = 0
         Me.lblDesc.Location = New System.Drawing.Point(0, 26)
@@ -76,7 +76,7 @@ Partial Class ctlEntidadEstandar
         '
         'txtDesc
         '
-        Me.txtDesc.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtDesc.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtDesc.HelpContextId = 0
         Me.txtDesc.Location = New System.Drawing.Point(157, 0)
@@ -90,7 +90,7 @@ Partial Class ctlEntidadEstandar
         'txtID
         '
         Me.txtID.AcceptsReturn = True
-        Me.txtID.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtID.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtID.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtID.HelpContextId = 0
         Me.txtID.Location = New System.Drawing.Point(96, 0)
@@ -103,7 +103,7 @@ Partial Class ctlEntidadEstandar
         '
         'cmdID
         '
-        Me.cmdID.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdID.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdID.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdID.HelpContextId = 0
         Me.cmdID.Image = CType(resources.GetObject("cmdID.Image"), System.Drawing.Image)

@@ -33,7 +33,7 @@ Partial Class ctlEntidadExt
         '
         'cmdEntidad
         '
-        Me.cmdEntidad.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdEntidad.HelpContextId = CType(0, Long)
         Me.cmdEntidad.Index = 0
@@ -49,7 +49,7 @@ Partial Class ctlEntidadExt
         '
         Me.cmdCambiarEntidad.BackgroundImage = My.Resources.Resources.icon_right
         Me.cmdCambiarEntidad.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.cmdCambiarEntidad.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCambiarEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCambiarEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdCambiarEntidad.HelpContextId = CType(0, Long)
         Me.cmdCambiarEntidad.Index = 0
@@ -68,7 +68,7 @@ Partial Class ctlEntidadExt
         Me.txtID.DataMember = ""
         Me.txtID.DataSource = Nothing
         Me.txtID.DataSourceVb6 = Nothing
-        Me.txtID.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtID.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtID.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtID.HelpContextId = CType(0, Long)
         Me.txtID.Index = 0
@@ -88,7 +88,7 @@ Partial Class ctlEntidadExt
         Me.txtIdDetalleExt.DataSource = Nothing
         Me.txtIdDetalleExt.DataSourceVb6 = Nothing
         Me.txtIdDetalleExt.Enabled = False
-        Me.txtIdDetalleExt.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtIdDetalleExt.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtIdDetalleExt.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtIdDetalleExt.HelpContextId = CType(0, Long)
         Me.txtIdDetalleExt.Index = 0
@@ -110,7 +110,7 @@ Partial Class ctlEntidadExt
         Me.lblDesc.DataMember = ""
         Me.lblDesc.DataSource = Nothing
         Me.lblDesc.DataSourceVb6 = Nothing
-        Me.lblDesc.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDesc.HelpContextId = CType(0, Long)
         Me.lblDesc.Index = 0
@@ -128,7 +128,7 @@ Partial Class ctlEntidadExt
         Me.txtDesc.DataMember = ""
         Me.txtDesc.DataSource = Nothing
         Me.txtDesc.DataSourceVb6 = Nothing
-        Me.txtDesc.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtDesc.HelpContextId = CType(0, Long)
         Me.txtDesc.Index = 0

@@ -36,7 +36,7 @@ Partial Class ctlEntidadFuncionario
         Me.ElasticOne1.Controls.Add(Me.txtFunc)
         Me.ElasticOne1.Controls.Add(Me.btnMas)
         Me.ElasticOne1.Controls.Add(Me.btnMenos)
-        Me.ElasticOne1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.VB6
+        Me.ElasticOne1.Estilo = clsGeneral.pubEnumEstilo.VB6
         Me.ElasticOne1.GridDefinition = "91.6666666666667:False:False;" & vbTab & "69.1428571428571:False:False;14.8571428571429:False:Tr" & _
     "ue;14.8571428571429:False:True;"
         Me.ElasticOne1.HelpContextId = 0
@@ -57,7 +57,7 @@ Partial Class ctlEntidadFuncionario
         Me.txtFunc.DataSource = Nothing
         Me.txtFunc.DataSourceVb6 = Nothing
         Me.txtFunc.Enabled = False
-        Me.txtFunc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtFunc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtFunc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtFunc.HelpContextId = 0
         Me.txtFunc.Index = 0
@@ -71,7 +71,7 @@ Partial Class ctlEntidadFuncionario
         '
         'btnMenos
         '
-        Me.btnMenos.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.btnMenos.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.btnMenos.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnMenos.HelpContextId = 0
         Me.btnMenos.Index = 0
@@ -86,7 +86,7 @@ Partial Class ctlEntidadFuncionario
         '
         'btnMas
         '
-        Me.btnMas.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.btnMas.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.btnMas.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnMas.HelpContextId = 0
         Me.btnMas.Index = 0

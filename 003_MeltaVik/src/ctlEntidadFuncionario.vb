@@ -1,5 +1,5 @@
 Imports UnoEEDatos.clsEnumGeneral
-Imports UnoEEGeneral.clsGeneral
+Imports MeltaVik.clsGeneral
 Imports UnoEEGeneral.clsGenerales
 
 ''' <summary>

@@ -1041,7 +1041,7 @@ Public Class ctlEntidadItem
         If ModoEntidad() = EnumEntidad.EnumItem Then
             ' In Item mode a key is rejected when ModEntidad.EsNumero returns 0. The mode is read
             ' after UserControl_KeyPress, so a switch made by this same keystroke already applies.
-            If ModEntidad.EsNumero(e.KeyChar) = 0 Then e.Handled = True
+            If ModEntidad.EsNumero(e.KeyChar) = ChrW(0) Then e.Handled = True
         End If
     End Sub
 

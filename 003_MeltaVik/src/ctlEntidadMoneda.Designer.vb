@@ -51,7 +51,7 @@ Partial Class ctlEntidadMoneda
         Me.lblIdMonedaLocal.DataMember = ""
         Me.lblIdMonedaLocal.DataSource = Nothing
         Me.lblIdMonedaLocal.DataSourceVb6 = Nothing
-        Me.lblIdMonedaLocal.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblIdMonedaLocal.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblIdMonedaLocal.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblIdMonedaLocal.FontSize = CType(8, Short)
         Me.lblIdMonedaLocal.HelpContextId = 0
@@ -73,7 +73,7 @@ Partial Class ctlEntidadMoneda
         Me.dtpFechaTipoCambio.DataSource = Nothing
         Me.dtpFechaTipoCambio.DataSourceVb6 = Nothing
         Me.dtpFechaTipoCambio.Day = 22
-        Me.dtpFechaTipoCambio.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.dtpFechaTipoCambio.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.dtpFechaTipoCambio.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtpFechaTipoCambio.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.dtpFechaTipoCambio.HelpContextId = 0
@@ -102,7 +102,7 @@ Partial Class ctlEntidadMoneda
         Me.lblFecha.DataMember = ""
         Me.lblFecha.DataSource = Nothing
         Me.lblFecha.DataSourceVb6 = Nothing
-        Me.lblFecha.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblFecha.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblFecha.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblFecha.FontSize = CType(8, Short)
         Me.lblFecha.HelpContextId = 0
@@ -121,7 +121,7 @@ Partial Class ctlEntidadMoneda
         Me.cboTipoCambio.DataFormat = ""
         Me.cboTipoCambio.DataMember = ""
         Me.cboTipoCambio.DataSourceVb6 = Nothing
-        Me.cboTipoCambio.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboTipoCambio.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboTipoCambio.Font = New System.Drawing.Font("Verdana", 8.25!)
         Me.cboTipoCambio.FontSize = 8.25!
         Me.cboTipoCambio.FormattingEnabled = True
@@ -149,7 +149,7 @@ Partial Class ctlEntidadMoneda
         Me.lblTipo.DataMember = ""
         Me.lblTipo.DataSource = Nothing
         Me.lblTipo.DataSourceVb6 = Nothing
-        Me.lblTipo.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblTipo.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblTipo.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblTipo.FontSize = CType(8, Short)
         Me.lblTipo.HelpContextId = 0
@@ -173,7 +173,7 @@ Partial Class ctlEntidadMoneda
         Me.lblLocal.DataMember = ""
         Me.lblLocal.DataSource = Nothing
         Me.lblLocal.DataSourceVb6 = Nothing
-        Me.lblLocal.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblLocal.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblLocal.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblLocal.FontSize = CType(8, Short)
         Me.lblLocal.HelpContextId = 0
@@ -197,7 +197,7 @@ Partial Class ctlEntidadMoneda
         Me.lblIdMonedaBase.DataMember = ""
         Me.lblIdMonedaBase.DataSource = Nothing
         Me.lblIdMonedaBase.DataSourceVb6 = Nothing
-        Me.lblIdMonedaBase.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblIdMonedaBase.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblIdMonedaBase.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblIdMonedaBase.FontSize = CType(8, Short)
         Me.lblIdMonedaBase.HelpContextId = 0
@@ -233,7 +233,7 @@ Partial Class ctlEntidadMoneda
         Me.ctlValorLocal.TabIndex = 4
         Me.ctlValorLocal.Tag = ""
         Me.ctlValorLocal.Texto = "0"
-        Me.ctlValorLocal(Nothing) = ""
+        Me.ctlValorLocal.ToolTipText(Nothing) = ""
         Me.ctlValorLocal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         Me.ctlValorLocal.WhatsThisHelpID = CType(0, Long)
         '
@@ -261,7 +261,7 @@ Partial Class ctlEntidadMoneda
         Me.ctlValorBase.TabIndex = 3
         Me.ctlValorBase.Tag = ""
         Me.ctlValorBase.Texto = "0"
-        Me.ctlValorBase(Nothing) = ""
+        Me.ctlValorBase.ToolTipText(Nothing) = ""
         Me.ctlValorBase.Value = New Decimal(New Integer() {0, 0, 0, 0})
         Me.ctlValorBase.WhatsThisHelpID = CType(0, Long)
         '
@@ -275,7 +275,7 @@ Partial Class ctlEntidadMoneda
         Me.lblBase.DataMember = ""
         Me.lblBase.DataSource = Nothing
         Me.lblBase.DataSourceVb6 = Nothing
-        Me.lblBase.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblBase.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblBase.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblBase.FontSize = CType(8, Short)
         Me.lblBase.HelpContextId = 0
@@ -296,7 +296,7 @@ Partial Class ctlEntidadMoneda
         Me.chkTasas.DataMember = ""
         Me.chkTasas.DataSource = Nothing
         Me.chkTasas.DataSourceVb6 = Nothing
-        Me.chkTasas.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.chkTasas.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.chkTasas.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.chkTasas.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.chkTasas.FontSize = CType(8, Short)
@@ -378,7 +378,7 @@ Partial Class ctlEntidadMoneda
         Me.lblLocalOperacion.DataMember = ""
         Me.lblLocalOperacion.DataSource = Nothing
         Me.lblLocalOperacion.DataSourceVb6 = Nothing
-        Me.lblLocalOperacion.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblLocalOperacion.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblLocalOperacion.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblLocalOperacion.FontSize = CType(8, Short)
         Me.lblLocalOperacion.HelpContextId = 0
@@ -402,7 +402,7 @@ Partial Class ctlEntidadMoneda
         Me.lblBaseOperacion.DataMember = ""
         Me.lblBaseOperacion.DataSource = Nothing
         Me.lblBaseOperacion.DataSourceVb6 = Nothing
-        Me.lblBaseOperacion.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblBaseOperacion.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblBaseOperacion.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblBaseOperacion.FontSize = CType(8, Short)
         Me.lblBaseOperacion.HelpContextId = 0

@@ -1,4 +1,4 @@
-Imports UNOEEGeneral.clsGeneral
+Imports MeltaVik.clsGeneral
 Imports UNOEEGeneral.clsGenerales
 Imports UNOEEDatos
 Imports System.Windows.Forms

@@ -37,7 +37,7 @@ Partial Class ctlEntidadVehiculo
         Me.txtDesc.DataMember = ""
         Me.txtDesc.DataSource = Nothing
         Me.txtDesc.DataSourceVb6 = Nothing
-        Me.txtDesc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtDesc.HelpContextId = 0
         Me.txtDesc.Index = 0
@@ -57,7 +57,7 @@ Partial Class ctlEntidadVehiculo
         Me.txtID.DataMember = ""
         Me.txtID.DataSource = Nothing
         Me.txtID.DataSourceVb6 = Nothing
-        Me.txtID.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtID.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtID.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtID.HelpContextId = 0
         Me.txtID.Index = 0
@@ -72,7 +72,7 @@ Partial Class ctlEntidadVehiculo
         '
         'cmdCambiarEntidad
         '
-        Me.cmdCambiarEntidad.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCambiarEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCambiarEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdCambiarEntidad.HelpContextId = 0
         Me.cmdCambiarEntidad.Image = My.Resources.Resources.icon_right
@@ -86,7 +86,7 @@ Partial Class ctlEntidadVehiculo
         '
         'cmdEntidad
         '
-        Me.cmdEntidad.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdEntidad.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdEntidad.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdEntidad.HelpContextId = 0
         Me.cmdEntidad.Index = 0
@@ -108,7 +108,7 @@ Partial Class ctlEntidadVehiculo
         Me.lblDesc.DataMember = ""
         Me.lblDesc.DataSource = Nothing
         Me.lblDesc.DataSourceVb6 = Nothing
-        Me.lblDesc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblDesc.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblDesc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDesc.HelpContextId = 0
         Me.lblDesc.Index = 0

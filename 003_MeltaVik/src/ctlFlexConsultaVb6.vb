@@ -1,8 +1,8 @@
 Imports System.ComponentModel
 Imports C1.Win.C1FlexGrid
 Imports C1.Win.C1FlexGrid.Util
-Imports Unoee.UnoeeGeneral
-Imports Unoee.UnoeeDatos
+Imports UnoEEGeneral
+Imports UnoEEDatos
 Imports DevExpress.XtraPivotGrid
 ''' <summary>
 ''' 
@@ -463,7 +463,7 @@ Partial Public Class ctlFlexConsultaVb6
             If IsNothing(prvobjFlexGridvb6) Then
                 prvobjFlexGridvb6 = New UnoEEFlexGridVb6()
             End If
-            prvobjFlexGridvb6.pubobjFlexGridNativa = MyBase.pubVSFlexConsulta()
+            prvobjFlexGridvb6.pubobjFlexGridNativa = MyBase.pubVSFlexConsulta
             Return prvobjFlexGridvb6
         End Get
         Set(ByVal value As UnoEEFlexGridVb6)

@@ -29,26 +29,22 @@ Partial Public Class ctlFlexGridInterno
     Private prvBlnIndCicloParaMove As Boolean = False
 
 
-    Public Event ClickDerecho(ByVal sender As Object, ByVal e As MouseEventArgs)
-    Public Event DblClick(ByVal sender As Object, ByVal e As System.EventArgs)
-    Public Event SelChange(ByVal sender As Object, ByVal e As System.EventArgs)
-    Public Event Resize(ByVal sender As Object, ByVal e As System.EventArgs)
-    Public Event CambiarColorColumna(Pubstrllave As String, ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
-    Public Event ValidacionCheck(ByVal sender As Object, ByVal e As RowColEventArgs)
-    Public Event CellButtonClick(ByVal sender As Object, ByVal e As RowColEventArgs)
-    ''' <summary>
-    ''' Cancel is passed ByVal, so a handler's change to it does not reach the code that raises the
-    ''' event.
-    ''' </summary>
-    Public Event BeforeEdit(ByVal sender As Object, ByVal r As Integer, ByVal c As Integer, ByVal StrControl As Object, ByVal Cancel As Integer)
-    Public Event StartEdit(ByVal sender As Object, ByVal r As Integer, ByVal c As Integer, ByVal StrControl As Object)
-    Public Event InicioEdicionCelda(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
-    Public Event ValidateEdit(ByVal sender As Object, ByVal r As Integer, ByVal c As Integer, ByVal StrControl As Object, ByVal Cancel As Integer)
-    Public Event AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
-    Public Event HeadClick(ByVal sender As Object, ByVal e As System.EventArgs)
-    Public Event GridError(ByVal sender As Object, e As System.EventArgs)
-    Public Event RowColChange(ByVal sender As Object, ByVal e As System.EventArgs)
-    Public Event ObtuvoFoco(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Event ClickDerecho As ClickDerechoEventHandler
+    Public Event DblClick As DblClickEventHandler
+    Public Event SelChange As SelChangeEventHandler
+    Public Event Resize As ResizeEventHandler
+    Public Event CambiarColorColumna As CambiarColorColumnaEventHandler
+    Public Event ValidacionCheck As ValidacionCheckEventHandler
+    Public Event CellButtonClick As CellButtonClickEventHandler
+    Public Event BeforeEdit As BeforeEditEventHandler
+    Public Event StartEdit As StartEditEventHandler
+    Public Event InicioEdicionCelda As InicioEdicionCeldaEventHandler
+    Public Event ValidateEdit As ValidateEditEventHandler
+    Public Event AfterEdit As AfterEditEventHandler
+    Public Event HeadClick As HeadClickEventHandler
+    Public Event GridError As GridErrorEventHandler
+    Public Event RowColChange As RowColChangeEventHandler
+    Public Event ObtuvoFoco As ObtuvoFocoEventHandler
 
     Public Sub New()
         InitializeComponent()

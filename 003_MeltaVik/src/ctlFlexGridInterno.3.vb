@@ -11,7 +11,6 @@ Partial Public Class ctlFlexGridInterno
     Inherits System.Windows.Forms.UserControl
 
 #Region "Declaraciones"
-    Private Declare Sub ReleaseCapture Lib "user32" ()
 
     Public Shadows Event KeyDown As KeyDownEventHandler
 

@@ -1,8 +1,8 @@
-Imports RenvoZaDatos.clsConstantes.Modulos
-Imports RenvoZaDatos.clsConstantes.TipoDatos
+Imports UnoEEDatos.clsConstantes.Modulos
+Imports UnoEEDatos.clsConstantes.TipoDatos
 
-Imports RenvoZaGeneral.clsGenerales
-Imports RenvoZaDatos.clsRecordset
+Imports UnoEEGeneral.clsGenerales
+Imports UnoEEDatos.clsRecordset
 
 Imports System.Runtime.InteropServices
 Imports C1.Win.C1FlexGrid
@@ -158,7 +158,7 @@ Fin:
         Return 0
     End Function
 
-    Private Function CalcularFormulaLinea(ByVal strExpr As String, ByVal RecDatos As RenvoZaDatos.clsRecordset) As Double
+    Private Function CalcularFormulaLinea(ByVal strExpr As String, ByVal RecDatos As UnoEEDatos.clsRecordset) As Double
 
         'Solo sale con error si hay errores de sintaxis
         'Los otros errores se calculan y se devuelven en Eval

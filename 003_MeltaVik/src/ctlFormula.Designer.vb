@@ -49,7 +49,7 @@ Partial Class ctlFormula
         Me.txtFormula.DataMember = ""
         Me.txtFormula.DataSource = Nothing
         Me.txtFormula.DataSourceVb6 = Nothing
-        Me.txtFormula.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtFormula.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtFormula.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtFormula.ForeColor = CType(-2147483640, Long)
         Me.txtFormula.HelpContextId = 0
@@ -79,7 +79,7 @@ Partial Class ctlFormula
         Me.Frame1.Controls.Add(Me.cmdEliminar)
         Me.Frame1.Controls.Add(Me.cmdAplicar)
         Me.Frame1.Controls.Add(Me.ctlConstante)
-        Me.Frame1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.Frame1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.Frame1.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Frame1.ForeColor = CType(-2147483630, Long)
         Me.Frame1.HelpContextId = 0
@@ -101,7 +101,7 @@ Partial Class ctlFormula
         Me.lstOpera.DataFormat = ""
         Me.lstOpera.DataMember = ""
         Me.lstOpera.DataSourceVb6 = Nothing
-        Me.lstOpera.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lstOpera.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lstOpera.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lstOpera.ForeColor = CType(-2147483640, Long)
         Me.lstOpera.HelpContextId = 0
@@ -121,7 +121,7 @@ Partial Class ctlFormula
         Me.Frame2.BackColor = CType(-2147483633, Long)
         Me.Frame2.Controls.Add(Me.optModo_1)
         Me.Frame2.Controls.Add(Me.optModo_0)
-        Me.Frame2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.Frame2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.Frame2.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Frame2.ForeColor = CType(-2147483630, Long)
         Me.Frame2.HelpContextId = 0
@@ -139,7 +139,7 @@ Partial Class ctlFormula
         'optModo_1
         '
         Me.optModo_1.BackColor = CType(-2147483633, Long)
-        Me.optModo_1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.optModo_1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.optModo_1.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.optModo_1.ForeColor = CType(-2147483630, Long)
         Me.optModo_1.HelpContextId = 0
@@ -158,7 +158,7 @@ Partial Class ctlFormula
         '
         Me.optModo_0.BackColor = CType(-2147483633, Long)
         Me.optModo_0.Checked = True
-        Me.optModo_0.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.optModo_0.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.optModo_0.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.optModo_0.ForeColor = CType(-2147483630, Long)
         Me.optModo_0.HelpContextId = 0
@@ -182,7 +182,7 @@ Partial Class ctlFormula
         Me.cboSumatoria1.DataMember = ""
         Me.cboSumatoria1.DataSourceVb6 = Nothing
         Me.cboSumatoria1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboSumatoria1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboSumatoria1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboSumatoria1.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboSumatoria1.ForeColor = CType(-2147483640, Long)
         Me.cboSumatoria1.HelpContextId = 0
@@ -206,7 +206,7 @@ Partial Class ctlFormula
         Me.cboSumatoria2.DataMember = ""
         Me.cboSumatoria2.DataSourceVb6 = Nothing
         Me.cboSumatoria2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboSumatoria2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboSumatoria2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboSumatoria2.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboSumatoria2.ForeColor = CType(-2147483640, Long)
         Me.cboSumatoria2.HelpContextId = 0
@@ -225,7 +225,7 @@ Partial Class ctlFormula
         'cmdEliminar
         '
         Me.cmdEliminar.BackColor = CType(-2147483633, Long)
-        Me.cmdEliminar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdEliminar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdEliminar.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdEliminar.HelpContextId = 0
         Me.cmdEliminar.Index = 0
@@ -242,7 +242,7 @@ Partial Class ctlFormula
         'cmdAplicar
         '
         Me.cmdAplicar.BackColor = CType(-2147483633, Long)
-        Me.cmdAplicar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdAplicar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdAplicar.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdAplicar.HelpContextId = 0
         Me.cmdAplicar.Index = 0
@@ -279,14 +279,14 @@ Partial Class ctlFormula
         Me.ctlConstante.TabIndex = 12
         Me.ctlConstante.Tag = ""
         Me.ctlConstante.Texto = "0"
-        Me.ctlConstante(Nothing) = ""
+        Me.ctlConstante.ToolTipText(Nothing) = ""
         Me.ctlConstante.Value = New Decimal(New Integer() {0, 0, 0, 0})
         Me.ctlConstante.WhatsThisHelpID = 0
         '
         'cmdLimpiar
         '
         Me.cmdLimpiar.BackColor = CType(-2147483633, Long)
-        Me.cmdLimpiar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdLimpiar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdLimpiar.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdLimpiar.HelpContextId = 0
         Me.cmdLimpiar.Index = 0
@@ -303,7 +303,7 @@ Partial Class ctlFormula
         'cmdValidar
         '
         Me.cmdValidar.BackColor = CType(-2147483633, Long)
-        Me.cmdValidar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdValidar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdValidar.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdValidar.HelpContextId = 0
         Me.cmdValidar.Index = 0
@@ -320,7 +320,7 @@ Partial Class ctlFormula
         'cmdVerCodigo
         '
         Me.cmdVerCodigo.BackColor = CType(-2147483633, Long)
-        Me.cmdVerCodigo.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdVerCodigo.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdVerCodigo.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdVerCodigo.HelpContextId = 0
         Me.cmdVerCodigo.Index = 0

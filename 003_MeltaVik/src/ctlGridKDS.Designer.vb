@@ -76,7 +76,7 @@ Partial Class ctlGridKDS
         Me.pnlLineaSup.BackColor = System.Drawing.Color.Black
         Me.pnlLineaSup.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.pnlLineaSup.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlLineaSup.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlLineaSup.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlLineaSup.HelpContextId = 0
         Me.pnlLineaSup.Location = New System.Drawing.Point(10, 80)
         Me.pnlLineaSup.Margin = New System.Windows.Forms.Padding(10, 0, 10, 0)
@@ -93,7 +93,7 @@ Partial Class ctlGridKDS
         Me.pnlHeader.Controls.Add(Me.lblComanda)
         Me.pnlHeader.Controls.Add(Me.lblTimer)
         Me.pnlHeader.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlHeader.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlHeader.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlHeader.HelpContextId = 0
         Me.pnlHeader.Location = New System.Drawing.Point(0, 0)
         Me.pnlHeader.Margin = New System.Windows.Forms.Padding(0)
@@ -105,7 +105,7 @@ Partial Class ctlGridKDS
         '
         Me.lblDocto.AutoSize = True
         Me.lblDocto.BackColor = System.Drawing.Color.White
-        Me.lblDocto.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblDocto.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblDocto.Font = New System.Drawing.Font("Segoe UI", 17.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDocto.ForeColor = System.Drawing.Color.Black
         Me.lblDocto.HelpContextId = 0
@@ -120,7 +120,7 @@ Partial Class ctlGridKDS
         Me.lblPasos.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblPasos.AutoSize = True
         Me.lblPasos.BackColor = System.Drawing.Color.White
-        Me.lblPasos.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblPasos.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblPasos.Font = New System.Drawing.Font("Segoe UI", 17.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblPasos.ForeColor = System.Drawing.Color.Black
         Me.lblPasos.HelpContextId = 0
@@ -136,7 +136,7 @@ Partial Class ctlGridKDS
         '
         Me.lblComanda.AutoSize = True
         Me.lblComanda.BackColor = System.Drawing.Color.White
-        Me.lblComanda.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblComanda.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblComanda.Font = New System.Drawing.Font("Segoe UI", 17.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblComanda.ForeColor = System.Drawing.Color.Black
         Me.lblComanda.HelpContextId = 0
@@ -152,7 +152,7 @@ Partial Class ctlGridKDS
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblTimer.AutoSize = True
         Me.lblTimer.BackColor = System.Drawing.Color.White
-        Me.lblTimer.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblTimer.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblTimer.Font = New System.Drawing.Font("Segoe UI", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblTimer.ForeColor = System.Drawing.Color.Black
         Me.lblTimer.HelpContextId = 0
@@ -170,7 +170,7 @@ Partial Class ctlGridKDS
         Me.pnlFooter.Controls.Add(Me.lblMesa)
         Me.pnlFooter.Controls.Add(Me.lblMesero)
         Me.pnlFooter.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlFooter.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlFooter.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlFooter.HelpContextId = 0
         Me.pnlFooter.Location = New System.Drawing.Point(0, 358)
         Me.pnlFooter.Margin = New System.Windows.Forms.Padding(0)
@@ -182,7 +182,7 @@ Partial Class ctlGridKDS
         '
         Me.lblLocalizador.AutoSize = True
         Me.lblLocalizador.BackColor = System.Drawing.Color.White
-        Me.lblLocalizador.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblLocalizador.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblLocalizador.Font = New System.Drawing.Font("Segoe UI", 17.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblLocalizador.ForeColor = System.Drawing.Color.Black
         Me.lblLocalizador.HelpContextId = 0
@@ -196,7 +196,7 @@ Partial Class ctlGridKDS
         '
         Me.lblMesa.AutoSize = True
         Me.lblMesa.BackColor = System.Drawing.Color.White
-        Me.lblMesa.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblMesa.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblMesa.Font = New System.Drawing.Font("Segoe UI", 17.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblMesa.ForeColor = System.Drawing.Color.Black
         Me.lblMesa.HelpContextId = 0
@@ -212,7 +212,7 @@ Partial Class ctlGridKDS
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblMesero.AutoSize = True
         Me.lblMesero.BackColor = System.Drawing.Color.White
-        Me.lblMesero.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblMesero.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblMesero.Font = New System.Drawing.Font("Segoe UI", 17.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblMesero.ForeColor = System.Drawing.Color.Black
         Me.lblMesero.HelpContextId = 0
@@ -258,7 +258,7 @@ Partial Class ctlGridKDS
         Me.grdComanda.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdComanda.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.grdComanda.EnableHeadersVisualStyles = False
-        Me.grdComanda.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.grdComanda.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.grdComanda.GridColor = System.Drawing.Color.White
         Me.grdComanda.HelpContextId = 0
         Me.grdComanda.Location = New System.Drawing.Point(0, 81)
@@ -315,7 +315,7 @@ Partial Class ctlGridKDS
         Me.pnlLineaInf.BackColor = System.Drawing.Color.Black
         Me.pnlLineaInf.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.pnlLineaInf.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlLineaInf.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlLineaInf.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlLineaInf.HelpContextId = 0
         Me.pnlLineaInf.Location = New System.Drawing.Point(10, 357)
         Me.pnlLineaInf.Margin = New System.Windows.Forms.Padding(10, 0, 10, 0)

@@ -40,7 +40,7 @@ Partial Class ctlGridMatriz
         Me.pnlContenedorGeneral.Controls.Add(Me.pnlAreaVisible, 0, 0)
         Me.pnlContenedorGeneral.Controls.Add(Me.tblPnlScroll, 0, 1)
         Me.pnlContenedorGeneral.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlContenedorGeneral.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlContenedorGeneral.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlContenedorGeneral.HelpContextId = 0
         Me.pnlContenedorGeneral.Location = New System.Drawing.Point(0, 0)
         Me.pnlContenedorGeneral.Margin = New System.Windows.Forms.Padding(2)
@@ -57,7 +57,7 @@ Partial Class ctlGridMatriz
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.pnlAreaVisible.Controls.Add(Me.tblPnlItems)
-        Me.pnlAreaVisible.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlAreaVisible.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlAreaVisible.HelpContextId = 0
         Me.pnlAreaVisible.Location = New System.Drawing.Point(0, 1)
         Me.pnlAreaVisible.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
@@ -74,7 +74,7 @@ Partial Class ctlGridMatriz
         Me.tblPnlItems.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
         Me.tblPnlItems.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
         Me.tblPnlItems.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
-        Me.tblPnlItems.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.tblPnlItems.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.tblPnlItems.HelpContextId = 0
         Me.tblPnlItems.Location = New System.Drawing.Point(0, 3)
         Me.tblPnlItems.Margin = New System.Windows.Forms.Padding(0)
@@ -93,7 +93,7 @@ Partial Class ctlGridMatriz
         Me.tblPnlScroll.Controls.Add(Me.btnUp, 0, 0)
         Me.tblPnlScroll.Controls.Add(Me.btnDown, 2, 0)
         Me.tblPnlScroll.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.tblPnlScroll.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.tblPnlScroll.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.tblPnlScroll.HelpContextId = 0
         Me.tblPnlScroll.Location = New System.Drawing.Point(0, 346)
         Me.tblPnlScroll.Margin = New System.Windows.Forms.Padding(0)
@@ -112,7 +112,7 @@ Partial Class ctlGridMatriz
         Me.btnUp.BackgroundImage = My.Resources.Resources.scrollUp
         Me.btnUp.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
         Me.btnUp.Enabled = False
-        Me.btnUp.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.btnUp.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.btnUp.FlatAppearance.BorderColor = System.Drawing.Color.White
         Me.btnUp.FlatAppearance.BorderSize = 0
         Me.btnUp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
@@ -135,7 +135,7 @@ Partial Class ctlGridMatriz
         Me.btnDown.BackgroundImage = My.Resources.Resources.scrollDown
         Me.btnDown.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
         Me.btnDown.Enabled = False
-        Me.btnDown.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.btnDown.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.btnDown.FlatAppearance.BorderColor = System.Drawing.Color.White
         Me.btnDown.FlatAppearance.BorderSize = 0
         Me.btnDown.FlatStyle = System.Windows.Forms.FlatStyle.Flat

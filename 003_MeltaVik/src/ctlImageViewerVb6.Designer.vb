@@ -33,7 +33,7 @@ Partial Class ctlImageViewerVb6
         Me.Image1.DataFormat = ""
         Me.Image1.DataMember = ""
         Me.Image1.DataSource = Nothing
-        Me.Image1.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.Image1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.Image1.HelpContextId = 0
         Me.Image1.Index = 0
         Me.Image1.Location = New System.Drawing.Point(0, 0)

@@ -38,7 +38,7 @@ Partial Class ctlInforme
         'lblTitulo
         '
         Me.lblTitulo.AutoSize = True
-        Me.lblTitulo.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblTitulo.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblTitulo.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblTitulo.HelpContextId = 0
         Me.lblTitulo.Location = New System.Drawing.Point(0, 5)
@@ -50,7 +50,7 @@ Partial Class ctlInforme
         'cboReporte
         '
         Me.cboReporte.BackColor = System.Drawing.SystemColors.Window
-        Me.cboReporte.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboReporte.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboReporte.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cboReporte.ForeColor = System.Drawing.SystemColors.WindowText
         Me.cboReporte.FormattingEnabled = True
@@ -67,7 +67,7 @@ Partial Class ctlInforme
         Me.toolInforme.BackColor = System.Drawing.Color.Transparent
         Me.toolInforme.CanOverflow = False
         Me.toolInforme.Dock = System.Windows.Forms.DockStyle.None
-        Me.toolInforme.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.toolInforme.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.toolInforme.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.toolInforme.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.toolInforme.HelpContextId = 0

@@ -1,4 +1,4 @@
-Imports UnoEEGeneral.clsGeneral
+Imports MeltaVik.clsGeneral
 Imports UnoEEGeneral.clsGenerales
 ''' <summary>
 ''' Report selector toolbar. The host answers LeerTodosReportes by filling AdoRecordset, answers

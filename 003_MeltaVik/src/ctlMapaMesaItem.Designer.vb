@@ -36,7 +36,7 @@ Partial Class ctlMapaMesaItem
         '
         Me.lblStatus.BackColor = System.Drawing.Color.Maroon
         Me.lblStatus.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.lblStatus.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblStatus.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblStatus.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.lblStatus.HelpContextId = 0
         Me.lblStatus.Location = New System.Drawing.Point(0, 0)
@@ -52,7 +52,7 @@ Partial Class ctlMapaMesaItem
         Me.pnlCheck.BackColor = System.Drawing.Color.Transparent
         Me.pnlCheck.BackgroundImage = My.Resources.Resources.Checkmesa
         Me.pnlCheck.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.pnlCheck.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlCheck.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlCheck.HelpContextId = 0
         Me.pnlCheck.Location = New System.Drawing.Point(163, 0)
         Me.pnlCheck.Name = "pnlCheck"
@@ -69,7 +69,7 @@ Partial Class ctlMapaMesaItem
         Me.tlpContainer.Controls.Add(Me.lblStatus, 0, 0)
         Me.tlpContainer.Controls.Add(Me.lblEtiqueta, 0, 2)
         Me.tlpContainer.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.tlpContainer.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.tlpContainer.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.tlpContainer.HelpContextId = 0
         Me.tlpContainer.Location = New System.Drawing.Point(0, 0)
         Me.tlpContainer.Name = "tlpContainer"
@@ -84,7 +84,7 @@ Partial Class ctlMapaMesaItem
         '
         Me.imgIcono.BackColor = System.Drawing.Color.Transparent
         Me.imgIcono.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.imgIcono.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.imgIcono.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.imgIcono.HelpContextId = 0
         Me.imgIcono.Location = New System.Drawing.Point(0, 10)
         Me.imgIcono.Margin = New System.Windows.Forms.Padding(0)
@@ -99,7 +99,7 @@ Partial Class ctlMapaMesaItem
         Me.lblEtiqueta.AutoSize = true
         Me.lblEtiqueta.BackColor = System.Drawing.Color.Transparent
         Me.lblEtiqueta.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.lblEtiqueta.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblEtiqueta.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblEtiqueta.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.lblEtiqueta.HelpContextId = 0
         Me.lblEtiqueta.Location = New System.Drawing.Point(0, 97)
@@ -115,7 +115,7 @@ Partial Class ctlMapaMesaItem
         Me.pnlNoEnruto.BackColor = System.Drawing.Color.Transparent
         Me.pnlNoEnruto.BackgroundImage = My.Resources.Resources.imgMesaNoMarch
         Me.pnlNoEnruto.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.pnlNoEnruto.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlNoEnruto.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlNoEnruto.HelpContextId = 0
         Me.pnlNoEnruto.Location = New System.Drawing.Point(0, 10)
         Me.pnlNoEnruto.Name = "pnlNoEnruto"

@@ -56,7 +56,7 @@ Partial Class ctlMonitorConsultas
         Me.ctlSplit.Controls.Add(Me.tabPrincipalAux)
         Me.ctlSplit.Controls.Add(Me.trePrincipal)
         Me.ctlSplit.Controls.Add(Me.tabPrincipal)
-        Me.ctlSplit.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.ctlSplit.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.ctlSplit.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ctlSplit.GridDefinition = "95.2380952380952:False:False;" & vbTab & "23.3269598470363:True:False;74.5697896749522:False:" & _
     "False;"
@@ -87,7 +87,7 @@ Partial Class ctlMonitorConsultas
         '
         'trePrincipal
         '
-        Me.trePrincipal.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.trePrincipal.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.trePrincipal.Font = New System.Drawing.Font("Verdana", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.trePrincipal.HelpContextID = 0
         Me.trePrincipal.HelpContextID = 0
@@ -122,7 +122,7 @@ Partial Class ctlMonitorConsultas
         Me.pnlMonitor.DataFormat = ""
         Me.pnlMonitor.DataMember = ""
         Me.pnlMonitor.DataSource = Nothing
-        Me.pnlMonitor.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.pnlMonitor.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.pnlMonitor.HelpContextId = 0
         Me.pnlMonitor.Index = 0
         Me.pnlMonitor.Location = New System.Drawing.Point(114, 3)
@@ -134,7 +134,7 @@ Partial Class ctlMonitorConsultas
         'tblMonitor
         '
         Me.tblMonitor.BackColor = System.Drawing.Color.Transparent
-        Me.tblMonitor.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.tblMonitor.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.tblMonitor.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.tblMonitor.HelpContextId = 0
         Me.tblMonitor.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator1, Me.toolFiltroAvanzado, Me.toolTreeview, Me.ToolStripSeparator2, Me.toolBlanco, Me.ToolStripSeparator3, Me.toolRefrescar, Me.toolFiltro, Me.toolCerrar})

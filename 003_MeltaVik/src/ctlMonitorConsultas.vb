@@ -686,7 +686,7 @@ L0:
         If Not EsBlanco(strBand) Then
             ' Buttons are looked up by item name. An unknown name is ignored because of Resume
             ' Next.
-            With Me.tblMonitor.Items.Item(strToolBar)
+            With CObj(Me.tblMonitor.Items.Item(strToolBar))
                 .Enabled = blnHabilitado
                 .Visible = blnVisible
                 .Checked = blnCheck

@@ -33,7 +33,7 @@ Partial Class ctlTabOneVb6
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.ctlUnoEETabVb6.Controls.Add(Me.TabPage1)
-            Me.ctlUnoEETabVb6.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+            Me.ctlUnoEETabVb6.Estilo = clsGeneral.pubEnumEstilo.Ninguno
             Me.ctlUnoEETabVb6.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             Me.ctlUnoEETabVb6.HelpContextId = CType(0, Long)
             Me.ctlUnoEETabVb6.Index = 0

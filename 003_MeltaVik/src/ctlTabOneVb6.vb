@@ -1,5 +1,5 @@
 Imports MeltaVik.ModGenerales
-Imports UnoEEGeneral.clsGeneral
+Imports MeltaVik.clsGeneral
 
 Public Class ctlTabOneVb6
     Inherits System.Windows.Forms.UserControl

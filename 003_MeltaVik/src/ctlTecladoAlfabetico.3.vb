@@ -3,8 +3,6 @@ Imports MeltaVik.clsGeneral
 Partial Public Class ctlTecladoAlfabetico
     Inherits System.Windows.Forms.UserControl
 
-    Private Property prvTmrControlEsperaTecla As Timers.Timer
-    Private Property prvTmrControlRepeticionTecla As Timers.Timer
     ''' <summary>
     ''' Rewrites the letter labels of all four rows to match the caps flag; it does not flip the
     ''' flag, so toggle prvBlnTeclaOperacionMayusMinusEstaActiva first.

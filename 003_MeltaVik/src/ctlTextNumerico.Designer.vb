@@ -29,7 +29,7 @@ Partial Class ctlTextNumerico
         'txtNumerico
         '
         Me.txtNumerico.BackColor = System.Drawing.Color.White
-        Me.txtNumerico.Estilo = Global.UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtNumerico.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtNumerico.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtNumerico.ForeColor = System.Drawing.Color.Black
         Me.txtNumerico.HelpContextId = 0

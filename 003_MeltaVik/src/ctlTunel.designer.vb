@@ -29,7 +29,7 @@ Partial Class ctlTunel
         '
         Me.cmdTunel.BackgroundImage = My.Resources.Resources.Tunel16
         Me.cmdTunel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
-        Me.cmdTunel.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdTunel.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdTunel.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdTunel.HelpContextId = 0
         Me.cmdTunel.Location = New System.Drawing.Point(0, 0)

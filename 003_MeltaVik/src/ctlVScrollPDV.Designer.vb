@@ -52,7 +52,7 @@ Partial Class ctlVScrollPDV
         Me.btnDown.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnDown.Dock = System.Windows.Forms.DockStyle.Fill
         Me.btnDown.Enabled = False
-        Me.btnDown.Estilo = Global.clsGeneral.pubEnumEstilo.Ninguno
+        Me.btnDown.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.btnDown.FlatAppearance.BorderColor = System.Drawing.Color.White
         Me.btnDown.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnDown.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -71,7 +71,7 @@ Partial Class ctlVScrollPDV
         Me.btnUp.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnUp.Dock = System.Windows.Forms.DockStyle.Fill
         Me.btnUp.Enabled = False
-        Me.btnUp.Estilo = Global.clsGeneral.pubEnumEstilo.Ninguno
+        Me.btnUp.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.btnUp.FlatAppearance.BorderColor = System.Drawing.Color.White
         Me.btnUp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnUp.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

@@ -34,7 +34,7 @@ Partial Class frmEditarTitulo
         '
         'cmdAceptar
         '
-        Me.cmdAceptar.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdAceptar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdAceptar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdAceptar.HelpContextId = 0
         Me.cmdAceptar.Location = New System.Drawing.Point(343, 74)
@@ -46,7 +46,7 @@ Partial Class frmEditarTitulo
         '
         'cmdCerrar
         '
-        Me.cmdCerrar.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCerrar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCerrar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdCerrar.HelpContextId = 0
         Me.cmdCerrar.Location = New System.Drawing.Point(448, 74)
@@ -62,7 +62,7 @@ Partial Class frmEditarTitulo
         Me.fra.Controls.Add(Me.lblActual)
         Me.fra.Controls.Add(Me.txtTituloPredeterminado)
         Me.fra.Controls.Add(Me.txtTituloActual)
-        Me.fra.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.fra.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.fra.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.fra.HelpContextId = 0
         Me.fra.Location = New System.Drawing.Point(4, 2)
@@ -74,7 +74,7 @@ Partial Class frmEditarTitulo
         'lblPredeterminado
         '
         Me.lblPredeterminado.AutoSize = True
-        Me.lblPredeterminado.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblPredeterminado.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblPredeterminado.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblPredeterminado.HelpContextId = 0
         Me.lblPredeterminado.Location = New System.Drawing.Point(6, 16)
@@ -86,7 +86,7 @@ Partial Class frmEditarTitulo
         'lblActual
         '
         Me.lblActual.AutoSize = True
-        Me.lblActual.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.lblActual.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.lblActual.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.lblActual.HelpContextId = 0
         Me.lblActual.Location = New System.Drawing.Point(6, 40)
@@ -97,7 +97,7 @@ Partial Class frmEditarTitulo
         '
         'txtTituloPredeterminado
         '
-        Me.txtTituloPredeterminado.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtTituloPredeterminado.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtTituloPredeterminado.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtTituloPredeterminado.HelpContextId = 0
         Me.txtTituloPredeterminado.Location = New System.Drawing.Point(163, 14)
@@ -111,7 +111,7 @@ Partial Class frmEditarTitulo
         '
         'txtTituloActual
         '
-        Me.txtTituloActual.Estilo = UnoEEDatos.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtTituloActual.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtTituloActual.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtTituloActual.HelpContextId = 0
         Me.txtTituloActual.Location = New System.Drawing.Point(163, 38)

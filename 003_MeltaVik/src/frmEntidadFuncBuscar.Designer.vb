@@ -41,7 +41,7 @@ Partial Class frmEntidadFuncBuscar
         Me.txtBuscarFunc.DataMember = ""
         Me.txtBuscarFunc.DataSource = Nothing
         Me.txtBuscarFunc.DataSourceVb6 = Nothing
-        Me.txtBuscarFunc.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.VB6
+        Me.txtBuscarFunc.Estilo = clsGeneral.pubEnumEstilo.VB6
         Me.txtBuscarFunc.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtBuscarFunc.HelpContextId = 0
         Me.txtBuscarFunc.Index = 0
@@ -70,7 +70,7 @@ Partial Class frmEntidadFuncBuscar
         Me.lblFuncionario.DataMember = ""
         Me.lblFuncionario.DataSource = Nothing
         Me.lblFuncionario.DataSourceVb6 = Nothing
-        Me.lblFuncionario.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.VB6
+        Me.lblFuncionario.Estilo = clsGeneral.pubEnumEstilo.VB6
         Me.lblFuncionario.FlatStyle = System.Windows.Forms.FlatStyle.Standard
         Me.lblFuncionario.HelpContextId = 0
         Me.lblFuncionario.Image = Nothing
@@ -87,10 +87,10 @@ Partial Class frmEntidadFuncBuscar
         '
         'btnAceptar
         '
-        Me.btnAceptar.BackColor = System.Drawing.SystemColors.Control
-        Me.btnAceptar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.VB6
+        Me.btnAceptar.BackColor = System.Drawing.ColorTranslator.ToOle(System.Drawing.SystemColors.Control)
+        Me.btnAceptar.Estilo = clsGeneral.pubEnumEstilo.VB6
         Me.btnAceptar.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnAceptar.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.btnAceptar.ForeColor = System.Drawing.ColorTranslator.ToOle(System.Drawing.SystemColors.ControlText)
         Me.btnAceptar.HelpContextId = 0
         Me.btnAceptar.Index = 0
         Me.btnAceptar.Location = New System.Drawing.Point(258, 393)
@@ -104,7 +104,7 @@ Partial Class frmEntidadFuncBuscar
         '
         'btnCerrar
         '
-        Me.btnCerrar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.VB6
+        Me.btnCerrar.Estilo = clsGeneral.pubEnumEstilo.VB6
         Me.btnCerrar.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnCerrar.HelpContextId = 0
         Me.btnCerrar.Index = 0
@@ -134,7 +134,7 @@ Partial Class frmEntidadFuncBuscar
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.grdFuncionarios.DefaultCellStyle = DataGridViewCellStyle1
-        Me.grdFuncionarios.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.VB6
+        Me.grdFuncionarios.Estilo = clsGeneral.pubEnumEstilo.VB6
         Me.grdFuncionarios.HelpContextId = 0
         Me.grdFuncionarios.Location = New System.Drawing.Point(12, 39)
         Me.grdFuncionarios.MultiSelect = False

@@ -59,7 +59,7 @@ Partial Class frmEntidadPDV
         Me.tblContenedorAux.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50!))
         Me.tblContenedorAux.Controls.Add(Me.cmdAceptar, 0, 0)
         Me.tblContenedorAux.Controls.Add(Me.cmdCancelar, 1, 0)
-        Me.tblContenedorAux.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.tblContenedorAux.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.tblContenedorAux.HelpContextId = 0
         Me.tblContenedorAux.Location = New System.Drawing.Point(207, 332)
         Me.tblContenedorAux.Margin = New System.Windows.Forms.Padding(0)
@@ -121,7 +121,7 @@ Partial Class frmEntidadPDV
         Me.TDBGrid.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.TDBGrid.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.TDBGrid.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.TDBGrid.Location = New System.Drawing.Point(9, 10)
         Me.TDBGrid.MainView = Me.GDVGrid
         Me.TDBGrid.Margin = New System.Windows.Forms.Padding(0)

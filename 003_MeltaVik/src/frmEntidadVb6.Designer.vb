@@ -47,7 +47,7 @@ Partial Class frmEntidadVb6
         Me.TDBGrid.DataSourceExt = Nothing
         Me.TDBGrid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.TDBGrid.EnableHeadersVisualStyles = False
-        Me.TDBGrid.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.TDBGrid.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.TDBGrid.HelpContextId = 0
         Me.TDBGrid.Location = New System.Drawing.Point(8, 8)
         Me.TDBGrid.Margin = New System.Windows.Forms.Padding(0)
@@ -73,7 +73,7 @@ Partial Class frmEntidadVb6
         '
         Me.cmdAceptar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdAceptar.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.cmdAceptar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdAceptar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdAceptar.Font = New System.Drawing.Font("Verdana", 8.25!)
         Me.cmdAceptar.ForeColor = System.Drawing.SystemColors.WindowText
         Me.cmdAceptar.HelpContextId = 0
@@ -89,7 +89,7 @@ Partial Class frmEntidadVb6
         '
         Me.cmdCancelar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdCancelar.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.cmdCancelar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCancelar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCancelar.Font = New System.Drawing.Font("Verdana", 8.25!)
         Me.cmdCancelar.ForeColor = System.Drawing.SystemColors.WindowText
         Me.cmdCancelar.HelpContextId = 0
@@ -103,7 +103,7 @@ Partial Class frmEntidadVb6
         '
         'Timer
         '
-        Me.Timer.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.Timer.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.Timer.Interval = 1000
         '
         'frmEntidadVb6

@@ -52,7 +52,7 @@ Partial Class frmFiltro
         '
         'cmdCerrar
         '
-        Me.cmdCerrar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCerrar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCerrar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdCerrar.HelpContextId = 0
         Me.cmdCerrar.Location = New System.Drawing.Point(377, 220)
@@ -64,7 +64,7 @@ Partial Class frmFiltro
         '
         'cmdAceptar
         '
-        Me.cmdAceptar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdAceptar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdAceptar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdAceptar.HelpContextId = 0
         Me.cmdAceptar.Location = New System.Drawing.Point(282, 220)
@@ -78,7 +78,7 @@ Partial Class frmFiltro
         '
         Me.fra.Controls.Add(Me.optOR)
         Me.fra.Controls.Add(Me.optAND)
-        Me.fra.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.fra.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.fra.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.fra.HelpContextId = 0
         Me.fra.Location = New System.Drawing.Point(6, 0)
@@ -91,7 +91,7 @@ Partial Class frmFiltro
         'optOR
         '
         Me.optOR.AutoSize = True
-        Me.optOR.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.optOR.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.optOR.HelpContextId = 0
         Me.optOR.Location = New System.Drawing.Point(72, 17)
         Me.optOR.Name = "optOR"
@@ -104,7 +104,7 @@ Partial Class frmFiltro
         'optAND
         '
         Me.optAND.AutoSize = True
-        Me.optAND.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.optAND.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.optAND.HelpContextId = 0
         Me.optAND.Location = New System.Drawing.Point(9, 17)
         Me.optAND.Name = "optAND"

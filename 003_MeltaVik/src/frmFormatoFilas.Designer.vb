@@ -74,7 +74,7 @@ Partial Class frmFormatoFilas
         '
         'cmdAceptar
         '
-        Me.cmdAceptar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdAceptar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdAceptar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdAceptar.HelpContextId = 0
         Me.cmdAceptar.Location = New System.Drawing.Point(157, 171)
@@ -87,7 +87,7 @@ Partial Class frmFormatoFilas
         'cmdAplicar
         '
         Me.cmdAplicar.Enabled = False
-        Me.cmdAplicar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdAplicar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdAplicar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdAplicar.HelpContextId = 0
         Me.cmdAplicar.Location = New System.Drawing.Point(234, 171)
@@ -99,7 +99,7 @@ Partial Class frmFormatoFilas
         '
         'cmdCerrar
         '
-        Me.cmdCerrar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCerrar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCerrar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdCerrar.HelpContextId = 0
         Me.cmdCerrar.Location = New System.Drawing.Point(311, 171)
@@ -115,7 +115,7 @@ Partial Class frmFormatoFilas
         Me.TabGeneral.Controls.Add(Me.TabPage2)
         Me.TabGeneral.Controls.Add(Me.TabPage3)
         Me.TabGeneral.Controls.Add(Me.TabPage4)
-        Me.TabGeneral.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.TabGeneral.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.TabGeneral.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.TabGeneral.HelpContextId = 0
         Me.TabGeneral.Location = New System.Drawing.Point(5, 3)
@@ -144,7 +144,7 @@ Partial Class frmFormatoFilas
         'fraEjemplo1
         '
         Me.fraEjemplo1.Controls.Add(Me.txtEjemplo1)
-        Me.fraEjemplo1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.fraEjemplo1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.fraEjemplo1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.fraEjemplo1.HelpContextId = 0
         Me.fraEjemplo1.Location = New System.Drawing.Point(7, 61)
@@ -156,7 +156,7 @@ Partial Class frmFormatoFilas
         '
         'txtEjemplo1
         '
-        Me.txtEjemplo1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtEjemplo1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtEjemplo1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtEjemplo1.HelpContextId = 0
         Me.txtEjemplo1.Location = New System.Drawing.Point(7, 18)
@@ -171,7 +171,7 @@ Partial Class frmFormatoFilas
         '
         'cmdBackColor1
         '
-        Me.cmdBackColor1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdBackColor1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdBackColor1.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdBackColor1.HelpContextId = 0
         Me.cmdBackColor1.Location = New System.Drawing.Point(327, 38)
@@ -183,7 +183,7 @@ Partial Class frmFormatoFilas
         '
         'txtBackColor1
         '
-        Me.txtBackColor1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtBackColor1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtBackColor1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtBackColor1.HelpContextId = 0
         Me.txtBackColor1.Location = New System.Drawing.Point(129, 37)
@@ -196,7 +196,7 @@ Partial Class frmFormatoFilas
         'UnoEELabel2
         '
         Me.UnoEELabel2.AutoSize = True
-        Me.UnoEELabel2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel2.HelpContextId = 0
         Me.UnoEELabel2.Location = New System.Drawing.Point(3, 40)
@@ -207,7 +207,7 @@ Partial Class frmFormatoFilas
         '
         'cmdFont1
         '
-        Me.cmdFont1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdFont1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdFont1.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdFont1.HelpContextId = 0
         Me.cmdFont1.Location = New System.Drawing.Point(327, 10)
@@ -219,7 +219,7 @@ Partial Class frmFormatoFilas
         '
         'txtFont1
         '
-        Me.txtFont1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtFont1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtFont1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtFont1.HelpContextId = 0
         Me.txtFont1.Location = New System.Drawing.Point(129, 10)
@@ -232,7 +232,7 @@ Partial Class frmFormatoFilas
         'UnoEELabel1
         '
         Me.UnoEELabel1.AutoSize = True
-        Me.UnoEELabel1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel1.HelpContextId = 0
         Me.UnoEELabel1.Location = New System.Drawing.Point(3, 13)
@@ -260,7 +260,7 @@ Partial Class frmFormatoFilas
         '
         'cmdBackColor2
         '
-        Me.cmdBackColor2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdBackColor2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdBackColor2.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdBackColor2.HelpContextId = 0
         Me.cmdBackColor2.Location = New System.Drawing.Point(327, 38)
@@ -272,7 +272,7 @@ Partial Class frmFormatoFilas
         '
         'txtBackColor2
         '
-        Me.txtBackColor2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtBackColor2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtBackColor2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtBackColor2.HelpContextId = 0
         Me.txtBackColor2.Location = New System.Drawing.Point(129, 37)
@@ -285,7 +285,7 @@ Partial Class frmFormatoFilas
         'UnoEELabel3
         '
         Me.UnoEELabel3.AutoSize = True
-        Me.UnoEELabel3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel3.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel3.HelpContextId = 0
         Me.UnoEELabel3.Location = New System.Drawing.Point(3, 40)
@@ -296,7 +296,7 @@ Partial Class frmFormatoFilas
         '
         'cmdFont2
         '
-        Me.cmdFont2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdFont2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdFont2.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdFont2.HelpContextId = 0
         Me.cmdFont2.Location = New System.Drawing.Point(327, 10)
@@ -308,7 +308,7 @@ Partial Class frmFormatoFilas
         '
         'txtFont2
         '
-        Me.txtFont2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtFont2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtFont2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtFont2.HelpContextId = 0
         Me.txtFont2.Location = New System.Drawing.Point(129, 10)
@@ -321,7 +321,7 @@ Partial Class frmFormatoFilas
         'UnoEELabel4
         '
         Me.UnoEELabel4.AutoSize = True
-        Me.UnoEELabel4.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel4.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel4.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel4.HelpContextId = 0
         Me.UnoEELabel4.Location = New System.Drawing.Point(3, 13)
@@ -333,7 +333,7 @@ Partial Class frmFormatoFilas
         'fraEjemplo2
         '
         Me.fraEjemplo2.Controls.Add(Me.txtEjemplo2)
-        Me.fraEjemplo2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.fraEjemplo2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.fraEjemplo2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.fraEjemplo2.HelpContextId = 0
         Me.fraEjemplo2.Location = New System.Drawing.Point(7, 61)
@@ -345,7 +345,7 @@ Partial Class frmFormatoFilas
         '
         'txtEjemplo2
         '
-        Me.txtEjemplo2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtEjemplo2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtEjemplo2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtEjemplo2.HelpContextId = 0
         Me.txtEjemplo2.Location = New System.Drawing.Point(7, 18)
@@ -377,7 +377,7 @@ Partial Class frmFormatoFilas
         '
         'cmdBackColor3
         '
-        Me.cmdBackColor3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdBackColor3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdBackColor3.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdBackColor3.HelpContextId = 0
         Me.cmdBackColor3.Location = New System.Drawing.Point(327, 38)
@@ -389,7 +389,7 @@ Partial Class frmFormatoFilas
         '
         'txtBackColor3
         '
-        Me.txtBackColor3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtBackColor3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtBackColor3.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtBackColor3.HelpContextId = 0
         Me.txtBackColor3.Location = New System.Drawing.Point(129, 37)
@@ -402,7 +402,7 @@ Partial Class frmFormatoFilas
         'UnoEELabel5
         '
         Me.UnoEELabel5.AutoSize = True
-        Me.UnoEELabel5.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel5.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel5.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel5.HelpContextId = 0
         Me.UnoEELabel5.Location = New System.Drawing.Point(3, 40)
@@ -413,7 +413,7 @@ Partial Class frmFormatoFilas
         '
         'cmdFont3
         '
-        Me.cmdFont3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdFont3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdFont3.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmdFont3.HelpContextId = 0
         Me.cmdFont3.Location = New System.Drawing.Point(327, 10)
@@ -425,7 +425,7 @@ Partial Class frmFormatoFilas
         '
         'txtFont3
         '
-        Me.txtFont3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtFont3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtFont3.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtFont3.HelpContextId = 0
         Me.txtFont3.Location = New System.Drawing.Point(129, 10)
@@ -438,7 +438,7 @@ Partial Class frmFormatoFilas
         'UnoEELabel6
         '
         Me.UnoEELabel6.AutoSize = True
-        Me.UnoEELabel6.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel6.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel6.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel6.HelpContextId = 0
         Me.UnoEELabel6.Location = New System.Drawing.Point(3, 13)
@@ -450,7 +450,7 @@ Partial Class frmFormatoFilas
         'fraEjemplo3
         '
         Me.fraEjemplo3.Controls.Add(Me.txtEjemplo3)
-        Me.fraEjemplo3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.fraEjemplo3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.fraEjemplo3.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.fraEjemplo3.HelpContextId = 0
         Me.fraEjemplo3.Location = New System.Drawing.Point(7, 61)
@@ -462,7 +462,7 @@ Partial Class frmFormatoFilas
         '
         'txtEjemplo3
         '
-        Me.txtEjemplo3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtEjemplo3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtEjemplo3.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtEjemplo3.HelpContextId = 0
         Me.txtEjemplo3.Location = New System.Drawing.Point(7, 18)
@@ -491,7 +491,7 @@ Partial Class frmFormatoFilas
         'UnoEEGroupBox4
         '
         Me.UnoEEGroupBox4.Controls.Add(Me.cboLinea2)
-        Me.UnoEEGroupBox4.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEEGroupBox4.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEEGroupBox4.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEEGroupBox4.HelpContextId = 0
         Me.UnoEEGroupBox4.Location = New System.Drawing.Point(7, 74)
@@ -503,7 +503,7 @@ Partial Class frmFormatoFilas
         '
         'cboLinea2
         '
-        Me.cboLinea2.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboLinea2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboLinea2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cboLinea2.FormattingEnabled = True
         Me.cboLinea2.HelpContextId = 0
@@ -515,7 +515,7 @@ Partial Class frmFormatoFilas
         'UnoEEGroupBox3
         '
         Me.UnoEEGroupBox3.Controls.Add(Me.cboLinea1)
-        Me.UnoEEGroupBox3.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEEGroupBox3.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEEGroupBox3.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEEGroupBox3.HelpContextId = 0
         Me.UnoEEGroupBox3.Location = New System.Drawing.Point(7, 6)
@@ -527,7 +527,7 @@ Partial Class frmFormatoFilas
         '
         'cboLinea1
         '
-        Me.cboLinea1.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cboLinea1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cboLinea1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cboLinea1.FormattingEnabled = True
         Me.cboLinea1.HelpContextId = 0

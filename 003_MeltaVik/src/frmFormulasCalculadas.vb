@@ -662,9 +662,9 @@ L0:
         Select Case ItemData
             Case EnumTipoDato.EnumTipoDatoCantidad
                 Return 0
-            Case EnumTipoDato.EnumTipoDatoMoneda
+            Case EnumTipoDato.EnumTipoDatoMoney
                 Return 1
-            Case EnumTipoDato.EnumTipoDatoPorcentaje
+            Case EnumTipoDato.EnumTipoDatoTasa
                 Return 2
         End Select
         Exit Function

@@ -58,7 +58,7 @@ Partial Class frmSelectorCampos
         fra.Controls.Add(Me.UnoEELabel1)
         fra.Controls.Add(Me.txtNotas)
         fra.Controls.Add(Me.txtTituloView)
-        fra.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        fra.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         fra.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         fra.ForeColor = System.Drawing.SystemColors.WindowText
         fra.HelpContextId = 0
@@ -71,7 +71,7 @@ Partial Class frmSelectorCampos
         'UnoEELabel2
         '
         Me.UnoEELabel2.AutoSize = True
-        Me.UnoEELabel2.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel2.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel2.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel2.HelpContextId = 0
         Me.UnoEELabel2.Location = New System.Drawing.Point(6, 40)
@@ -83,7 +83,7 @@ Partial Class frmSelectorCampos
         'UnoEELabel1
         '
         Me.UnoEELabel1.AutoSize = True
-        Me.UnoEELabel1.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.UnoEELabel1.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.UnoEELabel1.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.UnoEELabel1.HelpContextId = 0
         Me.UnoEELabel1.Location = New System.Drawing.Point(6, 16)
@@ -96,7 +96,7 @@ Partial Class frmSelectorCampos
         '
         Me.txtNotas.BackColor = System.Drawing.SystemColors.Window
         Me.txtNotas.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtNotas.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtNotas.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtNotas.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtNotas.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txtNotas.HelpContextId = 0
@@ -111,7 +111,7 @@ Partial Class frmSelectorCampos
         '
         Me.txtTituloView.BackColor = System.Drawing.SystemColors.Window
         Me.txtTituloView.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtTituloView.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.txtTituloView.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtTituloView.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtTituloView.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txtTituloView.HelpContextId = 0
@@ -147,7 +147,7 @@ Partial Class frmSelectorCampos
         'cmdCerrar
         '
         Me.cmdCerrar.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.cmdCerrar.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCerrar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCerrar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdCerrar.ForeColor = System.Drawing.SystemColors.WindowText
         Me.cmdCerrar.HelpContextId = 0
@@ -161,7 +161,7 @@ Partial Class frmSelectorCampos
         'cmdSalvar
         '
         Me.cmdSalvar.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.cmdSalvar.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdSalvar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdSalvar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdSalvar.ForeColor = System.Drawing.SystemColors.WindowText
         Me.cmdSalvar.HelpContextId = 0
@@ -175,7 +175,7 @@ Partial Class frmSelectorCampos
         'cmdSalvarComo
         '
         Me.cmdSalvarComo.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.cmdSalvarComo.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdSalvarComo.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdSalvarComo.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdSalvarComo.ForeColor = System.Drawing.SystemColors.WindowText
         Me.cmdSalvarComo.HelpContextId = 0
@@ -192,7 +192,7 @@ Partial Class frmSelectorCampos
         Me.fraSeleccion.Controls.Add(Me.fgDetalle)
         Me.fraSeleccion.Controls.Add(Me.fgGrupos)
         Me.fraSeleccion.Controls.Add(Me.ActiveBar)
-        Me.fraSeleccion.Estilo = UNOEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.fraSeleccion.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.fraSeleccion.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.fraSeleccion.ForeColor = System.Drawing.SystemColors.WindowText
         Me.fraSeleccion.HelpContextId = 0

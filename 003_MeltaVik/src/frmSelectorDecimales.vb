@@ -143,7 +143,7 @@ L0:
                 strAliasEstructura = .GetData(intIndColumna, EnumCol.EnumColAlias)
                 If Me.pubCtlFlexInterno.pubObjEstructuraConsulta.BuscarEstructura(strAliasEstructura) Then
                     blnNoShowDecimales = CBool(Val(.GetData(intIndColumna, EnumCol.EnumColDecimales)))
-                    .GetData(intIndColumna, EnumCol.EnumColDecimales, blnNoShowDecimales)
+                    .SetData(intIndColumna, EnumCol.EnumColDecimales, blnNoShowDecimales)
                     ' The new count is stored in the record before FormatoColumna gets that
                     ' record, so the format is built from the updated value.
                     Me.pubCtlFlexInterno.pubObjEstructuraConsulta.pubRecEstructura.Fields("nro_decimal").Value = Val(.GetData(intIndColumna, EnumCol.EnumColDecimales))

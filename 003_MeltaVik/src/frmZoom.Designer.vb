@@ -49,7 +49,7 @@ Partial Class frmZoom
         'cmdCerrar
         '
         Me.cmdCerrar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cmdCerrar.Estilo = UnoEEGeneral.clsGeneral.pubEnumEstilo.Ninguno
+        Me.cmdCerrar.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.cmdCerrar.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.cmdCerrar.HelpContextId = 0
         Me.cmdCerrar.Location = New System.Drawing.Point(495, 370)

@@ -1,0 +1,15 @@
+Public Class UnoEEGroupBox
+    Inherits System.Windows.Forms.GroupBox
+
+    Public Property HelpContextId As Integer
+    Dim prvEnumEstilo As clsGeneral.pubEnumEstilo
+    Public Property Estilo() As clsGeneral.pubEnumEstilo
+        Get
+            Return prvEnumEstilo
+        End Get
+        Set(ByVal Value As clsGeneral.pubEnumEstilo)
+            prvEnumEstilo = Value
+            EstiloControl(Me, Value)
+        End Set
+    End Property
+End Class

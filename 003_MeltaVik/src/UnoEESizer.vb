@@ -1,0 +1,14 @@
+Public Class UnoEESizer
+    Inherits C1.Win.C1Sizer.C1Sizer
+
+    Dim prvEnumEstilo As clsGeneral.pubEnumEstilo
+    Public Property Estilo() As clsGeneral.pubEnumEstilo
+        Get
+            Return prvEnumEstilo
+        End Get
+        Set(ByVal Value As clsGeneral.pubEnumEstilo)
+            prvEnumEstilo = Value
+            EstiloControl(Me, Value)
+        End Set
+    End Property
+End Class

@@ -1,0 +1,5 @@
+Public Class UnoEETabPage
+    Inherits System.Windows.Forms.TabPage
+
+    Public Property HelpContextId As Integer
+End Class

@@ -1,0 +1,5 @@
+Public Class UnoeeCheckedListBox
+    Inherits System.Windows.Forms.CheckedListBox
+
+    Public Property HelpContextId As Integer
+End Class

@@ -1,0 +1,3 @@
+Public Class UnoeeProgressBar
+    Inherits System.Windows.Forms.ProgressBar
+End Class

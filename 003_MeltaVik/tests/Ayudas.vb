@@ -1,0 +1,58 @@
+Imports Xunit
+
+' WinForms state is shared, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' What the tests do as a user or a host would: put a control on a shown form, and answer a
+''' dialog that the library opens with ShowDialog or MsgBox from inside its modal loop.
+''' </summary>
+Public Module Ayudas
+
+    ''' <summary>Places the control on a new form, shows it and lets it handle its messages.</summary>
+    Public Function Mostrar(ctl As Control, Optional ancho As Integer = 640, Optional alto As Integer = 480) As Form
+        Dim frm As New Form With {.Width = ancho, .Height = alto, .ShowInTaskbar = False}
+        frm.Controls.Add(ctl)
+        frm.Show()
+        frm.Activate()
+        System.Windows.Forms.Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Runs accion on the first visible form of type T once it opens (also inside a ShowDialog or
+    ''' MsgBox loop). Stop the returned timer if the form may never open.
+    ''' </summary>
+    Public Function AlAbrir(Of T As Form)(accion As Action(Of T), Optional condicion As Func(Of Form, Boolean) = Nothing) As Timer
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In System.Windows.Forms.Application.OpenForms
+                                     If TypeOf frm Is T AndAlso frm.Visible AndAlso (condicion Is Nothing OrElse condicion(frm)) Then
+                                         tmr.Stop()
+                                         accion(DirectCast(frm, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ''' <summary>Closes the next message box that opens and hands back its text.</summary>
+    Public Function CerrarMensaje(textos As List(Of String)) As Timer
+        Return AlAbrir(Of Form)(Sub(frm)
+                                    textos.Add(TextoDe(frm))
+                                    frm.Close()
+                                End Sub, Function(frm) frm.GetType().Name.Contains("MessageBox"))
+    End Function
+
+    Private Function TextoDe(ctl As Control) As String
+        ' Mono's message box keeps its text in a private field rather than in a label.
+        Dim fld = ctl.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim strTexto As String = ctl.Text & If(fld Is Nothing, "", " " & CStr(fld.GetValue(ctl)))
+        For Each hijo As Control In ctl.Controls
+            strTexto &= " " & TextoDe(hijo)
+        Next
+        Return strTexto
+    End Function
+End Module
