@@ -12,6 +12,14 @@ Namespace C1.Win.C1FlexGrid
 
     Partial Public Class C1FlexGridBase
         Inherits ScrollableControl
+        Implements ISupportInitialize
+
+        ' The designers bracket their settings with these; the grid applies each setting at once.
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
 #Region "Eventos"
         Public Event AfterDataRefresh(sender As Object, e As ListChangedEventArgs)

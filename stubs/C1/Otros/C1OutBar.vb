@@ -53,6 +53,13 @@ Namespace C1.Win.C1Command
 
     Public Class C1OutBar
         Inherits Panel
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Event SelectedPageChanged(ByVal sender As Object, ByVal e As EventArgs)
 
