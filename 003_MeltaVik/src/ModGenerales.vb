@@ -929,7 +929,7 @@ Err_AnchoTexto2:
         'validar grid - columna
         If (pvObjControl = pubEnumPropiedadControl.pubEnumPropiedadControlWidth Or pvObjControl = pubEnumPropiedadControl.pubEnumPropiedadControlHeight) And pvTwips < 0 Then Return pvIntValorActual
         'convierte twips to pixels
-        Return pvTwips * (1 / 1440) * ctl.DeviceDpi
+        Return pvTwips * (1 / 1440) * LeerDpi(ctl, True)
     End Function
 
     ''' <summary>
@@ -941,18 +941,30 @@ Err_AnchoTexto2:
         'validar grid - columna
         If (pvObjControl = pubEnumPropiedadControl.pubEnumPropiedadControlWidth Or pvObjControl = pubEnumPropiedadControl.pubEnumPropiedadControlHeight) And pvTwips < 0 Then Return pvIntValorActual
         'convierte twips to pixels
-        Return pvTwips * (1 / 1440) * ctl.DeviceDpi
+        Return pvTwips * (1 / 1440) * LeerDpi(ctl, False)
     End Function
 
     ''' <summary>
     ''' The inverse of the twips conversion: 25 px at 96 DPI is 375 twips.
     ''' </summary>
     Public Function PixelsToTwipsXVb6(ByVal ctl As Object, ByVal pvPixels As Integer) As Integer
-        Return (pvPixels / ctl.DeviceDpi) * 1440.0
+        Return (pvPixels / LeerDpi(ctl, True)) * 1440.0
     End Function
 
     Public Function PixelsToTwipsYVb6(ByVal ctl As Object, ByVal pvPixels As Integer) As Integer
-        Return (pvPixels / ctl.DeviceDpi) * 1440.0
+        Return (pvPixels / LeerDpi(ctl, False)) * 1440.0
+    End Function
+
+    ''' <summary>
+    ''' The control's DeviceDpi; where the runtime's Control has no DeviceDpi (Mono), the DPI of the
+    ''' control's Graphics, which is the same device DPI.
+    ''' </summary>
+    Private Function LeerDpi(ByVal ctl As Object, ByVal blnX As Boolean) As Single
+        Dim objPropiedad As System.Reflection.PropertyInfo = ctl.GetType().GetProperty("DeviceDpi")
+        If objPropiedad IsNot Nothing Then Return CSng(objPropiedad.GetValue(ctl, Nothing))
+        Using objGrafico As Graphics = DirectCast(ctl, Control).CreateGraphics()
+            Return If(blnX, objGrafico.DpiX, objGrafico.DpiY)
+        End Using
     End Function
 
     Public Enum MouseButtonConstantsVb6
