@@ -325,8 +325,8 @@ Public Module ModGenerales
         For Each itmX In strItmFor
             ' The ";" is added only once the result is non-empty. Empty leading sections therefore
             ' vanish, so ";;;" becomes "" and ";#.00" becomes "#". Only the first character of
-            ' strSeparadorDecimales is used.
-            strFormato = strFormato & IIf(StrComp(strFormato, "") = 0, "", ";") & itmX.Split(CChar(strSeparadorDecimales))(0)
+            ' strSeparadorDecimales is used. Only the separator and its digits go: "(#,##0.00)" keeps its ")".
+            strFormato = strFormato & IIf(StrComp(strFormato, "") = 0, "", ";") & Text.RegularExpressions.Regex.Replace(itmX, Text.RegularExpressions.Regex.Escape(Left(strSeparadorDecimales, 1)) & "[0#]*", "")
         Next
         'retorno
         RemoverDecimales = strFormato
@@ -365,7 +365,7 @@ Err_FotoLeerArchivo:
     ''' </summary>
     Public Function FotoDesdeParameterExt(ByVal varFoto As Object, ByVal lngTamanoArchivo As Long) As System.Drawing.Image
         'Se convierte el array de binarios en foto
-        If varFoto = Nothing Then
+        If Not TypeOf varFoto Is Byte() Then
             Return Nothing
         Else
             Dim imgbinaria() As Byte

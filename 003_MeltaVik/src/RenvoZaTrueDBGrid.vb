@@ -11,6 +11,8 @@ Public Class RenvoZaTrueDBGrid
         MyBase.New()
         Me.InitializeComponent()
         prvBlnConfigurarStandar = True
+        CrearContextMenuStrip()
+        Me.ContextMenuStrip = MenuStrip
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
@@ -142,7 +144,7 @@ Public Class RenvoZaTrueDBGrid
     End Property
 
     ''' <summary>
-    ''' Builds the long-press menu. Items appear in the order added, and the separators split filter
+    ''' Builds the context menu (right click or long press). Items appear in the order added, and the separators split filter
     ''' and group, export, and preview and print.
     ''' </summary>
     Private Sub CrearContextMenuStrip()
@@ -299,7 +301,7 @@ Public Class RenvoZaTrueDBGrid
     ''' Copies the grid's current position into the recordset so both point at the same row.
     ''' </summary>
     Private Sub objCurrMenager_currentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles prvObjCurr.CurrentChanged
-        prvDataSourceExt.AbsolutePosition = prvObjCurr.Position
+        prvDataSourceExt.AbsolutePosition = prvObjCurr.Position + 1
     End Sub
 
     'pubIntDestinoRow se utiliza para almacenar el recordset referente a la row 

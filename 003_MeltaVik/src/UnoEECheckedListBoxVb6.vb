@@ -288,8 +288,8 @@ Partial Public Class UnoEECheckedListBoxVb6
         Else
             If Not GblEsBlanco(pvStrItem) Then
                 Items.Add(pvStrItem)
-                ReDim Preserve prvObjItemData(prvIntNewIndex)
                 prvIntNewIndex = Items.Count - 1
+                ReDim Preserve prvObjItemData(prvIntNewIndex)
             End If
         End If
 

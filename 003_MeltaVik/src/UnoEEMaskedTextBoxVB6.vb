@@ -362,7 +362,7 @@ Partial Public Class UnoEEMaskedTextBoxVb6
             Dim prvlformato As Windows.Forms.MaskFormat
             prvlformato = Me.TextMaskFormat
             Me.TextMaskFormat = Windows.Forms.MaskFormat.IncludeLiterals
-            prvStrFormattedText = Me.Text
+            prvStrFormattedText = MyBase.Text
             Me.TextMaskFormat = prvlformato
             Return prvStrFormattedText
         End Get

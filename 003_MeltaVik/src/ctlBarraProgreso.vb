@@ -88,7 +88,7 @@ Public Class ctlBarraProgreso
         prvBlnUsarImagenes = False
     End Sub
 
-    Private Sub ctlBarraProgreso_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ctlBarraProgreso_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Me.pnlProgreso.Width = CInt(Me.Width * (prvIntProgreso / 100))
         Me.pnlProgreso.Update()
         Me.pnlProgreso.Refresh()

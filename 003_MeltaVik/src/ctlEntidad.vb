@@ -721,7 +721,7 @@ Err_Renamed:
                     Else
                         ' With the grid open, the grid's current data decides: a valid recordset
                         ' fills the control, anything else is a miss.
-                        rstRegistros = grdListaDinamica.DataSource
+                        rstRegistros = grdListaDinamica.DataSourceExt
                         If GblEsValidoRecordSet(rstRegistros) Then
                             Call LLenarControles(rstRegistros)
                             If DispararEntidadSeleccionada = True Then
@@ -834,7 +834,7 @@ Err_Renamed:
                             RaiseEvent ConsultarEntidad_sender(Me, 0)
                             Call DisplayGrillaLista(AdoRecordset)
                         Else
-                            rstRegistros = grdListaDinamica.DataSource
+                            rstRegistros = grdListaDinamica.DataSourceExt
                             If GblEsValidoRecordSet(rstRegistros) Then
                                 Call LLenarControles(rstRegistros)
                                 ' A filter that leaves exactly one row needs no further choice, so

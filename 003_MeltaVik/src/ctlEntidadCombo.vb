@@ -843,7 +843,7 @@ L0:
                         RaiseEvent ConsultarEntidad(0)
                         DisplayGrillaLista(AdoRecordset)
                     Else
-                        rec = grdListaDinamica.DataSource
+                        rec = grdListaDinamica.DataSourceExt
                         If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(rec) Then
                             LLenarControles(rec)
                             If Me.DispararEntidadSeleccionada Then
@@ -943,7 +943,7 @@ L0:
                             RaiseEvent ConsultarEntidad(0)
                             DisplayGrillaLista(AdoRecordset)
                         Else
-                            rec = grdListaDinamica.DataSource
+                            rec = grdListaDinamica.DataSourceExt
                             If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(rec) Then
                                 LLenarControles(rec)
                                 ' A lone matching row closes the grid. With several rows the grid
@@ -1066,7 +1066,7 @@ L0:
         On Error GoTo L0
         Dim rec As UnoEEDatos.clsRecordset
         If Me.ActiveControl Is Nothing Then
-            rec = grdListaDinamica.DataSource
+            rec = grdListaDinamica.DataSourceExt
             LLenarControles(rec)
             RemoverGrillaDinamica()
         End If
@@ -1079,7 +1079,7 @@ L0:
     Private Sub grdListaDinamica_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdListaDinamica.CellDoubleClick
         On Error GoTo L0
         Dim rec As UnoEEDatos.clsRecordset
-        rec = grdListaDinamica.DataSource
+        rec = grdListaDinamica.DataSourceExt
         LLenarControles(rec)
         If DispararEntidadSeleccionada Then
             RaiseEvent EntidadSeleccionada()
@@ -1102,7 +1102,7 @@ L0:
                 e.Handled = True
                 cmdLista.Focus()
             Case Keys.Enter
-                rec = grdListaDinamica.DataSource
+                rec = grdListaDinamica.DataSourceExt
                 LLenarControles(rec)
                 RemoverGrillaDinamica()
                 If DispararEntidadSeleccionada Then
@@ -1119,7 +1119,7 @@ L0:
                 RemoverGrillaDinamica()
             Case Else
                 Timer.Enabled = True
-                rec = CType(grdListaDinamica.DataSource, UnoEEDatos.clsRecordset)
+                rec = CType(grdListaDinamica.DataSourceExt, UnoEEDatos.clsRecordset)
                 SeleccionarDato(e.KeyCode, rec.Fields(m_NumParametroId).Name, pubStrBusca, rec)
         End Select
 L0:

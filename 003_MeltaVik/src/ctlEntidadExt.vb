@@ -765,8 +765,8 @@ Public Class ctlEntidadExt
     End Property
 
     ''' <summary>
-    ''' Read back through ModoEntidad from the caption; the setter stores m_ModoEntidadExt and
-    ''' leaves the caption as it is.
+    ''' Read back through ModoEntidad from the caption; the setter puts the caption and MaxLength of
+    ''' an enabled mode, as a mode change does.
     ''' </summary>
     Public Property ModoEntidadExt() As pubEnumEntidadExt
         Get
@@ -774,6 +774,12 @@ Public Class ctlEntidadExt
         End Get
         Set(ByVal New_ModoEntidadExt As pubEnumEntidadExt)
             m_ModoEntidadExt = New_ModoEntidadExt
+            Select Case New_ModoEntidadExt
+                Case pubEnumEntidadExt.EnumEntidadExt
+                    If m_EnabledModoExt Then cmdEntidad.Text = m_def_Ext : txtID.MaxLength = m_def_MaxLengtExt
+                Case pubEnumEntidadExt.EnumEntidadRef
+                    If m_EnabledModoReferencia Then cmdEntidad.Text = m_def_Ref : txtID.MaxLength = m_def_MaxLengtRef
+            End Select
         End Set
     End Property
 
@@ -1124,7 +1130,7 @@ Cancel_Renamed:
         End If
     End Sub
 
-    Private Sub cmdEntidad_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdEntidad_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEntidad.LostFocus
         On Error GoTo error_Renamed
 
         If PierdeFocoControl() Then cmdEntidad.Focus()

@@ -285,7 +285,7 @@ Public Class ctlEntidadMoneda
     Private Sub entMoneda_ConsultarEntidad(ByRef TipoDeConsulta As Short) Handles entMoneda.ConsultarEntidad
         RaiseEvent ConsultarEntidad(TipoDeConsulta, entMoneda)
     End Sub
-    Private Sub entMoneda_ControlActivo(ByVal CausesValidation As Boolean)
+    Private Sub entMoneda_ControlActivo(ByRef CausesValidation As Boolean) Handles entMoneda.ControlActivo
         RaiseEvent ControlActivo(CausesValidation)
     End Sub
     Private Sub entMoneda_DblClick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles entMoneda.DblClick

@@ -524,7 +524,7 @@ reportarError:
         RaiseEvent GridError(sender, e)
         '
     End Sub
-    Private Sub CtlflexgridInternoConsulta_GotFocus()
+    Private Sub CtlflexgridInternoConsulta_GotFocus() Handles ctlFlexGridInternoConsulta.ObtuvoFoco
         RaiseEvent ObtuvoFoco()
         '
     End Sub

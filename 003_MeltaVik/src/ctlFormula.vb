@@ -378,7 +378,7 @@ Public Class ctlFormula
         Return strResultado
     End Function
 
-    Public Function ValidacionOK(lngErrMensaje As Long, strMensaje As String) As Boolean
+    Public Function ValidacionOK(ByRef lngErrMensaje As Long, ByRef strMensaje As String) As Boolean
         ' ---------------------------------------------------------------
         ' Objetivo: Validar la formula y obtener el mensaje del resultado
         ' ---------------------------------------------------------------

@@ -384,6 +384,7 @@ Public Class ctlGridTiquete
     End Sub
 
     Public Sub moverultimaFila()
+        If tplItems.Controls.Count = 0 Then Exit Sub
         'ultima
         tplItems.Controls(tplItems.Controls.Count - 1).Select()
         prvBlnUltimaFinal = True

@@ -150,7 +150,7 @@ Public Class ctlGridTiqueteLite
         ' Rows the panel can hold. With 307 and 50, CInt(6.14) = 6.
         Dim pvIntMaxCantidadFilas As Integer = CInt(Me.pnlContenedor.Height / Me.prvintAltoFilas)
         ' Leading records kept only in the list. With 10 records and room for 6, records whose
-        ' AbsolutePosition is below 4 are not put on screen.
+        ' AbsolutePosition (from 1) is 4 or less are not put on screen.
         pvIntCantidadFilas = pvRecFilas.RecordCount() - pvIntMaxCantidadFilas
         If pvIntCantidadFilas < 0 Then pvIntCantidadFilas = 0
         Me.tlpItems.SuspendLayout()
@@ -213,8 +213,9 @@ Public Class ctlGridTiqueteLite
             AddHandler prvObjFila.KeyUp, AddressOf ctlGridTiquete_KeyUp
             AddHandler prvObjFila.ItemSeleccionado, AddressOf ctlgridTiquete_selItem
             _prvLstFilas.Add(prvObjFila)
-            If Not (pvRecFilas.AbsolutePosition < pvIntCantidadFilas) Then
+            If Not (pvRecFilas.AbsolutePosition <= pvIntCantidadFilas) Then
                 If tlpItems.Controls.Count = 0 Then
+                    If tlpItems.RowStyles.Count = 0 Then tlpItems.RowStyles.Add(New RowStyle(SizeType.Absolute, prvintAltoFilas))
                     tlpItems.Controls.Add(prvObjFila)
                     tlpItems.RowStyles(0).Height = prvintAltoFilas
                     tlpItems.Height = AltoFilas

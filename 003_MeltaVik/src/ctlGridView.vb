@@ -146,7 +146,7 @@ Public Class ctlGridView
                 Else
                     ' Rows beyond the record count are ignored so the position stays in range.
                     If Not prvRstDataSource Is Nothing AndAlso e.Item.RowHandle >= 0 AndAlso e.Item.RowHandle < prvRstDataSource.RecordCount(False) Then
-                        prvRstDataSource.AbsolutePosition = e.Item.RowHandle
+                        prvRstDataSource.AbsolutePosition = e.Item.RowHandle + 1
                     End If
                 End If
             End If
@@ -158,8 +158,8 @@ Public Class ctlGridView
         Dim pvSerPosicion As Integer = -1
         If Not e.FocusedRowHandle = -2147483647 AndAlso Not e.FocusedRowHandle = -2147483646 Then
             ' With a key column the record is found by its key value, so the position follows the
-            ' row whatever order the view shows; without one the row handle is used as the
-            ' position and only matches while rows keep record set order.
+            ' row whatever order the view shows; without one the row handle (from 0) gives the
+            ' position (from 1) and only matches while rows keep record set order.
             If Not clsGenerales.GblEsBlanco(pubStrColumnaLlave) Then
                 If Not prvRstDataSource Is Nothing AndAlso e.FocusedRowHandle >= 0 Then
                     If (e.FocusedRowHandle >= 0 And Not IsDBNull(DirectCast(MainView, ColumnView).GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave))) Then
@@ -169,7 +169,7 @@ Public Class ctlGridView
                 End If
             Else
                 If Not prvRstDataSource Is Nothing AndAlso e.FocusedRowHandle >= 0 AndAlso e.FocusedRowHandle < prvRstDataSource.RecordCount(False) Then
-                    prvRstDataSource.AbsolutePosition = e.FocusedRowHandle
+                    prvRstDataSource.AbsolutePosition = e.FocusedRowHandle + 1
                 End If
             End If
 

@@ -94,6 +94,8 @@ Public Class ctlInforme
         AddHandler Me.cmdUsuarios.Click, AddressOf Me.cmdUsuarios_Click
         AddHandler Me.Load, AddressOf Me.ctlInforme_Load
         AddHandler Me.Resize, AddressOf Me.ctlInforme_Resize
+        AddHandler Me.cboReporte.GotFocus, AddressOf Me.cboReporte_GotFocus
+        AddHandler Me.lblTitulo.TextChanged, AddressOf Me.lblTitulo_TextChanged
         '---------------------------------------
         'Establece los valores predeterminados
         '---------------------------------------

@@ -143,47 +143,47 @@ Public Class ctlMapaMesas
                         ' An empty column name turns the feature off for every row instead of
                         ' reading a field.
                         If clsGenerales.GblEsBlanco(pvStrNombreCol) Then
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).CheckMode = False
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Checked = False
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).CheckMode = False
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Checked = False
                         Else
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).CheckMode = True
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Checked = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).CheckMode = True
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Checked = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
                         End If
                     Else
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).CheckMode = False
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Checked = False
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).CheckMode = False
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Checked = False
                     End If
                 Case prvEnumTipoColumna.colColor
                     If prvRstDatasourceExt.Fields("f_tipo").Value = 1 Then
 
                         If clsGenerales.GblEsBlanco(pvStrNombreCol) Then
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).ColorEstado = Color.Transparent
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).lblStatus.Visible = False
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).ColorEstado = Color.Transparent
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).lblStatus.Visible = False
                         Else
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).ColorEstado = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
-                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition).lblStatus.Visible = True
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).ColorEstado = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
+                            prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).lblStatus.Visible = True
                         End If
                     End If
                 Case prvEnumTipoColumna.colEnabled
 
                     If clsGenerales.GblEsBlanco(pvStrNombreCol) Then
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Enabled = True
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Enabled = True
                     Else
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Enabled = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Enabled = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
                     End If
                 Case prvEnumTipoColumna.colVisible
                     If clsGenerales.GblEsBlanco(pvStrNombreCol) Then
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Visible = True
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Visible = True
                     Else
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).Visible = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).Visible = prvRstDatasourceExt.Fields(pvStrNombreCol).Value
                     End If
                 Case prvEnumTipoColumna.colAlerta
                     If clsGenerales.GblEsBlanco(pvStrNombreCol) Then
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).pnlNoEnruto.Visible = False
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).pnlNoEnruto.Visible = False
                     Else
                         ' The alert shows only when the field equals EnumIndicadorSi. Any other
                         ' value hides it.
-                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition).pnlNoEnruto.Visible = prvRstDatasourceExt.Fields(pvStrNombreCol).Value = ModGenerales.EnumIndicador.EnumIndicadorSi
+                        prvLstBotones(prvRstDatasourceExt.AbsolutePosition - 1).pnlNoEnruto.Visible = prvRstDatasourceExt.Fields(pvStrNombreCol).Value = ModGenerales.EnumIndicador.EnumIndicadorSi
                     End If
             End Select
 
@@ -262,9 +262,9 @@ Public Class ctlMapaMesas
         ' Tab order follows record order.
         vlocCtlItem.TabIndex = prvLstBotones.Count
         vlocCtlItem.Text = prvRstDatasourceExt.Fields("f_etiqueta").Value
-        ' The record position is kept in Tag. Every later GetField/SetField call for this item
-        ' uses it to find its row.
-        vlocCtlItem.Tag = prvRstDatasourceExt.AbsolutePosition
+        ' The record's row index (from 0, as GetField/SetField take it) is kept in Tag. Every later
+        ' GetField/SetField call for this item uses it to find its row.
+        vlocCtlItem.Tag = prvRstDatasourceExt.AbsolutePosition - 1
         ControlarBoton(vlocCtlItem)
 
         prvLstBotones.Add(vlocCtlItem)
@@ -336,7 +336,7 @@ Public Class ctlMapaMesas
             ' those items raise ItemClick, and only in Mapa mode.
             If Modo = pubEnumModo.Mapa And prvRstDatasourceExt.GetField(sender.tag, "f_tipo") = prvEnumTipoColumna.colChecked Then
                 ' Makes the clicked record current so ItemClick handlers can read it.
-                prvRstDatasourceExt.AbsolutePosition = sender.Tag
+                prvRstDatasourceExt.AbsolutePosition = sender.Tag + 1
                 RaiseEvent ItemClick(sender, e)
             End If
         Catch ex As Exception

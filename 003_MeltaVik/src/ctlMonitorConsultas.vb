@@ -29,12 +29,12 @@ Public Class ctlMonitorConsultas
     Public Event ClickNavegador(pvLngRow As Long)
     Public Event ClickRefrescar(pvObjCtlActivo As Object, pvStrIdNodo As String)
     Public Event ClickFiltro(pvObjCtlActivo As Object, pvStrIdNodo As String)
-    Public Event ClickFiltroAvanzado(pvBlnCancelar As Boolean)
+    Public Event ClickFiltroAvanzado(ByRef pvBlnCancelar As Boolean)
 
     Public Event InicializarInternoCtl(pvObjCtlActivo As Object, pvStrIdNodo As String)
     Public Event FinalizarInternoCtl(pvObjCtlActivo As Object, pvStrIdNodo As String)
 
-    Public Event LeerPermisoLocalExt(pvLngIdSeguridad As Long, pvBlnCancelar As Boolean)
+    Public Event LeerPermisoLocalExt(pvLngIdSeguridad As Long, ByRef pvBlnCancelar As Boolean)
     Public Event LeerLicencia(pvStrProgId As String, pvStrLicenseKey As String)
 
 #End Region

@@ -252,8 +252,8 @@ Public Class ctlPrint
             ' AfterHeader is raised before the header area is rebuilt. Text or Paragraph assigned
             ' inside a handler is therefore queued in time to appear in this header.
             If Not prvRenderHeader.Text = "" Then RaiseEvent AfterHeader()
-            ' Each assignment replaces the whole page header with whatever Text and Paragraph
-            ' queued since the last flush, so set those before Header.
+            ' Each assignment replaces the whole page header with this text and whatever Text and
+            ' Paragraph queued since the last flush; those queued later go into the body at EndDoc.
             PintarRendersHeader()
         End Set
     End Property
@@ -448,6 +448,7 @@ Public Class ctlPrint
 
         Dim lObjRenderArea As New C1.C1Preview.RenderArea()
 
+        If prvRenderHeader.Text <> "" Then lObjRenderArea.Children.Add(prvRenderHeader)
         For Each xRenderText As C1.C1Preview.RenderObject In prvCollRenderObject
             lObjRenderArea.Children.Add(xRenderText)
         Next
@@ -608,6 +609,11 @@ Public Class ctlPrint
         printDocument.PageLayout.PageFooter = RenderFooterAndNumPages()
 
         printDocument.StartDoc()
+
+        ' Text and Paragraph queued since the last Header go into the body, where each was placed.
+        For Each objRender As C1.C1Preview.RenderObject In prvCollRenderObject
+            printDocument.RenderDirect(objRender.X, objRender.Y, objRender)
+        Next
 
         If prvBlnDrawImage Then
             ' The image goes 10mm below the cursor, and the cursor then moves by the image height

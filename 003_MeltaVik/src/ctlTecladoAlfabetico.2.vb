@@ -377,6 +377,9 @@ Partial Public Class ctlTecladoAlfabetico
         End Select
 
 
+        ' Mono's SendKeys rejects braces around a plain character, so such a key goes out bare (the
+        ' same keystroke).
+        strTextoTecla = System.Text.RegularExpressions.Regex.Replace(strTextoTecla, "^\{([^+^%~(){}\[\]])\}$", "$1")
         ' A pending shift is a one-shot. With caps lock on, it sends lower case; without caps
         ' lock, upper case. Either way it is cleared after one send.
         Try

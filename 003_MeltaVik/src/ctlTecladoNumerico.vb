@@ -183,7 +183,9 @@ Public Class ctlTecladoNumerico
         End Select
         ' Keystrokes go to whichever control has focus, so the target field must keep focus while
         ' keys are pressed.
-        SendKeys.SendWait(If(pvStrAccionEjecutada, ""))
+        ' Mono's SendKeys rejects braces around a plain character, so such a key goes out bare (the
+        ' same keystroke).
+        SendKeys.SendWait(System.Text.RegularExpressions.Regex.Replace(pvStrAccionEjecutada, "^\{([^+^%~(){}\[\]])\}$", "$1"))
 
         RaiseEvent EventoTeclaNumerica(pvStrAccionEjecutada.Replace("{", String.Empty).Replace("}", String.Empty))
     End Sub

@@ -93,14 +93,14 @@ Public Class ctlTiqueteSplit
         ' Column 0 always toggles. The description column toggles only on lines that are not type
         ' 3. Negative row indexes come from header clicks.
         If (e.ColumnIndex = 0 Or (e.ColumnIndex = 1 And grdTiquete.DataSourceExt.GetField(e.RowIndex, "f_tipo_linea") <> 3)) And e.RowIndex >= 0 Then
-            grdTiquete.DataSourceExt.AbsolutePosition = e.RowIndex
+            grdTiquete.DataSourceExt.AbsolutePosition = e.RowIndex + 1
             FilaSeleccionda(grdTiquete.Rows(e.RowIndex).Cells(0).Value)
         End If
     End Sub
 
     Private Sub grdMovtosArreglos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdTiquete.KeyDown
         If e.KeyCode = Keys.Space Then
-            grdTiquete.DataSourceExt.AbsolutePosition = grdTiquete.CurrentRow.Index
+            grdTiquete.DataSourceExt.AbsolutePosition = grdTiquete.CurrentRow.Index + 1
             FilaSeleccionda(grdTiquete.CurrentRow.Cells(0).Value)
         ElseIf e.KeyCode = Keys.Enter Then
         End If

@@ -15,6 +15,7 @@ Public Class ctlVScrollPDV
         End Get
         Set(ByVal value As Control)
             prvCtlControlado = value
+            btnDown.Enabled = True
         End Set
     End Property
 

@@ -140,7 +140,7 @@ Public Class devGridControl
                 If Not prvRstDataSource Is Nothing AndAlso e.Item.RowHandle >= 0 Then
                     ''-- No hay columna llave, se asume que los rowhandle son coincidentes entre el control y el recordset
                     If e.Item.RowHandle < prvRstDataSource.RecordCount(False) Then
-                        prvRstDataSource.AbsolutePosition = e.Item.RowHandle
+                        prvRstDataSource.AbsolutePosition = e.Item.RowHandle + 1
                     End If
                 End If
             End If
@@ -172,7 +172,7 @@ Public Class devGridControl
             If Not prvRstDataSource Is Nothing AndAlso e.FocusedRowHandle >= 0 Then
                 ''-- No hay columna llave, se asume que los rowhandle son coincidentes entre el control y el recordset
                 If e.FocusedRowHandle < prvRstDataSource.RecordCount(False) Then
-                    prvRstDataSource.AbsolutePosition = e.FocusedRowHandle
+                    prvRstDataSource.AbsolutePosition = e.FocusedRowHandle + 1
                 End If
             End If
         End If

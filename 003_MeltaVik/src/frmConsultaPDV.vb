@@ -172,7 +172,8 @@ Public Class frmConsultaPDV
             End Select
             ' A result of -1 leaves the selection unchanged, but the prefix keeps growing.
             If lngPos < 0 Then GoTo L0
-            grdConsulta.Rows(lngPos).Selected = True
+            ' The current row, not only the selected one, is what Enter returns.
+            grdConsulta.CurrentCell = grdConsulta.Rows(lngPos).Cells(0)
             grdConsulta.FirstDisplayedScrollingRowIndex = lngPos
         Else
             If KeyCode = Keys.Enter Then

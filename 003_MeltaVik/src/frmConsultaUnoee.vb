@@ -115,6 +115,8 @@ L0:
         On Error Resume Next
 
         If AdoRecordset Is Nothing Then Exit Sub
+        ' Column 1 (the code) is the column typed keys search.
+        strColumnaDef = AdoRecordset.Fields(1, False).Name
 
     End Sub
 

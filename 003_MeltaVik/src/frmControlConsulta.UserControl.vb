@@ -131,7 +131,7 @@ Partial Public Class ctlMonitorConsultasVb6
         RaiseEvent LeerLicencia_vb6(pvStrProgId, pvStrLicenseKey)
     End Sub
 
-    Private Sub ctlMonitorConsultasVb6_LeerPermisoLocalExt(ByVal pvLngIdSeguridad As Long, ByVal pvBlnCancelar As Boolean) Handles Me.LeerPermisoLocalExt
+    Private Sub ctlMonitorConsultasVb6_LeerPermisoLocalExt(ByVal pvLngIdSeguridad As Long, ByRef pvBlnCancelar As Boolean) Handles Me.LeerPermisoLocalExt
         RaiseEvent LeerPermisoLocalExt_vb6(pvLngIdSeguridad, pvBlnCancelar)
     End Sub
 End Class

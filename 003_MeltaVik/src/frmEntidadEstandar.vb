@@ -97,6 +97,8 @@ Public Class frmEntidadEstandar
             End Select
 
             If Not intFila < 0 Then
+                ' The current row is what the recordset follows and what Aceptar returns.
+                TDBGrid.CurrentCell = TDBGrid.Rows(intFila).Cells(prvStrColumnaDef)
                 TDBGrid.Rows(intFila).Selected = True
                 TDBGrid.FirstDisplayedScrollingRowIndex = intFila
             End If
@@ -138,7 +140,7 @@ err:
 
     End Sub
 
-    Private Sub prvTimer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub prvTimer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles prvTimer.Elapsed
         pubStrBusca = ""
         prvTimer.Enabled = False
     End Sub

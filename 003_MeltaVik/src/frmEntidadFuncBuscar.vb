@@ -55,7 +55,7 @@ Public Class frmEntidadFuncBuscar
         If prvRowDataGrid Is Nothing Then Exit Sub
         ' Each step moves the record set, so when nothing matches it is left on its last row.
         For intIndex As Integer = 0 To pubRecFuncionarios.pubOjbDtView.Count - 1
-            pubRecFuncionarios.AbsolutePosition = intIndex
+            pubRecFuncionarios.AbsolutePosition = intIndex + 1
 
             ' Field positions are taken from the grid's column indexes, so the record set's fields
             ' must be in the same order as the grid columns. Both the row id and the id must

@@ -469,7 +469,7 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
-    Private Sub ctlElasticFlex_ResizeChildren()
+    Private Sub ctlElasticFlex_ResizeChildren() Handles ctlElasticFlex.Resize
         On Error Resume Next
     End Sub
 

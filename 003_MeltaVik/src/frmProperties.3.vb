@@ -188,4 +188,50 @@ Partial Public Class frmProperties
         End If
     End Sub
 
+    ''' <summary>
+    ''' Keeps only the tabs that EscribirPropiedades writes for the type of pubTipoEntidad and fills
+    ''' their boxes with that control's current values, read from the same properties.
+    ''' </summary>
+    Private Sub frmProperties_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Tabs: 0 Command, 1 Combo, 2 Cambiar_Entidad, 3 Id, 4 Id_Adicion, 5 Id_Detalle_Ext, 6 Lista,
+        ' 7 Descripción. Any other type (or none) keeps no tab, as it gets no write.
+        Select Case TypeName(pubTipoEntidad)
+            Case "ctlEntidadVb6" : pubArrIndexPages = New Integer() {0, 3, 6, 7}
+            Case "ctlEntidadComboVb6" : pubArrIndexPages = New Integer() {0, 1, 3, 6, 7}
+            Case "ctlEntidadItemVb6", "ctlEntidadVehiculoVb6" : pubArrIndexPages = New Integer() {0, 2, 3, 7}
+            Case "ctlEntidadPeriodoVb6" : pubArrIndexPages = New Integer() {0, 3}
+            Case "ctlEntidadExtVb6" : pubArrIndexPages = New Integer() {0, 3, 5, 7}
+            Case "ctlEntidadAFVb6" : pubArrIndexPages = New Integer() {0, 2, 3, 4, 7}
+            Case Else : pubArrIndexPages = New Integer() {}
+        End Select
+        QuitarTabs(pubArrIndexPages)
+
+        Dim arrCajas() As Object = {txtCaptionCommand, txtHelpContextIdCommand, txtWidthCommand, txtToolTipTextCommand, _
+            txtHelpContextIdCombo, txtWidthCombo, txtLeftCombo, txtToolTipTextCombo, _
+            txtHelpContexIdCmdCambiarEnt, txtWidthCmdCambiarEnt, txtLeftCmdCambiarEnt, txtToolTipTextCmdCambiarEnt, _
+            txtHelpContextIdTxtId, txtMaxLengthtxtId, txtWidthId, txtLeftId, txtToolTipTextTxtID, _
+            txtHelpContextIdAdicionEntAF, txtMaxLengthIdAdicionEntAF, txtWidthIdAdicionEntAF, txtLeftIdAdicionEntAF, txtTootlTipIdAdicionEntAF, _
+            txtHelpContexIdTxtIdExtEntExt, txtMaxLengthTxtIdExtEntExt, txtWidthTxtIdExtEntExt, txtLeftTxtIdExtEntExt, txtToolTipTextTxtIdExtEntExt, _
+            txtHelpContextIdLista, txtToolTipTextLista, chkVisibleLista, txtHelpContextIdGrilla, txtWidthGrilla, txtToolTipTextGrilla, _
+            txtHelpContextIdTxtDesc, txtMaxLengthtxtDesc, txtLeftDesc, txtToolTipTexttxtDesc, chkVisibleDesc}
+        Dim arrPropiedades() As String = {"CaptionCommand", "HelpContextIdCommand", "WidthCommand", "ToolTipTextCommand", _
+            "HelpContextIdCombo", "WidthCombo", "LeftCombo", "ToolTipTextCombo", _
+            "HelpContexIdCmdCambiarEnt", "WidthCmdCambiarEnt", "LeftCmdCambiarEnt", "ToolTipTextCmdCambiarEnt", _
+            "HelpContextIdTxtId", "MaxLengthtxtId", "WidthtxtId", "LeftId", "ToolTipTextTxtID", _
+            "HelpContextIdTxtIdAdicion", "MaxLengthtxtIdAdicion", "WidthtxtIdAdicion", "LeftTxtIdAdicion", "ToolTipTextTxtIdAdicion", _
+            "HelpContextIdTxtIdDetalleExt", "MaxLengthtxtIdDetalleExt", "WidthtxtIdDetalleExt", "LeftTxtIdDetalleExt", "ToolTipTextTxtIdDetalleExt", _
+            "HelpContextIdLista", "ToolTipTextLista", "VisibleLista", "HelpContextIdGrilla", "WidthGrilla", "ToolTipTextGrilla", _
+            "HelpContextIdTxtDesc", "MaxLengthtxtDesc", "LeftDesc", "ToolTipTexttxtDesc", "VisibleDesc"}
+        For intIndice = 0 To arrCajas.Length - 1
+            ' Each box sits in a group box on its tab; boxes of removed tabs are not read.
+            If UnoEETabControl1.TabPages.Contains(arrCajas(intIndice).Parent.Parent) Then
+                If TypeOf arrCajas(intIndice) Is CheckBox Then
+                    arrCajas(intIndice).Checked = CallByName(pubTipoEntidad, arrPropiedades(intIndice), CallType.Get)
+                Else
+                    arrCajas(intIndice).Text = CStr(CallByName(pubTipoEntidad, arrPropiedades(intIndice), CallType.Get))
+                End If
+            End If
+        Next
+    End Sub
+
 End Class

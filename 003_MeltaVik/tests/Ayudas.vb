@@ -14,10 +14,27 @@ Public Module Ayudas
         Dim frm As New Form With {.Width = ancho, .Height = alto, .ShowInTaskbar = False}
         frm.Controls.Add(ctl)
         frm.Show()
-        frm.Activate()
-        System.Windows.Forms.Application.DoEvents()
+        Activar(frm)
         Return frm
     End Function
+
+    <Runtime.InteropServices.DllImport("libX11")>
+    Private Function XChangeProperty(d As IntPtr, w As IntPtr, p As IntPtr, t As IntPtr, f As Integer, m As Integer, ByRef v As IntPtr, n As Integer) As Integer
+    End Function
+
+    ''' <summary>
+    ''' Xvfb runs no window manager, so no form is ever active and SendKeys (which sends to the
+    ''' active form's focused control) drops its keys: marks frm active as a window manager would.
+    ''' </summary>
+    Public Sub Activar(frm As Form)
+        Dim asm = GetType(Form).Assembly, bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim x11 = asm.GetType("System.Windows.Forms.XplatUIX11")
+        Dim hwnd = asm.GetType("System.Windows.Forms.Hwnd").GetMethod("ObjectFromHandle").Invoke(Nothing, {frm.Handle})
+        Dim win As IntPtr = hwnd.GetType().GetField("whole_window", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(hwnd)
+        Dim dsp As IntPtr = x11.GetField("DisplayHandle", bf).GetValue(Nothing)
+        XChangeProperty(dsp, x11.GetField("RootWindow", bf).GetValue(Nothing), x11.GetField("_NET_ACTIVE_WINDOW", bf).GetValue(Nothing), New IntPtr(33), 32, 0, win, 1)
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
 
     ''' <summary>
     ''' Runs accion on the first visible form of type T once it opens (also inside a ShowDialog or

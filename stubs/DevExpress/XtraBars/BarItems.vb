@@ -110,7 +110,7 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Public ReadOnly Property Item As BarItem
-        Public ReadOnly Property ToolStripItem As ToolStripItem
+        Friend ReadOnly ToolStripItem As ToolStripItem
 
         ''' <summary>True draws a separator before this link.</summary>
         Public Property BeginGroup As Boolean
@@ -266,11 +266,6 @@ Namespace DevExpress.XtraBars
                 Return If(Links.Count = 0, Size.Empty, Links(0).ToolStripItem.Size)
             End Get
         End Property
-
-        ''' <summary>Clicks the item as the user does on its first link.</summary>
-        Public Sub PerformClick()
-            OnClick(If(Links.Count = 0, Nothing, Links(0)))
-        End Sub
 
         Friend Sub OnClick(link As BarItemLink)
             If Not prvEnabled Then Return

@@ -87,6 +87,15 @@ Namespace DevExpress.XtraEditors
             Invalidate()
         End Sub
 
+        ''' <summary>A caption that reads Nothing (a derived Text override) makes the window with no title.</summary>
+        Protected Overrides ReadOnly Property CreateParams As CreateParams
+            Get
+                Dim cp As CreateParams = MyBase.CreateParams
+                If cp.Caption Is Nothing Then cp.Caption = String.Empty
+                Return cp
+            End Get
+        End Property
+
         Protected Overrides Sub OnFontChanged(e As EventArgs)
             MyBase.OnFontChanged(e)
             AjustarMargen()

@@ -7,7 +7,9 @@ Imports System.Data.Common
 
 Namespace UnoEEDatos
 
+    <Serializable()>
     Public Class clsRecordset
+        Implements Runtime.Serialization.ISerializable
 
 #Region "Enumeraciones"
         Public Enum pubEnumStart
@@ -84,6 +86,22 @@ Namespace UnoEEDatos
         Private Sub New(ByVal pvObjTabla As DataTable)
             pubObjDtTabla = pvObjTabla
             pubOjbDtView = New DataView(pvObjTabla)
+        End Sub
+
+        ''' <summary>ModFlexGrid.Clonar (BinaryFormatter) gets an independent copy: table, sort, filter and current record.</summary>
+        Protected Sub New(ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext)
+            Me.New(DirectCast(info.GetValue("tabla", GetType(DataTable)), DataTable))
+            pubOjbDtView.Sort = info.GetString("orden")
+            pubOjbDtView.RowFilter = info.GetString("filtro")
+            If info.GetBoolean("abierto") Then Open() : IrA(info.GetInt32("posicion"), False)
+        End Sub
+
+        Public Sub GetObjectData(ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext) Implements Runtime.Serialization.ISerializable.GetObjectData
+            info.AddValue("tabla", pubObjDtTabla.Copy())
+            info.AddValue("orden", pubOjbDtView.Sort)
+            info.AddValue("filtro", pubOjbDtView.RowFilter)
+            info.AddValue("abierto", prvBlnAbierto)
+            info.AddValue("posicion", Posicion())
         End Sub
 
 #Region "Posicion"
@@ -203,12 +221,11 @@ Namespace UnoEEDatos
             Return pubOjbDtView
         End Function
 
+        ''' <summary>A data set holding the records the recordset shows (its filter and sort applied).</summary>
         Public Function GetDataSet() As DataSet
-            If pubObjDtTabla.DataSet Is Nothing Then
-                Dim objDataSet As New DataSet
-                objDataSet.Tables.Add(pubObjDtTabla)
-            End If
-            Return pubObjDtTabla.DataSet
+            Dim objDataSet As New DataSet
+            objDataSet.Tables.Add(pubOjbDtView.ToTable(pubObjDtTabla.TableName))
+            Return objDataSet
         End Function
 
         ''' <summary>A second cursor over the same table (its own filter, sort and position).</summary>
@@ -273,12 +290,15 @@ Namespace UnoEEDatos
             End Set
         End Property
 
-        ''' <summary>pubblnDesdeCtlAdodc marks the move as made by ctlAdodc (PubBlnDesdeCtlAdodc) while it runs.</summary>
-        Public Sub MoveFirst(Optional ByVal pvBlnEventos As Boolean = True, Optional ByVal pubblnDesdeCtlAdodc As Boolean = False)
+        ''' <summary>
+        ''' pubblnDesdeCtlAdodc marks the move as made by ctlAdodc (PubBlnDesdeCtlAdodc) while it runs. Bound grids
+        ''' follow MoverPosicion, so pvBlnSincronizarGrilla False moves without raising it.
+        ''' </summary>
+        Public Sub MoveFirst(Optional ByVal pvBlnEventos As Boolean = True, Optional ByVal pubblnDesdeCtlAdodc As Boolean = False, Optional ByVal pvBlnSincronizarGrilla As Boolean = True)
             Dim blnAnterior As Boolean = PubBlnDesdeCtlAdodc
             PubBlnDesdeCtlAdodc = PubBlnDesdeCtlAdodc Or pubblnDesdeCtlAdodc
             Try
-                IrA(0, pvBlnEventos)
+                IrA(0, pvBlnEventos AndAlso pvBlnSincronizarGrilla)
             Finally
                 PubBlnDesdeCtlAdodc = blnAnterior
             End Try

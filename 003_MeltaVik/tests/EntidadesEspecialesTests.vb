@@ -1,0 +1,255 @@
+Imports MeltaVik
+Imports UnoEEDatos
+
+' Jobs 17-24: special entity lookups, the lookup button and its dialogs, the Properties smart tag.
+Public Class EntidadesEspecialesTests
+
+    ' A host's recordset: columns named in campos (f_rowid* are Int32, the rest text), rows in order.
+    Private Shared Function Registros(campos As String(), ParamArray filas As Object()) As clsRecordset
+        Dim rs As New clsRecordset()
+        For Each strCampo In campos
+            rs.Fields.Append(strCampo, If(strCampo.StartsWith("f_rowid"), DbType.Int32, DbType.String), 40)
+        Next
+        rs.Open()
+        For intI As Integer = 0 To filas.Length - 1 Step campos.Length
+            rs.AddNew()
+            For intJ As Integer = 0 To campos.Length - 1
+                rs.Fields(intJ).Value = filas(intI + intJ)
+            Next
+            rs.Update()
+        Next
+        rs.MoveFirst()
+        Return rs
+    End Function
+
+    ' Keys pressed on a control of a dialog the library opens (SendKeys does not reach it under
+    ' Xvfb): its OnKeyDown and OnKeyUp, as a key press runs them.
+    Private Shared Sub Teclas(ctl As Control, ParamArray teclas As Keys())
+        For Each tecla In teclas
+            For Each strMetodo In {"OnKeyDown", "OnKeyUp"}
+                GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(tecla)})
+            Next
+        Next
+    End Sub
+
+    Private Shared Function Hijo(ctl As Control, strNombre As String) As Control
+        Return ctl.Controls.Find(strNombre, True)(0)
+    End Function
+
+    ' The smart tag's "Properties" action, as the designer runs it (late bound: the tests do not
+    ' reference System.Design).
+    Private Shared Sub AccionPropiedades(componente As Object)
+        Dim lista As Object = Activator.CreateInstance(GetType(frmProperties).Assembly.GetType("MeltaVik.CtlEntidadActionList"), componente)
+        lista.PropertiesControl()
+    End Sub
+
+    Private Shared ReadOnly CamposExt As String() = {"f_rowid", "f_id", "f_detalle", "f_descripcion"}
+
+    ' Job 24
+    <Fact>
+    Public Sub Propiedades_MuestraValoresYSoloLasPestanasDelTipo()
+        Dim ctl As New ctlEntidadVb6()
+        ctl.WidthtxtId = 80
+        Dim lstPestanas As New List(Of String), strAncho As String = Nothing
+        Dim tmr = AlAbrir(Of frmProperties)(Sub(f)
+                                                For Each pag As TabPage In DirectCast(Hijo(f, "UnoEETabControl1"), TabControl).TabPages
+                                                    lstPestanas.Add(pag.Text)
+                                                Next
+                                                strAncho = Hijo(f, "txtWidthId").Text
+                                                Hijo(f, "txtWidthId").Text = "95"
+                                                DirectCast(Hijo(f, "cmdOk"), Button).PerformClick()
+                                            End Sub)
+        AccionPropiedades(ctl)
+        Assert.Equal("80", strAncho)
+        Assert.Equal({"Command", "Id", "Lista", "Descripcíon"}, lstPestanas.ToArray())
+        Assert.Equal(95, ctl.WidthtxtId)
+    End Sub
+
+    ' Job 24: a control of no entity type gets no tab, and OK closes although the write fails.
+    <Fact>
+    Public Sub Propiedades_TipoAjenoSinPestanasYOkCierra()
+        Dim intPestanas As Integer = -1
+        Dim tmr = AlAbrir(Of frmProperties)(Sub(f)
+                                                intPestanas = DirectCast(Hijo(f, "UnoEETabControl1"), TabControl).TabPages.Count
+                                                DirectCast(Hijo(f, "cmdOk"), Button).PerformClick()
+                                            End Sub)
+        AccionPropiedades(New Button())
+        Assert.Equal(0, intPestanas)
+    End Sub
+
+    ' Job 18
+    <Fact>
+    Public Sub EntidadExt_ModoFijadoSeLeeYElBotonConsulta()
+        Dim ctl As New ctlEntidadExt With {.ForzarExista = False}
+        ctl.ModoEntidadExt = ctlEntidadExt.pubEnumEntidadExt.EnumEntidadRef
+        Assert.Equal(ctlEntidadExt.pubEnumEntidadExt.EnumEntidadRef, ctl.ModoEntidadExt)
+        Dim lstTipos As New List(Of Short), intPerdio As Integer
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short)
+                                             lstTipos.Add(t)
+                                             ctl.pubRecEntidad = Registros(CamposExt, 5, "T1", "02", "Tienda")
+                                         End Sub
+        AddHandler ctl.LostFocusId, Sub() intPerdio += 1
+        Dim frm = Mostrar(ctl)
+        Dim cmd = DirectCast(Hijo(ctl, "cmdEntidad"), Button)
+        cmd.PerformClick()
+        Assert.Equal({1S}, lstTipos.ToArray())
+        Assert.Equal("T1", ctl.ID) : Assert.Equal("02", ctl.Id_DetalleExt) : Assert.Equal("Tienda", ctl.Desc) : Assert.Equal(5, ctl.Rowid)
+        ' Leaving the button tells the host, as leaving the code box does.
+        cmd.Focus() : System.Windows.Forms.Application.DoEvents()
+        Dim intAntes = intPerdio
+        Hijo(ctl, "txtDesc").Focus() : System.Windows.Forms.Application.DoEvents()
+        Assert.Equal(intAntes + 1, intPerdio)
+        frm.Close()
+    End Sub
+
+    ' Job 18: a code the host does not find.
+    <Fact>
+    Public Sub EntidadExt_NoEncontradaAvisaEntidadNoExiste()
+        Dim ctl As New ctlEntidadExt With {.ForzarExista = False}
+        Dim intNoExiste As Integer
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.pubRecEntidad = Nothing
+        AddHandler ctl.EntidadNoExiste, Sub() intNoExiste += 1
+        Dim frm = Mostrar(ctl)
+        DirectCast(Hijo(ctl, "cmdEntidad"), Button).PerformClick()
+        Assert.Equal(1, intNoExiste)
+        Assert.Equal("", ctl.ID)
+        frm.Close()
+    End Sub
+
+    ' Jobs 17 and 22 (frmEntidadVb6): several assets, the second row is picked in the dialog.
+    <Fact>
+    Public Sub EntidadAF_VariasFilasSeEligenEnElDialogo()
+        Dim ctl As New ctlEntidadAF With {.ForzarExista = False}
+        Dim intSel As Integer
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.pubRecEntidad = Registros(CamposExt, 1, "AF-09", "0", "Torno", 2, "AF-10", "1", "Fresadora")
+        AddHandler ctl.EntidadSeleccionada, Sub() intSel += 1
+        Dim frm = Mostrar(ctl)
+        Dim tmr = AlAbrir(Of frmEntidadVb6)(Sub(f)
+                                                Dim grd = DirectCast(Hijo(f, "TDBGrid"), DataGridView)
+                                                grd.CurrentCell = grd.Rows(1).Cells(1)
+                                                DirectCast(Hijo(f, "cmdAceptar"), Button).PerformClick()
+                                            End Sub)
+        DirectCast(Hijo(ctl, "cmdEntidad"), Button).PerformClick()
+        Assert.Equal("AF-10", ctl.ID) : Assert.Equal("001", ctl.Id_Adicion) : Assert.Equal("Fresadora", ctl.Desc) : Assert.Equal(2, ctl.Rowid)
+        Assert.Equal(1, intSel)
+        Assert.Equal(ctlEntidadAF.pubEnumEntidadAF.EnumEntidadAF, ctl.ModoEntidad())
+        frm.Close()
+    End Sub
+
+    ' Jobs 21 and 22 (frmConsultaUnoee): typing "BO" finds the row, Aceptar returns it.
+    <Fact>
+    Public Sub Consulta_EstiloUnoEEBuscaYDevuelveLaFila()
+        Dim ctl As New cmdConsulta()
+        ctl.AdoRecordset = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá")
+        Dim intPost As Integer
+        AddHandler ctl.PostSet, Sub() intPost += 1
+        Dim frm = Mostrar(ctl)
+        Dim tmr = AlAbrir(Of frmConsultaUnoee)(Sub(f)
+                                                   Teclas(f, Keys.B, Keys.O)
+                                                   DirectCast(Hijo(f, "Command1"), Button).PerformClick()
+                                               End Sub)
+        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        Assert.Equal("t2", ctl.Tag) : Assert.Equal("BOG", ctl.Codigo) : Assert.Equal("Bogotá", ctl.Descripcion)
+        Assert.Equal(1, intPost)
+        frm.Close()
+    End Sub
+
+    ' Jobs 21 and 23 (frmConsultaPDV): the typed code picks the row; Escape cancels with empty values.
+    <Fact>
+    Public Sub Consulta_EstiloPDVBuscaYEscapeCancela()
+        Dim ctl As New cmdConsulta() With {.Estilo = clsGeneral.pubEnumEstilo.PDV}
+        Dim frm = Mostrar(ctl)
+        Dim tmr = AlAbrir(Of frmConsultaPDV)(Sub(f)
+                                                 Teclas(f, Keys.B, Keys.O)
+                                                 Teclas(f, Keys.Enter)
+                                             End Sub)
+        ctl.AdoRecordset = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá")
+        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        Assert.Equal("t2", ctl.Tag) : Assert.Equal("BOG", ctl.Codigo) : Assert.Equal("Bogotá", ctl.Descripcion)
+        tmr = AlAbrir(Of frmConsultaPDV)(Sub(f) f.GetType().GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New Message(), Keys.Escape}))
+        ctl.AdoRecordset = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá")
+        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        Assert.Equal("", ctl.Tag) : Assert.Equal("", ctl.Codigo) : Assert.Equal("", ctl.Descripcion)
+        frm.Close()
+    End Sub
+
+    ' Jobs 21 and 22 (frmConsulta): keys typed in the grid, Enter returns the row and leaves the
+    ' recordset on it.
+    <Fact>
+    Public Sub Consulta_EstiloVB6BuscaEnLaGrillaYEnterDevuelve()
+        Dim ctl As New cmdConsulta() With {.Estilo = clsGeneral.pubEnumEstilo.VB6}
+        Dim rs = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá", "t3", "CAL", "Cali")
+        ctl.AdoRecordset = rs
+        Dim frm = Mostrar(ctl)
+        Dim tmr = AlAbrir(Of frmConsulta)(Sub(f) Teclas(Hijo(f, "grdConsulta1"), Keys.C, Keys.Enter))
+        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        Assert.Equal("t3", ctl.Tag) : Assert.Equal("CAL", ctl.Codigo) : Assert.Equal("Cali", ctl.Descripcion)
+        Assert.Equal(3, rs.AbsolutePosition)
+        frm.Close()
+    End Sub
+
+    ' Job 23 (frmEntidadPDV, frmHerencia): Escape closes the touch dialog as a cancel.
+    <Fact>
+    Public Sub EntidadPDV_EscapeCierraComoCancelar()
+        Dim frmPdv As New frmEntidadPDV With {.pubAdoRecordset = Registros({"f_rowid", "f_id", "f_descripcion"}, 7, "A1", "Main", 9, "B2", "Bogotá")}
+        Dim intFilas As Integer = -1
+        Dim tmr = AlAbrir(Of frmEntidadPDV)(Sub(f)
+                                                Dim grd As Object = Hijo(f, "TDBGrid")
+                                                intFilas = grd.MainView.RowCount
+                                                f.GetType().GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New Message(), Keys.Escape})
+                                            End Sub)
+        frmPdv.ShowDialog()
+        Assert.Equal(2, intFilas)
+        Assert.False(frmPdv.pubBlnAceptarCancelar)
+    End Sub
+
+    ' Job 19: plate mode, a typed plate is looked up on leaving the box.
+    <Fact>
+    Public Sub EntidadVehiculo_MatriculaTecleadaSeConsulta()
+        Dim ctl As New ctlEntidadVehiculo With {.ForzarExista = False}
+        Dim lstModos As New List(Of ctlEntidadVehiculo.EnumVehiculoEntidad), intNoExiste As Integer
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Integer, ByRef modo As ctlEntidadVehiculo.EnumVehiculoEntidad)
+                                             lstModos.Add(modo)
+                                             ctl.pubRecEntidad = If(ctl.ID = "ABC123", Registros({"f_rowid", "f_id", "f_descripcion"}, 31, "ABC123", "Camión"), Nothing)
+                                         End Sub
+        AddHandler ctl.EntidadNoExiste, Sub() intNoExiste += 1
+        Dim frm = Mostrar(ctl)
+        DirectCast(Hijo(ctl, "cmdCambiarEntidad"), Button).PerformClick()
+        Assert.Equal(ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula, ctl.ModoEntidad())
+        For Each strPlaca In {"XYZ999", "ABC123"}
+            Hijo(ctl, "txtID").Focus() : System.Windows.Forms.Application.DoEvents()
+            Hijo(ctl, "txtID").Text = strPlaca
+            Hijo(ctl, "cmdEntidad").Focus() : System.Windows.Forms.Application.DoEvents()
+        Next
+        Assert.Equal({ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula, ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula}, lstModos.ToArray())
+        Assert.Equal(1, intNoExiste)
+        Assert.Equal("ABC123", ctl.ID) : Assert.Equal("Camión", ctl.Desc) : Assert.Equal(31, ctl.Rowid)
+        frm.Close()
+    End Sub
+
+    ' Job 20: two staff members added through the search window, the first removed through the
+    ' removal window; the three lists keep the same positions.
+    <Fact>
+    Public Sub EntidadFuncionario_AgregaYQuitaFuncionarios()
+        Dim ctl As New ctlEntidadFuncionario()
+        ctl.pubRecEntidad = Registros({"f_rowid_tercero", "f_id", "f_nombre_tercero"}, 11, "F1", "Ana Gómez", 17, "F7", "Luis Pérez", 23, "F9", "Marta Ríos")
+        Dim frm = Mostrar(ctl)
+        For Each strBusca In {"luis", "ana", "luis"}
+            DirectCast(Hijo(ctl, "btnMas"), Button).PerformClick()
+            Dim frmBuscar = System.Windows.Forms.Application.OpenForms.OfType(Of frmEntidadFuncBuscar)().Last()
+            Hijo(frmBuscar, "txtBuscarFunc").Text = strBusca
+            Teclas(Hijo(frmBuscar, "txtBuscarFunc"), Keys.S)
+            DirectCast(Hijo(frmBuscar, "btnAceptar"), Button).PerformClick()
+        Next
+        Assert.Equal("Luis Pérez;Ana Gómez", Hijo(ctl, "txtFunc").Text)
+        Assert.Equal("17;11", ctl.pubStrRowidTercero) : Assert.Equal("F7;F1", ctl.pubStrIdFuncionarios)
+        DirectCast(Hijo(ctl, "btnMenos"), Button).PerformClick()
+        Dim frmQuitar = System.Windows.Forms.Application.OpenForms.OfType(Of frmEntidadFuncEliminar)().Last()
+        Dim grd = DirectCast(Hijo(frmQuitar, "grdFuncionarios"), DataGridView)
+        grd.Rows(0).Cells(0).Value = 1
+        DirectCast(Hijo(frmQuitar, "btnAceptar"), Button).PerformClick()
+        Assert.Equal("Ana Gómez", Hijo(ctl, "txtFunc").Text)
+        Assert.Equal("11", ctl.pubStrRowidTercero) : Assert.Equal("F1", ctl.pubStrIdFuncionarios)
+        frm.Close()
+    End Sub
+End Class
