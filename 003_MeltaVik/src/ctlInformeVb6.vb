@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports UNOEEGeneral
 
-Partial Class ctlInformeVb6
+Partial Public Class ctlInformeVb6
     Implements IControlVb6
 
     ''' <summary>

@@ -102,7 +102,7 @@ Partial Public Class ctlMonitorConsultasVb6
     End Property
     ''' <summary>
     ''' Handlers below receive ByVal copies, so any value a listener writes back into these ByRef
-    ''' arguments stays in that copy and is not passed on to the base control's event.
+    ''' arguments stays in that copy; only LeerPermisoLocalExt's cancel flag goes back to the base control.
     ''' </summary>
     Public Event ClickNavegador_vb6(ByRef pvLngRow As Long)
     Public Event ClickRefrescar_vb6(ByRef pvObjCtlActivo As Object, ByRef pvStrIdNodo As String)

@@ -136,14 +136,11 @@ L0:
         On Error GoTo L0
         Dim intIndColumna As Integer
         Dim strAliasEstructura As String
-        Dim blnNoShowDecimales As Boolean = False
         With fgSelectorDecimal
             ' Row 0 is the initial row set in the designer, not a column entry.
             For intIndColumna = 1 To .Rows.Count - 1
                 strAliasEstructura = .GetData(intIndColumna, EnumCol.EnumColAlias)
                 If Me.pubCtlFlexInterno.pubObjEstructuraConsulta.BuscarEstructura(strAliasEstructura) Then
-                    blnNoShowDecimales = CBool(Val(.GetData(intIndColumna, EnumCol.EnumColDecimales)))
-                    .SetData(intIndColumna, EnumCol.EnumColDecimales, blnNoShowDecimales)
                     ' The new count is stored in the record before FormatoColumna gets that
                     ' record, so the format is built from the updated value.
                     Me.pubCtlFlexInterno.pubObjEstructuraConsulta.pubRecEstructura.Fields("nro_decimal").Value = Val(.GetData(intIndColumna, EnumCol.EnumColDecimales))
