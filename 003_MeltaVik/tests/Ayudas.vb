@@ -2,12 +2,31 @@ Imports Xunit
 
 ' WinForms state is shared, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: Ayudas.LimpiarAlTerminar>
 
 ''' <summary>
 ''' What the tests do as a user or a host would: put a control on a shown form, and answer a
 ''' dialog that the library opens with ShowDialog or MsgBox from inside its modal loop.
 ''' </summary>
 Public Module Ayudas
+
+    Private ReadOnly prvLstTimers As New List(Of Timer)
+
+    ''' <summary>
+    ''' After each test: stops the dialog answers it armed and closes the forms it left open, so
+    ''' none of them acts on the next test's dialogs.
+    ''' </summary>
+    Public Class LimpiarAlTerminarAttribute
+        Inherits Sdk.BeforeAfterTestAttribute
+
+        Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
+            prvLstTimers.ForEach(Sub(tmr) tmr.Dispose())
+            prvLstTimers.Clear()
+            For Each frm As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
+                frm.Dispose()
+            Next
+        End Sub
+    End Class
 
     ''' <summary>Places the control on a new form, shows it and lets it handle its messages.</summary>
     Public Function Mostrar(ctl As Control, Optional ancho As Integer = 640, Optional alto As Integer = 480) As Form
@@ -42,6 +61,7 @@ Public Module Ayudas
     ''' </summary>
     Public Function AlAbrir(Of T As Form)(accion As Action(Of T), Optional condicion As Func(Of Form, Boolean) = Nothing) As Timer
         Dim tmr As New Timer With {.Interval = 50}
+        prvLstTimers.Add(tmr)
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In System.Windows.Forms.Application.OpenForms
                                      If TypeOf frm Is T AndAlso frm.Visible AndAlso (condicion Is Nothing OrElse condicion(frm)) Then
@@ -53,6 +73,20 @@ Public Module Ayudas
                              End Sub
         tmr.Start()
         Return tmr
+    End Function
+
+    ''' <summary>
+    ''' Answers the next file dialog (Mono's inner DialogForm). That dialog makes thumbnails of the
+    ''' images it lists on another thread, and closing it meanwhile deadlocks: it is answered once it
+    ''' has been open for 1.5 s.
+    ''' </summary>
+    Public Function AlAbrirDialogoArchivo(accion As Action(Of Form)) As Timer
+        Dim dtmVisto As Date = Date.MinValue
+        Return AlAbrir(Of Form)(accion, Function(frm)
+                                            If frm.GetType().Name <> "DialogForm" Then Return False
+                                            If dtmVisto = Date.MinValue Then dtmVisto = Now
+                                            Return (Now - dtmVisto).TotalMilliseconds >= 1500
+                                        End Function)
     End Function
 
     ''' <summary>Closes the next message box that opens and hands back its text.</summary>

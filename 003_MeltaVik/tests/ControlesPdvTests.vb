@@ -66,11 +66,11 @@ Public Class ControlesPdvTests
 
     ''' <summary>Answers the next file dialog: types the path and presses Open, or cancels when ruta is Nothing.</summary>
     Private Shared Function ElegirArchivo(ruta As String) As Timer
-        Return AlAbrir(Of Form)(Sub(frm)
+        Return AlAbrirDialogoArchivo(Sub(frm)
                                     If ruta Is Nothing Then frm.Close() : Return
                                     Buscar(Of ComboBox)(frm, Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
                                     Buscar(Of Button)(frm, Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                End Sub, Function(frm) frm.GetType().Name = "DialogForm")
+                                End Sub)
     End Function
 #End Region
 
@@ -146,6 +146,7 @@ Public Class ControlesPdvTests
         Assert.Contains("2.00 MB", msgs.Single())
         Assert.Equal("", Buscar(Of TextBox)(foto).Text)
         frm.Close()
+        IO.File.Delete(grande)
     End Sub
 
     ' Job 70
