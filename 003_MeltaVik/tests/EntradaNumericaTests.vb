@@ -286,6 +286,25 @@ Public Class EntradaNumericaTests
         Assert.Equal(Left(Environment.UserName, 32), LeerNombreUsuario())
     End Sub
 
+    <Fact> ' Job 90 (issue 4): CloneManual copies the structure and the rows into a new recordset.
+    Public Sub Vb6_CloneManualCopiaEstructuraYFilas()
+        Dim rs As New UnoEEDatos.clsRecordset()
+        rs.Fields.Append("id", DbType.String, 10)
+        rs.Fields.Append("valor", DbType.Decimal, 8)
+        rs.Open()
+        rs.AddNew({"id", "valor"}, {"A1", 1.5D})
+        rs.AddNew({"id", "valor"}, {"B2", 7D})
+        Dim clon As UnoEEDatos.clsRecordset = Modulo("ModFlexGrid", "CloneManual", rs)
+        Assert.True(rs.EOF)
+        Assert.Equal(2, clon.RecordCount)
+        clon.MoveLast()
+        Assert.Equal("B2", clon.Fields("id").Value)
+        Assert.Equal(7D, clon.Fields("valor").Value)
+        clon.Fields("valor").Value = 9D
+        rs.MoveLast()
+        Assert.Equal(7D, rs.Fields("valor").Value)
+    End Sub
+
     <Fact> ' Job 91
     Public Sub Entidad_EnvioDeTabMueveElFocoYSoloNumeros()
         Dim txt1 As New TextBox(), txt2 As New TextBox With {.Top = 30}
