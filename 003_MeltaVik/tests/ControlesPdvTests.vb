@@ -430,14 +430,19 @@ Public Class ControlesPdvTests
         frm.Close()
     End Sub
 
-    ' Job 83
+    ' Job 83: a tap on A types A into the focused box; the close key tells the container, unless hidden.
     <Fact>
     Public Sub TecladoAlfabetico_CierreAvisaAlContenedorSalvoOculto()
         Dim tec As New ctlTecladoAlfabetico With {.Dock = DockStyle.Bottom, .Height = 250}, cierres As Integer
         AddHandler tec.CerrarContenedor, Sub() cierres += 1
         Dim frm As Form = Mostrar(tec, 800, 400)
+        Dim txt As New TextBox With {.Dock = DockStyle.Top}
+        frm.Controls.Add(txt)
+        txt.Focus()
         Dim Tecla = Function(t As pubEnumTeclasDisponibles) Buscar(Of UnoEELabel)(tec, Function(x) x.Tag IsNot Nothing AndAlso CStr(x.Tag) = CStr(CInt(t)))
         Invocar(Tecla(pubEnumTeclasDisponibles.LETRA_A), "OnMouseDown", Raton())
+        System.Windows.Forms.Application.DoEvents()
+        Assert.Equal("A", txt.Text.ToUpper())
         Invocar(Tecla(pubEnumTeclasDisponibles.OPERACION_CERRAR), "OnMouseDown", Raton())
         Assert.Equal(1, cierres)
         tec.OcultarCierre = True
