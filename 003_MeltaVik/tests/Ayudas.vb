@@ -28,6 +28,20 @@ Public Module Ayudas
         End Sub
     End Class
 
+    ''' <summary>The control named strNombre under padre, found as a user finds it on screen (the designers' controls are Friend).</summary>
+    Public Function Hallar(padre As Control, strNombre As String) As Control
+        Return padre.Controls.Find(strNombre, True)(0)
+    End Function
+
+    Public Function Hallar(Of T As Control)(padre As Control, strNombre As String) As T
+        Return DirectCast(Hallar(padre, strNombre), T)
+    End Function
+
+    ''' <summary>A member of one of the library's Friend modules (ModEntidad, ModFlexGrid...), called by name as its controls call it.</summary>
+    Public Function Modulo(strModulo As String, strMetodo As String, ParamArray args() As Object) As Object
+        Return GetType(MeltaVik.FPS).Assembly.GetType("MeltaVik." & strModulo).GetMethod(strMetodo).Invoke(Nothing, args)
+    End Function
+
     ''' <summary>Places the control on a new form, shows it and lets it handle its messages.</summary>
     Public Function Mostrar(ctl As Control, Optional ancho As Integer = 640, Optional alto As Integer = 480) As Form
         Dim frm As New Form With {.Width = ancho, .Height = alto, .ShowInTaskbar = False}

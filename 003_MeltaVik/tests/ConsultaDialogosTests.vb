@@ -6,11 +6,6 @@ Imports WinApp = System.Windows.Forms.Application
 ' navigators, report selector, query monitor, print document and the "preparing" notice; issue 11 resources.
 Public Class ConsultaDialogosTests
 
-    ' The designer's controls are Friend: a test finds them by name, as a user finds them on screen.
-    Private Shared Function Hallar(padre As Control, strNombre As String) As Control
-        Return padre.Controls.Find(strNombre, True)(0)
-    End Function
-
     ' Clicks a button and hands back the text of any message box it opened (closed, so the test never blocks).
     Private Shared Function Clic(padre As Control, strNombre As String) As List(Of String)
         Dim msgs As New List(Of String), tm = CerrarMensaje(msgs)
@@ -18,10 +13,6 @@ Public Class ConsultaDialogosTests
         WinApp.DoEvents()
         tm.Stop()
         Return msgs
-    End Function
-
-    Private Shared Function Modulo(strModulo As String, strMetodo As String, ParamArray args() As Object) As Object
-        Return GetType(ctlFormula).Assembly.GetType("MeltaVik." & strModulo).GetMethod(strMetodo).Invoke(Nothing, args)
     End Function
 
     Private Shared Function Recordset(campos As String(), ParamArray filas As Object()()) As clsRecordset

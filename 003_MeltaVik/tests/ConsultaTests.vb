@@ -406,10 +406,6 @@ Public Class ConsultaTests
         Assert.False(flexFiltro.Visible)
     End Sub
 
-    Private Shared Function Hallar(Of T As Control)(frm As Control, strNombre As String) As T
-        Return DirectCast(frm.Controls.Find(strNombre, True)(0), T)
-    End Function
-
     ' Raises a protected input handler (OnMouseDown, OnKeyDown, OnClick...) of a control, as the user's mouse or key does.
     Private Shared Sub Entrada(ctl As Control, strMetodo As String, objArgs As EventArgs)
         GetType(Control).GetMethod(strMetodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {objArgs})

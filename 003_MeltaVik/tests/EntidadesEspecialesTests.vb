@@ -32,10 +32,6 @@ Public Class EntidadesEspecialesTests
         Next
     End Sub
 
-    Private Shared Function Hijo(ctl As Control, strNombre As String) As Control
-        Return ctl.Controls.Find(strNombre, True)(0)
-    End Function
-
     ' The smart tag's "Properties" action, as the designer runs it (late bound: the tests do not
     ' reference System.Design).
     Private Shared Sub AccionPropiedades(componente As Object)
@@ -52,12 +48,12 @@ Public Class EntidadesEspecialesTests
         ctl.WidthtxtId = 80
         Dim lstPestanas As New List(Of String), strAncho As String = Nothing
         Dim tmr = AlAbrir(Of frmProperties)(Sub(f)
-                                                For Each pag As TabPage In DirectCast(Hijo(f, "UnoEETabControl1"), TabControl).TabPages
+                                                For Each pag As TabPage In DirectCast(Hallar(f, "UnoEETabControl1"), TabControl).TabPages
                                                     lstPestanas.Add(pag.Text)
                                                 Next
-                                                strAncho = Hijo(f, "txtWidthId").Text
-                                                Hijo(f, "txtWidthId").Text = "95"
-                                                DirectCast(Hijo(f, "cmdOk"), Button).PerformClick()
+                                                strAncho = Hallar(f, "txtWidthId").Text
+                                                Hallar(f, "txtWidthId").Text = "95"
+                                                DirectCast(Hallar(f, "cmdOk"), Button).PerformClick()
                                             End Sub)
         AccionPropiedades(ctl)
         Assert.Equal("80", strAncho)
@@ -70,8 +66,8 @@ Public Class EntidadesEspecialesTests
     Public Sub Propiedades_TipoAjenoSinPestanasYOkCierra()
         Dim intPestanas As Integer = -1
         Dim tmr = AlAbrir(Of frmProperties)(Sub(f)
-                                                intPestanas = DirectCast(Hijo(f, "UnoEETabControl1"), TabControl).TabPages.Count
-                                                DirectCast(Hijo(f, "cmdOk"), Button).PerformClick()
+                                                intPestanas = DirectCast(Hallar(f, "UnoEETabControl1"), TabControl).TabPages.Count
+                                                DirectCast(Hallar(f, "cmdOk"), Button).PerformClick()
                                             End Sub)
         AccionPropiedades(New Button())
         Assert.Equal(0, intPestanas)
@@ -90,14 +86,14 @@ Public Class EntidadesEspecialesTests
                                          End Sub
         AddHandler ctl.LostFocusId, Sub() intPerdio += 1
         Dim frm = Mostrar(ctl)
-        Dim cmd = DirectCast(Hijo(ctl, "cmdEntidad"), Button)
+        Dim cmd = DirectCast(Hallar(ctl, "cmdEntidad"), Button)
         cmd.PerformClick()
         Assert.Equal({1S}, lstTipos.ToArray())
         Assert.Equal("T1", ctl.ID) : Assert.Equal("02", ctl.Id_DetalleExt) : Assert.Equal("Tienda", ctl.Desc) : Assert.Equal(5, ctl.Rowid)
         ' Leaving the button tells the host, as leaving the code box does.
         cmd.Focus() : System.Windows.Forms.Application.DoEvents()
         Dim intAntes = intPerdio
-        Hijo(ctl, "txtDesc").Focus() : System.Windows.Forms.Application.DoEvents()
+        Hallar(ctl, "txtDesc").Focus() : System.Windows.Forms.Application.DoEvents()
         Assert.Equal(intAntes + 1, intPerdio)
         frm.Close()
     End Sub
@@ -110,7 +106,7 @@ Public Class EntidadesEspecialesTests
         AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.pubRecEntidad = Nothing
         AddHandler ctl.EntidadNoExiste, Sub() intNoExiste += 1
         Dim frm = Mostrar(ctl)
-        DirectCast(Hijo(ctl, "cmdEntidad"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "cmdEntidad"), Button).PerformClick()
         Assert.Equal(1, intNoExiste)
         Assert.Equal("", ctl.ID)
         frm.Close()
@@ -125,11 +121,11 @@ Public Class EntidadesEspecialesTests
         AddHandler ctl.EntidadSeleccionada, Sub() intSel += 1
         Dim frm = Mostrar(ctl)
         Dim tmr = AlAbrir(Of frmEntidadVb6)(Sub(f)
-                                                Dim grd = DirectCast(Hijo(f, "TDBGrid"), DataGridView)
+                                                Dim grd = DirectCast(Hallar(f, "TDBGrid"), DataGridView)
                                                 grd.CurrentCell = grd.Rows(1).Cells(1)
-                                                DirectCast(Hijo(f, "cmdAceptar"), Button).PerformClick()
+                                                DirectCast(Hallar(f, "cmdAceptar"), Button).PerformClick()
                                             End Sub)
-        DirectCast(Hijo(ctl, "cmdEntidad"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "cmdEntidad"), Button).PerformClick()
         Assert.Equal("AF-10", ctl.ID) : Assert.Equal("001", ctl.Id_Adicion) : Assert.Equal("Fresadora", ctl.Desc) : Assert.Equal(2, ctl.Rowid)
         Assert.Equal(1, intSel)
         Assert.Equal(ctlEntidadAF.pubEnumEntidadAF.EnumEntidadAF, ctl.ModoEntidad())
@@ -146,9 +142,9 @@ Public Class EntidadesEspecialesTests
         Dim frm = Mostrar(ctl)
         Dim tmr = AlAbrir(Of frmConsultaUnoee)(Sub(f)
                                                    Teclas(f, Keys.B, Keys.O)
-                                                   DirectCast(Hijo(f, "Command1"), Button).PerformClick()
+                                                   DirectCast(Hallar(f, "Command1"), Button).PerformClick()
                                                End Sub)
-        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "command1"), Button).PerformClick()
         Assert.Equal("t2", ctl.Tag) : Assert.Equal("BOG", ctl.Codigo) : Assert.Equal("Bogotá", ctl.Descripcion)
         Assert.Equal(1, intPost)
         frm.Close()
@@ -164,11 +160,11 @@ Public Class EntidadesEspecialesTests
                                                  Teclas(f, Keys.Enter)
                                              End Sub)
         ctl.AdoRecordset = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá")
-        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "command1"), Button).PerformClick()
         Assert.Equal("t2", ctl.Tag) : Assert.Equal("BOG", ctl.Codigo) : Assert.Equal("Bogotá", ctl.Descripcion)
         tmr = AlAbrir(Of frmConsultaPDV)(Sub(f) f.GetType().GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New Message(), Keys.Escape}))
         ctl.AdoRecordset = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá")
-        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "command1"), Button).PerformClick()
         Assert.Equal("", ctl.Tag) : Assert.Equal("", ctl.Codigo) : Assert.Equal("", ctl.Descripcion)
         frm.Close()
     End Sub
@@ -181,8 +177,8 @@ Public Class EntidadesEspecialesTests
         Dim rs = Registros({"f_tag", "f_codigo", "f_desc"}, "t1", "MED", "Medellín", "t2", "BOG", "Bogotá", "t3", "CAL", "Cali")
         ctl.AdoRecordset = rs
         Dim frm = Mostrar(ctl)
-        Dim tmr = AlAbrir(Of frmConsulta)(Sub(f) Teclas(Hijo(f, "grdConsulta1"), Keys.C, Keys.Enter))
-        DirectCast(Hijo(ctl, "command1"), Button).PerformClick()
+        Dim tmr = AlAbrir(Of frmConsulta)(Sub(f) Teclas(Hallar(f, "grdConsulta1"), Keys.C, Keys.Enter))
+        DirectCast(Hallar(ctl, "command1"), Button).PerformClick()
         Assert.Equal("t3", ctl.Tag) : Assert.Equal("CAL", ctl.Codigo) : Assert.Equal("Cali", ctl.Descripcion)
         Assert.Equal(3, rs.AbsolutePosition)
         frm.Close()
@@ -194,7 +190,7 @@ Public Class EntidadesEspecialesTests
         Dim frmPdv As New frmEntidadPDV With {.pubAdoRecordset = Registros({"f_rowid", "f_id", "f_descripcion"}, 7, "A1", "Main", 9, "B2", "Bogotá")}
         Dim intFilas As Integer = -1
         Dim tmr = AlAbrir(Of frmEntidadPDV)(Sub(f)
-                                                Dim grd As Object = Hijo(f, "TDBGrid")
+                                                Dim grd As Object = Hallar(f, "TDBGrid")
                                                 intFilas = grd.MainView.RowCount
                                                 f.GetType().GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New Message(), Keys.Escape})
                                             End Sub)
@@ -214,12 +210,12 @@ Public Class EntidadesEspecialesTests
                                          End Sub
         AddHandler ctl.EntidadNoExiste, Sub() intNoExiste += 1
         Dim frm = Mostrar(ctl)
-        DirectCast(Hijo(ctl, "cmdCambiarEntidad"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "cmdCambiarEntidad"), Button).PerformClick()
         Assert.Equal(ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula, ctl.ModoEntidad())
         For Each strPlaca In {"XYZ999", "ABC123"}
-            Hijo(ctl, "txtID").Focus() : System.Windows.Forms.Application.DoEvents()
-            Hijo(ctl, "txtID").Text = strPlaca
-            Hijo(ctl, "cmdEntidad").Focus() : System.Windows.Forms.Application.DoEvents()
+            Hallar(ctl, "txtID").Focus() : System.Windows.Forms.Application.DoEvents()
+            Hallar(ctl, "txtID").Text = strPlaca
+            Hallar(ctl, "cmdEntidad").Focus() : System.Windows.Forms.Application.DoEvents()
         Next
         Assert.Equal({ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula, ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula}, lstModos.ToArray())
         Assert.Equal(1, intNoExiste)
@@ -235,20 +231,20 @@ Public Class EntidadesEspecialesTests
         ctl.pubRecEntidad = Registros({"f_rowid_tercero", "f_id", "f_nombre_tercero"}, 11, "F1", "Ana Gómez", 17, "F7", "Luis Pérez", 23, "F9", "Marta Ríos")
         Dim frm = Mostrar(ctl)
         For Each strBusca In {"luis", "ana", "luis"}
-            DirectCast(Hijo(ctl, "btnMas"), Button).PerformClick()
+            DirectCast(Hallar(ctl, "btnMas"), Button).PerformClick()
             Dim frmBuscar = System.Windows.Forms.Application.OpenForms.OfType(Of frmEntidadFuncBuscar)().Last()
-            Hijo(frmBuscar, "txtBuscarFunc").Text = strBusca
-            Teclas(Hijo(frmBuscar, "txtBuscarFunc"), Keys.S)
-            DirectCast(Hijo(frmBuscar, "btnAceptar"), Button).PerformClick()
+            Hallar(frmBuscar, "txtBuscarFunc").Text = strBusca
+            Teclas(Hallar(frmBuscar, "txtBuscarFunc"), Keys.S)
+            DirectCast(Hallar(frmBuscar, "btnAceptar"), Button).PerformClick()
         Next
-        Assert.Equal("Luis Pérez;Ana Gómez", Hijo(ctl, "txtFunc").Text)
+        Assert.Equal("Luis Pérez;Ana Gómez", Hallar(ctl, "txtFunc").Text)
         Assert.Equal("17;11", ctl.pubStrRowidTercero) : Assert.Equal("F7;F1", ctl.pubStrIdFuncionarios)
-        DirectCast(Hijo(ctl, "btnMenos"), Button).PerformClick()
+        DirectCast(Hallar(ctl, "btnMenos"), Button).PerformClick()
         Dim frmQuitar = System.Windows.Forms.Application.OpenForms.OfType(Of frmEntidadFuncEliminar)().Last()
-        Dim grd = DirectCast(Hijo(frmQuitar, "grdFuncionarios"), DataGridView)
+        Dim grd = DirectCast(Hallar(frmQuitar, "grdFuncionarios"), DataGridView)
         grd.Rows(0).Cells(0).Value = 1
-        DirectCast(Hijo(frmQuitar, "btnAceptar"), Button).PerformClick()
-        Assert.Equal("Ana Gómez", Hijo(ctl, "txtFunc").Text)
+        DirectCast(Hallar(frmQuitar, "btnAceptar"), Button).PerformClick()
+        Assert.Equal("Ana Gómez", Hallar(ctl, "txtFunc").Text)
         Assert.Equal("11", ctl.pubStrRowidTercero) : Assert.Equal("F1", ctl.pubStrIdFuncionarios)
         frm.Close()
     End Sub

@@ -21,11 +21,6 @@ Public Class EntradaNumericaTests
         prvLstFormas.ForEach(Sub(f) f.Dispose())
     End Sub
 
-    ' ModEntidad and ModFlexGrid are Friend modules: called by name, as the library's controls call them.
-    Private Shared Function Modulo(strModulo As String, strMetodo As String, ParamArray args() As Object) As Object
-        Return GetType(ctlDinero).Assembly.GetType("MeltaVik." & strModulo).GetMethod(strMetodo).Invoke(Nothing, args)
-    End Function
-
     ' Puts ctl on a shown form beside a text box that takes the focus when the user leaves ctl.
     Private Function Salida(ctl As Control) As TextBox
         Dim txt As New TextBox With {.Top = 60}
