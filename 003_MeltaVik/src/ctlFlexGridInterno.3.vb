@@ -233,7 +233,7 @@ DescError:
 
                     ' Releases the mouse capture so mouse messages are no longer held by the grid
                     ' while the label is dragged.
-                    ReleaseCapture()
+                    flexConsulta.Capture = False
                 End If
             End If
         End If

@@ -132,6 +132,53 @@ Public Class ConsultaTests
         Assert.Equal(4, strLineas.Length)
     End Sub
 
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (d As IntPtr, intPantalla As Integer, x As Integer, y As Integer, intDemora As Integer) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (d As IntPtr, intBoton As Integer, blnPresionado As Boolean, intDemora As Integer) As Integer
+    Private Declare Function XFlush Lib "libX11" (d As IntPtr) As Integer
+
+    ' The real mouse on the X display: moves to a point of ctl (or presses/releases button 3, the right one) and lets the forms handle it.
+    Private Shared Sub Raton(ctl As Control, x As Integer, y As Integer, Optional blnPresionar As Boolean? = Nothing)
+        Dim dsp As IntPtr = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim ptPantalla = ctl.PointToScreen(New Point(x, y))
+        XTestFakeMotionEvent(dsp, -1, ptPantalla.X, ptPantalla.Y, 0)
+        If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, 3, blnPresionar.Value, 0)
+        XFlush(dsp)
+        For i = 1 To 10
+            Threading.Thread.Sleep(20)
+            System.Windows.Forms.Application.DoEvents()
+        Next
+    End Sub
+
+    ' Job 25 (issue 19): a right press on the Ciudad header, a drag to the group bar and a release group the rows
+    ' by city with subtotals and the grand total; "Desagrupar" removes the group.
+    <Fact>
+    Public Sub Agrupar_ArrastrandoTituloConBotonDerecho()
+        Dim rsDatos As New clsRecordset
+        For Each strCampo In {"codigo", "producto", "ciudad"}
+            rsDatos.Fields.Append(strCampo, DbType.String, 20)
+        Next
+        rsDatos.Fields.Append("valor", DbType.Decimal)
+        rsDatos.Open()
+        For Each objFila As Object() In {({"A1", "Café", "Bogotá", 1500D}), ({"B2", "Pan", "Cali", 250.5D}), ({"C3", "Té", "Bogotá", 4200D}), ({"D4", "Sal", "Cali", 100D})}
+            rsDatos.AddNew({"codigo", "producto", "ciudad", "valor"}, objFila)
+        Next
+        rsDatos.MoveFirst()
+        Dim ctl = Consulta(Nothing, Estructura({"codigo", "Código", 1, 0}, {"producto", "Producto", 1, 0}, {"ciudad", "Ciudad", 1, 0}, {"valor", "Valor", 4, 2}), rsDatos)
+        Dim flex = ctl.pubVSFlexConsulta
+        ' The total rows: the group's (or grand total's) label and its "valor" cell.
+        Dim Totales = Function() Enumerable.Range(1, flex.Rows.Count - 1).Where(Function(r) flex.Rows(r).IsNode).Select(Function(r) String.Join("", {1, 2}.Select(Function(c) CStr(flex.GetDataDisplay(r, c)))).Trim() & " " & CStr(flex.GetDataDisplay(r, 4))).ToList()
+        Raton(flex, flex.Cols(3).Left + 10, 5, True)
+        For intPaso = 0 To 40 Step 10
+            Raton(flex, flex.Cols(3).Left + 10 - intPaso, 5 - intPaso)
+        Next
+        Raton(flex, flex.Cols(3).Left - 30, -35, False)
+        Assert.Equal({"Bogotá $5,700.00", "Cali $350.50", "Gran total $6,050.50"}, Totales())
+        Boton(ctl, "bDesagrupar")
+        Assert.Equal({"Gran total $6,050.50"}, Totales())
+        Assert.Equal(6, flex.Rows.Count)
+        Assert.DoesNotContain(Controles(ctl), Function(c) c.Name = "picGrupo1")
+    End Sub
+
     ' Job 26 (issues 7, 10, 12): csv, xls and pdf files hold the visible cells; opening Excel throws nothing out of the export.
     <Fact>
     Public Sub Exportar_CsvXlsPdfEscribenLasCeldasVisibles()
