@@ -37,6 +37,7 @@ Public Class ctlGridKDS
   ''' </summary>
   Public prvIntAlturaHeader As Int32 = 90
   Public prvIntAlturaFooter As Int32 = 90
+  Private prvBlnAlturaFooterCalculada As Boolean
   Private prvIntAlturaFila As Int32
   Public pubGuidDoctoKDS As System.Guid
   Private prvClrSelectionBackColorGotFocus As Color = Color.White
@@ -172,6 +173,8 @@ Public Class ctlGridKDS
   End Function
   Private Sub calcultarAlturaFooter()
     Try
+      If prvBlnAlturaFooterCalculada Then Exit Sub
+      prvBlnAlturaFooterCalculada = True
       ' Both halves of the first test reduce to "no locator". The footer keeps its full height
       ' only when a locator and a table are both present; otherwise it becomes 60% (90 becomes
       ' 54).
@@ -205,6 +208,7 @@ Public Class ctlGridKDS
   ''' </summary>
   Public Sub AsignarTamano(pvShtIndSize As pubEnumSize)
     prvShtIndSize = pvShtIndSize
+    prvBlnAlturaFooterCalculada = False
 
     Select Case prvShtIndSize
       Case pubEnumSize.Normal

@@ -327,6 +327,9 @@ Public Class ControlesPdvTests
         Assert.Equal("2   Hamburguesa", kds.grdComanda.Rows(0).Cells(1).Value)
         Assert.Equal("    Extra Queso X 2", kds.grdComanda.Rows(1).Cells(1).Value)
         Assert.Equal(Color.Red, kds.grdComanda.BackgroundColor)
+        ' Job 78: the same ticket gives the same size on every call.
+        kds.pubIntAnchoGrid = 270
+        Assert.Equal(kds.calcularTamano(), kds.calcularTamano())
         ' A description column of zero width gives 0.
         kds.pubIntAnchoGrid = 30
         Assert.Equal(0, kds.calcularTamano())
