@@ -220,6 +220,7 @@ Public Class ctlMapaMesas
                 End While
                 ' New records raise RecordAdded, and ItemAdicionado reads whichever record is
                 ' current. The recordset must be positioned on the new row when the event fires.
+                RemoveHandler prvRstDatasourceExt.RecordAdded, AddressOf ItemAdicionado
                 AddHandler prvRstDatasourceExt.RecordAdded, AddressOf ItemAdicionado
 
             End If

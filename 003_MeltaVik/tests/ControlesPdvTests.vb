@@ -411,6 +411,10 @@ Public Class ControlesPdvTests
         clicEn = ""
         Invocar(Buscar(Of Label)(mesas(3), Function(x) x.Text = "Mesa 4"), "OnMouseClick", Raton())
         Assert.Equal("", clicEn)
+        ' A recordset bound again adds one table per AddNew.
+        mapa.DataSourceExt = rst
+        rst.AddNew("f_id,f_tipo,f_etiqueta,f_posicion_x,f_posicion_y,f_tam_alto,f_tam_ancho,f_icono,f_color".Split(","c), {"M5", CShort(1), "Mesa 5", 0.8, 0.1, 0.2, 0.15, DBNull.Value, Color.Green})
+        Assert.Single(mapa.Controls.Find("M5", True))
         frm.Close()
     End Sub
 
