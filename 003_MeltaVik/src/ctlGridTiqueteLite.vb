@@ -185,11 +185,11 @@ Public Class ctlGridTiqueteLite
         Do While Not (pvRecFilas.EOF())
             Dim prvObjFila As New ctlItemTiquete
             If pvTipoItem = pubEnumTipoItem.Item Then
-                Dim pvStrCantidadComplete As String = "          " & UnoEEGeneral.clsGenerales.GblFormat(pvRecFilas.Fields(pvStrColCant1).Value, Me.pubStrFormatoCantidad)
-                ' When the pvStrColDesc value is above zero, a point and zeros are appended; a
-                ' pvStrColDecim of 2 gives ".00".
-                Dim pvStrDecimales As String = IIf(pvRecFilas.Fields(pvStrColDesc).Value > 0, "." & StrDup(pvRecFilas.Fields(pvStrColDecim).Value, "0"), "")
-                Dim pvStrPrecio As String = pvStrCantidadComplete & pvStrDecimales & " x " & UnoEEGeneral.clsGenerales.GblFormat(pvRecFilas.Fields(pvStrColPrecio).Value, Me.pubStrformatoUnidad)
+                ' When the pvStrColDecim value is above zero, a point and zeros are appended to the
+                ' quantity format; a pvStrColDecim of 2 gives ".00".
+                Dim pvStrDecimales As String = IIf(pvRecFilas.Fields(pvStrColDecim).Value > 0, "." & StrDup(pvRecFilas.Fields(pvStrColDecim).Value, "0"), "")
+                Dim pvStrCantidadComplete As String = "          " & UnoEEGeneral.clsGenerales.GblFormat(pvRecFilas.Fields(pvStrColCant1).Value, Me.pubStrFormatoCantidad & pvStrDecimales)
+                Dim pvStrPrecio As String = pvStrCantidadComplete & " x " & UnoEEGeneral.clsGenerales.GblFormat(pvRecFilas.Fields(pvStrColPrecio).Value, Me.pubStrformatoUnidad)
                 prvObjFila.SetValues(pvRecFilas.Fields(pvStrColDescrip).Value, pvStrPrecio, UnoEEGeneral.clsGenerales.GblFormat(pvRecFilas.Fields(pvStrColIngreso).Value, Me.pubStrformatoTotal), CType(pvRecFilas.Fields(pvStrColGUID).Value, Guid), pvRecFilas.Fields(pvStrColIngreso).Value, 0, pvRecFilas.Fields(pvStrColCant1).Value, pvRecFilas.Fields(pvStrColCant2).Value, pvRecFilas.Fields(pvStrColDesc).Value, pvRecFilas.Fields(pvStrColImp).Value)
             Else
                 ' Payment rows leave the description empty and put the column text in the
