@@ -161,10 +161,10 @@ Public Class ctlGridTiqueteLite
                 Me.tlpItems.RowCount = 0
                 Me.tlpItems.RowStyles.Clear()
                 Me.tlpItems.Controls.Clear()
-                For x As Integer = pvIntInicioLista To _prvLstFilas.Count
+                For x As Integer = pvIntInicioLista To _prvLstFilas.Count - 1
                     If tlpItems.Controls.Count = 0 Then
                         tlpItems.Controls.Add(_prvLstFilas(x))
-                        tlpItems.RowStyles(0).Height = prvintAltoFilas
+                        tlpItems.RowStyles.Add(New RowStyle(SizeType.Absolute, prvintAltoFilas))
                         tlpItems.Height = AltoFilas
                         tlpItems.RowCount = 1
                     Else
