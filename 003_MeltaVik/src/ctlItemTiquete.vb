@@ -116,12 +116,12 @@ Public Class ctlItemTiquete
     Dim prvDecValEgreso, prvDecValIngreso As Decimal
     Public pubDecVlrImpuesto, pubDecVlrDescuento As Decimal
     Public pubDblCantidad1, pubDblCantidad2 As Double
-    Public Property pubDecValorEgreso As Boolean
+    Public Property pubDecValorEgreso As Decimal
         Get
             ' This holds whatever was last stored, including values passed to SetValues.
-            Return CBool(prvDecValEgreso)
+            Return prvDecValEgreso
         End Get
-        Set(value As Boolean)
+        Set(value As Decimal)
             prvDecValEgreso = CDec(value)
         End Set
     End Property

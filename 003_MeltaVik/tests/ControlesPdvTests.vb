@@ -389,6 +389,26 @@ Public Class ControlesPdvTests
         frm.Close()
     End Sub
 
+    ' Job 80: item lines show their quantity with its decimals; payment lines added to a window of
+    ' 4 that shows 3 item lines rebuild it; a payment line keeps its outflow.
+    <Fact>
+    Public Sub TiqueteLite_LineasDeItemYLuegoDePago()
+        Dim l As New ctlGridTiqueteLite With {.Size = New Size(245, 200), .pubStrFormatoCantidad = "#,##0", .pubStrformatoUnidad = "$#,##0", .pubStrformatoTotal = "$#,##0"}
+        Dim frm As Form = Mostrar(l)
+        Dim items As New List(Of Object())
+        For i As Integer = 1 To 3
+            items.Add(New Object() {"Item " & i, 4000D, 6000D, 0D, Guid.NewGuid(), 1.5D, 0D, 0D, 0D, 2})
+        Next
+        l.AddFilas(Rs("f_desc,f_precio,f_valor,f_egreso,f_guid,f_cant1,f_cant2,f_dcto,f_imp,f_decimales", items.ToArray()),
+                   "f_desc", "f_precio", "f_valor", "f_egreso", "f_guid", "f_cant1", "f_cant2", "f_dcto", "f_imp", "f_decimales", ctlGridTiqueteLite.pubEnumTipoItem.Item)
+        Assert.Equal("1.50 x $4,000", Buscar(Of Label)(l(0), Function(x) x.Text.Contains(" x ")).Text.Trim())
+        l.AddFilas(Rs("f_desc,f_valor,f_egreso,f_guid", New Object() {"Efectivo", 20000D, 0D, Guid.NewGuid()}, New Object() {"Cambio", 0D, 500D, Guid.NewGuid()}),
+                   "f_desc", "f_valor", "f_valor", "f_egreso", "f_guid")
+        Assert.Equal(5, Buscar(Of ctlItemTiquete)(l).Parent.Controls.Count)
+        Assert.Equal(500D, l(4).pubDecValorEgreso)
+        frm.Close()
+    End Sub
+
     ' Job 81
     <Fact>
     Public Sub MapaMesas_ColoreaYClicEnMesaDaSuRegistro()
