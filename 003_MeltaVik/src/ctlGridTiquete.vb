@@ -399,6 +399,9 @@ Public Class ctlGridTiquete
     Public Sub LimpiarGridTiquete()
         tplItems.Controls.Clear()
         _prvArrItems.Clear()
+        tplItems.RowStyles.Clear()
+        tplItems.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, Me.prvintAltoFilas))
+        tplItems.RowCount = 1
 
     End Sub
    

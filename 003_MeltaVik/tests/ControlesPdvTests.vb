@@ -409,6 +409,22 @@ Public Class ControlesPdvTests
         frm.Close()
     End Sub
 
+    ' Job 80: a cleared ticket passes Down on its only line to the host, as a fresh one does.
+    <Fact>
+    Public Sub Tiquete_LimpiarYAbajoEnLaUltimaFilaDaKeyUp()
+        Dim t As New ctlGridTiquete(), teclas As Integer
+        AddHandler t.KeyUp, Sub() teclas += 1
+        Dim frm As Form = Mostrar(t)
+        For i As Integer = 1 To 3
+            t.AddFila("Item " & i, "x1", "$1,000", Guid.NewGuid(), 1000, 0)
+        Next
+        t.LimpiarGridTiquete()
+        t.AddFila("Café", "x1", "$5,000", Guid.NewGuid(), 5000, 0)
+        Invocar(t(0), "ProcessCmdKey", New Message(), Keys.Down)
+        Assert.Equal(1, teclas)
+        frm.Close()
+    End Sub
+
     ' Job 81
     <Fact>
     Public Sub MapaMesas_ColoreaYClicEnMesaDaSuRegistro()
