@@ -304,7 +304,7 @@ Public Class ctlGridTiqueteLite
         RaiseEvent KeyUp(Me, e)
     End Sub
 
-    Private Sub moverHaciaArriba()
+    Friend Sub moverHaciaArriba()
         If tlpItems.Bottom > pnlContenedor.Height Then
             ' Shifts up by the part of a row the panel height leaves over. With a panel of 307 and
             ' rows of 50, 307 Mod 50 = 7, so the table moves up 43.
@@ -312,7 +312,7 @@ Public Class ctlGridTiqueteLite
         End If
     End Sub
 
-    Private Sub moverHaciaAbajo()
+    Friend Sub moverHaciaAbajo()
         If tlpItems.Top < 0 Then tlpItems.Top = 0
     End Sub
 

@@ -31,8 +31,10 @@ Public Class ctlVScrollPDV
                 btnDown.Enabled = True
             Else
                 btnUp.Enabled = False
+                btnDown.Enabled = True
             End If
         ElseIf TypeOf (prvCtlControlado) Is ctlGridTiqueteLite Then
+            CType(prvCtlControlado, ctlGridTiqueteLite).moverHaciaAbajo()
         End If
     End Sub
 
@@ -41,14 +43,18 @@ Public Class ctlVScrollPDV
             ' Stops at the last row index; an empty grid reports -1, so -1 < -1 skips the setter.
             If CType(prvCtlControlado, UnoeeDataGridView).FirstDisplayedScrollingRowIndex < CType(prvCtlControlado, UnoeeDataGridView).RowCount - 1 Then
                 CType(prvCtlControlado, UnoeeDataGridView).FirstDisplayedScrollingRowIndex += 1
+                btnUp.Enabled = True
             End If
         ElseIf TypeOf (prvCtlControlado) Is ctlGridMatriz Then
             If CType(prvCtlControlado, ctlGridMatriz).ScrollDown() Then
                 btnUp.Enabled = True
             Else
                 btnDown.Enabled = False
+                btnUp.Enabled = CType(prvCtlControlado, ctlGridMatriz).pubPnlItems.Top < 0
             End If
         ElseIf TypeOf (prvCtlControlado) Is ctlGridTiqueteLite Then
+            CType(prvCtlControlado, ctlGridTiqueteLite).moverHaciaArriba()
+            btnUp.Enabled = True
         End If
     End Sub
 

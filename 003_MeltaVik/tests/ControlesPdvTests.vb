@@ -523,6 +523,47 @@ Public Class ControlesPdvTests
         pdv.pubCtlControl = m
         abajo.PerformClick()
         Assert.True(m.pubPnlItems.Top < 0)
+        ' Down reached the last page: up brings back the first, and down works again.
+        Buscar(Of Button)(pdv, Function(b) b.Name = "btnUp").PerformClick()
+        Assert.Equal(0, m.pubPnlItems.Top)
+        Assert.True(abajo.Enabled)
+        frm.Close()
+    End Sub
+
+    ' Job 85: down and up scroll a lite ticket whose last shown line is cut off.
+    <Fact>
+    Public Sub ScrollPDV_BajaYSubeElTiqueteLite()
+        Dim pdv As New ctlVScrollPDV(), l As New ctlGridTiqueteLite With {.Size = New Size(245, 130), .Left = 100}
+        Dim frm As Form = Mostrar(pdv, 500, 500)
+        frm.Controls.Add(l)
+        Dim filas As New List(Of Object())
+        For i As Integer = 1 To 5
+            filas.Add(New Object() {"Item " & i, 1000D, 0D, Guid.NewGuid()})
+        Next
+        l.AddFilas(Rs("f_desc,f_valor,f_egreso,f_guid", filas.ToArray()), "f_desc", "f_valor", "f_valor", "f_egreso", "f_guid")
+        Dim tabla As Control = Buscar(Of ctlItemTiquete)(l).Parent
+        pdv.pubCtlControl = l
+        Buscar(Of Button)(pdv, Function(b) b.Name = "btnDown").PerformClick()
+        Assert.Equal(-20, tabla.Top)
+        Buscar(Of Button)(pdv, Function(b) b.Name = "btnUp").PerformClick()
+        Assert.Equal(0, tabla.Top)
+        frm.Close()
+    End Sub
+
+    ' Job 85: once down has moved a data grid, up moves it back.
+    <Fact>
+    Public Sub ScrollPDV_BajaYSubeElDataGrid()
+        Dim pdv As New ctlVScrollPDV(), g As New UnoeeDataGridView With {.Size = New Size(200, 100), .Left = 100}
+        Dim frm As Form = Mostrar(pdv, 500, 500)
+        frm.Controls.Add(g)
+        g.DataSourceExt = Rs("f_n", Enumerable.Range(1, 8).Select(Function(n) New Object() {n}).ToArray())
+        pdv.pubCtlControl = g
+        Dim abajo As Button = Buscar(Of Button)(pdv, Function(b) b.Name = "btnDown")
+        abajo.PerformClick()
+        abajo.PerformClick()
+        Assert.Equal(2, g.FirstDisplayedScrollingRowIndex)
+        Buscar(Of Button)(pdv, Function(b) b.Name = "btnUp").PerformClick()
+        Assert.Equal(1, g.FirstDisplayedScrollingRowIndex)
         frm.Close()
     End Sub
 
