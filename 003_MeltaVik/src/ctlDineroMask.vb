@@ -360,15 +360,6 @@ L0:
     End Property
 
     Private Sub Tdbn_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If IsNumeric(tdbn.Text) Then
-            ' The length check keeps overlong strings out of CDec, since Decimal holds at most 29
-            ' digits. The length also counts sign and separator characters.
-            If Len(tdbn.Text) <= 29 Then
-                ' prvCurValor holds a formatted string here, not a Decimal. Readers convert it
-                ' with CDec or CStr.
-                prvCurValor = CDec(tdbn.Text).ToString(prvStrFormat)
-            End If
-        End If
     End Sub
 
 
@@ -383,6 +374,7 @@ L0:
     Private Sub Tdbn_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
         Dim prvCurValTemp As Object
         Dim prtTmp As String
+        Dim prtDecAnterior As Decimal
 
 
         If IsNumeric(tdbn.Text) Then
@@ -397,11 +389,13 @@ L0:
             ' Text outside MinValue..MaxValue leaves prvCurValor unchanged, so the display reverts
             ' to the last accepted value.
             If CDec(prvCurValTemp) >= MinValue And CDec(prvCurValTemp) <= MaxValue Then
+                prtDecAnterior = CDec(prvCurValor)
                 If EsCadenaVacia(prtTmp) Then
                     prvCurValor = 0
                 Else
                     prvCurValor = CDec(prtTmp)
                 End If
+                If CDec(prvCurValor) <> prtDecAnterior Then RaiseEvent Change()
             End If
             tdbn.Tag = prvCurValor
             tdbn.Text = prvStrSimbolo & CDec(prvCurValor).ToString(prvStrFormat)

@@ -88,6 +88,24 @@ Public Class EntradaNumericaTests
         Assert.Equal({True}, lstRango)
     End Sub
 
+    <Fact> ' Job 2 (issue 22): typing in the visible box keeps the range and raises Change
+    Public Sub DineroMask_TecleadoEnLaCajaRevierteFueraDeRangoYAvisaCambio()
+        Dim ctl As New ctlDineroMask With {.Format = "#,##0.00", .MaxValue = 1000}
+        Dim txt = Salida(ctl)
+        Dim lstCambios As New List(Of Decimal)
+        AddHandler ctl.Change, Sub() lstCambios.Add(ctl.Value)
+        Dim tdbn = Hallar(Of TextBox)(ctl, "tdbn")
+        Enfocar(tdbn) : tdbn.SelectAll()
+        SendKeys.SendWait("5000")
+        Enfocar(txt)
+        Assert.Equal(0D, ctl.Value)
+        Enfocar(tdbn) : tdbn.SelectAll()
+        SendKeys.SendWait("987.65")
+        Enfocar(txt)
+        Assert.Equal(987.65D, ctl.Value)
+        Assert.Equal({987.65D}, lstCambios)
+    End Sub
+
     <Fact> ' Job 4
     Public Sub Cantidad_DecimalesTecleadosSeMuestranConFormato()
         Dim ctl As New ctlCantidad()
