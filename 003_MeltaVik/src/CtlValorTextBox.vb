@@ -273,7 +273,7 @@ Public Class ctlValorTextBox
                     prvStrBufferedString = Format(prvDecValorReal, prvStrMascara)
 
                     'Se elimina la Seleccion Actual 
-                    strDecimales = strCurrDec + strDecimales + RSet("0", intTamañoDecimales - strDecimales.Length)
+                    strDecimales = strCurrDec + strDecimales.PadRight(prvIntTotalDigitosDec, "0"c)
 
                     'Ubicamos los Valores "Enteros" y de "Punto" 
                     prvintPosSeparadorDec = prvStrBufferedString.LastIndexOf(strCurrDec)
@@ -393,7 +393,7 @@ Public Class ctlValorTextBox
                         End If
 
                         'Se elimina la Seleccion Actual 
-                        strDecimales = strCurrDec + strDecimales + RSet("0", intTamañoDecimales - strDecimales.Length)
+                        strDecimales = strCurrDec + strDecimales.PadRight(prvIntTotalDigitosDec, "0"c)
 
                         'Ubicamos los Valores "Enteros" y de "Punto" 
                         prvintPosSeparadorDec = prvStrBufferedString.LastIndexOf(strCurrDec)
@@ -473,7 +473,7 @@ Public Class ctlValorTextBox
                     'Buscamos donde está la Posicion del cusor (Donde se ubica
                     'Se Debe considerar Solo los Valores del Texto 
                     'Se debe reconstruir el el cursor se mueve a la posición
-                    lngBuffer = Me.Text.Substring(0, prvintPosActual).Length
+                    lngBuffer = Me.Text.Length
 
                     ' Backspace at the start or just after the decimal separator does nothing, so
                     ' the separator itself is not deleted this way.
@@ -544,7 +544,7 @@ Public Class ctlValorTextBox
                     'Reconstruimos el Texto del Control
                     Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
 
-                    If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
+                    If Me.Text.Length = (lngBuffer - 2) Then
                         Me.SelectionStart = prvintPosActual - 2
                     Else
                         Me.SelectionStart = prvintPosActual - 1
@@ -628,7 +628,7 @@ Public Class ctlValorTextBox
                             End If
 
                             'Se elimina la Seleccion Actual 
-                            strDecimales = strCurrDec + strDecimales + RSet("0", intTamañoDecimales - strDecimales.Length)
+                            strDecimales = strCurrDec + strDecimales.PadRight(prvIntTotalDigitosDec, "0"c)
 
                             'Ubicamos los Valores "Enteros" y de "Punto" 
                             prvintPosSeparadorDec = prvStrBufferedString.LastIndexOf(strCurrDec)

@@ -3,8 +3,8 @@ Imports System.Threading
 Imports MeltaVik
 Imports WinApp = System.Windows.Forms.Application
 
-' Jobs 1, 2, 4-9 (numeric entry and number helpers) and 88-91 (drawing, version/parser, VB6 and entity helpers).
-' Jobs 3 and 87 are in UtilidadesTests.
+' Jobs 1-9 (numeric entry and number helpers) and 88-91 (drawing, version/parser, VB6 and entity helpers).
+' Job 87 and more of job 3 are in UtilidadesTests.
 Public Class EntradaNumericaTests
     Implements IDisposable
 
@@ -104,6 +104,38 @@ Public Class EntradaNumericaTests
         Enfocar(txt)
         Assert.Equal(987.65D, ctl.Value)
         Assert.Equal({987.65D}, lstCambios)
+    End Sub
+
+    <Fact> ' Job 3 (issue 22): Backspace at the end of a whole-number mask leaves the caret at the end
+    Public Sub ValorTextBox_RetrocesoAlFinalDejaElCursorAlFinal()
+        Dim ctl As New ctlValorTextBox()
+        Forma(ctl)
+        ctl.Mascara = "###,###,##0"
+        ctl.SetValor = "56789"
+        Enfocar(ctl)
+        ctl.SelectionStart = ctl.Text.Length
+        SendKeys.SendWait("{BACKSPACE}1")
+        Assert.Equal("56,781", ctl.Text)
+    End Sub
+
+    <Fact> ' Job 3 (issue 22): replacing or deleting the whole text pads the decimals with zeros
+    Public Sub ValorTextBox_SeleccionReemplazadaRellenaDecimalesConCeros()
+        Dim ctl As New ctlValorTextBox()
+        Forma(ctl)
+        ctl.Mascara = "###,###,##0.00"
+        ctl.SetValor = "1.25"
+        Enfocar(ctl)
+        ctl.SelectAll()
+        SendKeys.SendWait("8")
+        Assert.Equal("8.00", ctl.Text)
+        ctl.SelectAll()
+        ' Delete reaches ProcessCmdKey through the key-down preprocessing, as a key press does.
+        ctl.PreProcessMessage(Message.Create(ctl.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+        Assert.Equal("0.00", ctl.Text)
+        ctl.SetValor = "1.25"
+        ctl.SelectAll()
+        SendKeys.SendWait("{BACKSPACE}")
+        Assert.Equal("0.00", ctl.Text)
     End Sub
 
     <Fact> ' Job 4
