@@ -302,10 +302,12 @@ Public Class ctlCantidadVb6
         End If
     End Sub
 
-    Private Sub ctlCantidadVb6_InvalidRange(ByRef Restore As Boolean) Handles Me.InvalidRange
+    Private Sub ctlCantidadVb6_InvalidRange(ByVal Restore As Boolean) Handles MyBase.InvalidRange
+        RaiseEvent InvalidRange(Restore)
     End Sub
 
-    Private Sub ctlCantidadVb6_InvalidInput() Handles Me.InvalidInput
+    Private Sub ctlCantidadVb6_InvalidInput() Handles MyBase.InvalidInput
+        RaiseEvent InvalidInput()
     End Sub
 
 End Class

@@ -27,8 +27,8 @@ Public Class ctlTasaVb6
         AddHandler Me.Leave, AddressOf ctlTasaVb6_Leave
         AddHandler Me.Validating, AddressOf ctlTasaVb6_Validating
         AddHandler KeyPress, AddressOf ctlTasaVb6_KeyPress
-        AddHandler InvalidRange, AddressOf ctlTasaVb6_InvalidRange
-        AddHandler InvalidInput, AddressOf ctlTasaVb6_InvalidInput
+        AddHandler MyBase.InvalidRange, AddressOf ctlTasaVb6_InvalidRange
+        AddHandler MyBase.InvalidInput, AddressOf ctlTasaVb6_InvalidInput
     End Sub
 
     '-0xFFFFFF To 0xFFFFFF
@@ -218,9 +218,10 @@ Public Class ctlTasaVb6
     End Sub
 
     Private Sub ctlTasaVb6_InvalidRange(Restore As Boolean)
-
+        RaiseEvent InvalidRange(Restore)
     End Sub
 
     Private Sub ctlTasaVb6_InvalidInput()
+        RaiseEvent InvalidInput()
     End Sub
 End Class

@@ -177,6 +177,26 @@ Public Class EntradaNumericaTests
         Assert.Equal({True}, lstRango)
     End Sub
 
+    <Fact> ' Jobs 4 and 5 (issue 22): the Vb6 twins pass their base's InvalidRange and InvalidInput to the host
+    Public Sub CantidadYTasaVb6_AvisanRangoYEntradaInvalidos()
+        Dim cant As New ctlCantidadVb6(), tasa As New ctlTasaVb6()
+        Dim intRango, intInvalidos As Integer
+        AddHandler cant.InvalidRange, Sub(ByRef r As Boolean) intRango += 1
+        AddHandler cant.InvalidInput, Sub() intInvalidos += 1
+        AddHandler tasa.InvalidRange, Sub(r) intRango += 1
+        AddHandler tasa.InvalidInput, Sub() intInvalidos += 1
+        For Each ctl In {CObj(cant), CObj(tasa)}
+            Dim txt = Salida(ctl)
+            ctl.Value = 90 : ctl.MaxValue = 50
+            Enfocar(ctl.ObtenerControl()) : Enfocar(txt)
+            Enfocar(ctl.ObtenerControl())
+            SendKeys.SendWait("abc")
+            Enfocar(txt)
+        Next
+        Assert.Equal(2, intRango)
+        Assert.Equal(2, intInvalidos)
+    End Sub
+
     <Fact> ' Job 6
     Public Sub Spin_FlechaArribaSumaElIncrementoDentroDelRango()
         Dim ctl As New ctlSpin()
