@@ -74,7 +74,7 @@ Public Class ctlGridView
         If Not pvRstDatos Is Nothing AndAlso Not pvRstDatos.pubObjDtTabla Is Nothing Then
             prvRstDataSource = pvRstDatos
             DatasourceToLower()
-            DataSource = prvRstDataSource.pubObjDtTabla
+            DataSource = prvRstDataSource.pubOjbDtView
         End If
         If Not MainView Is Nothing AndAlso TypeOf MainView Is TileView And pvBlnLimpiarView Then
             DirectCast(MainView, TileView).Columns.Clear()

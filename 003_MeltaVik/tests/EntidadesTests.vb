@@ -75,6 +75,33 @@ Public Class EntidadesTests
         Assert.Equal("B2", ctl.ID) : Assert.Equal("Bogotá", ctl.Desc) : Assert.Equal(9, ctl.Rowid)
         frm.Close()
     End Sub
+    ' Job 10 (issue 21): the dialog lists only the rows left by the host's filter.
+    <Fact>
+    Public Sub Entidad_FormaMuestraSoloLasFilasFiltradas()
+        Dim ctl As New ctlEntidad With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2, .DispararEntidadSeleccionada = True}
+        AddHandler ctl.ConsultarEntidad, Sub(t)
+                                            ctl.AdoRecordset = Registros(7, "A1", "Main", 8, "A2", "Annex", 9, "B1", "Bogotá")
+                                            ctl.AdoRecordset.Filter = "f_id like 'A%'"
+                                        End Sub
+        Dim strSel As String = ""
+        AddHandler ctl.EntidadSeleccionada, Sub() strSel = ctl.ID & "/" & ctl.Desc & "/" & ctl.Rowid
+        Dim txtOtro As TextBox = Nothing
+        Dim frm = MostrarConSalida(ctl, txtOtro)
+        Dim intFilas As Integer = -1
+        Dim tmr = AlAbrir(Of frmEntidadPDV)(Sub(f)
+                                                Dim grd As Object = Hallar(f, "TDBGrid")
+                                                intFilas = grd.MainView.RowCount
+                                                Teclas(f, Keys.A, Keys.D2, Keys.Enter)
+                                            End Sub)
+        Dim txtId As Control = ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextID)
+        txtId.Focus() : Eventos()
+        txtId.Text = "A"
+        txtOtro.Focus() : Eventos()
+        Assert.Equal(2, intFilas)
+        Assert.Equal("A2/Annex/8", strSel)
+        Assert.True(frm.Enabled)
+        frm.Close()
+    End Sub
     ' Job 11
     <Fact>
     Public Sub EntidadVb6_ListaSeFiltraAlTeclearYEnterElige()
