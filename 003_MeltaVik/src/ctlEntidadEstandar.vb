@@ -747,10 +747,10 @@ Err_Renamed:
     End Sub
 
     ''' <summary>
-    ''' Also handles the control assigned to PubObjControl, so a host control can start the same
-    ''' lookup.
+    ''' Handles the control assigned to PubObjControl (the button itself until a host assigns its
+    ''' own), so a host control can start the same lookup.
     ''' </summary>
-    Private Sub cmdEntidad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEntidad.Click, prvObjControl.Click
+    Private Sub cmdEntidad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles prvObjControl.Click
 
         On Error GoTo Err_Renamed
         RaiseEvent Click(sender, e)

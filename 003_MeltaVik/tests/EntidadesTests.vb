@@ -40,6 +40,16 @@ Public Class EntidadesTests
         Next
     End Sub
 
+    ' Answers each frmEntidadEstandar that opens (a second one too) with Enter; lstFormas counts them.
+    Private Shared Sub AceptarCadaForma(lstFormas As List(Of Form))
+        For intI = 1 To 2
+            AlAbrir(Of frmEntidadEstandar)(Sub(f)
+                                               lstFormas.Add(f)
+                                               Teclas(f.Controls.Find("TDBGrid", True)(0), Keys.Enter)
+                                           End Sub, Function(f) Not lstFormas.Contains(f))
+        Next
+    End Sub
+
     ' Job 10
     <Fact>
     Public Sub Entidad_CodigoTecleadoSeConsultaYLlena()
@@ -141,6 +151,23 @@ Public Class EntidadesTests
         ctl.btnBuscar()
         tmr.Stop()
         Assert.Equal("B2", ctl.ID) : Assert.Equal("Bogotá", ctl.Desc) : Assert.Equal(9, ctl.Rowid)
+        frm.Close()
+    End Sub
+    ' Job 12 (issue 21): one click on the caption button, one lookup and one dialog.
+    <Fact>
+    Public Sub EntidadEstandar_UnClicUnaConsulta()
+        Dim ctl As New ctlEntidadEstandar With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2}
+        Dim lstTipos As New List(Of Integer), lstFormas As New List(Of Form)
+        AddHandler ctl.ConsultarEntidad, Sub(t)
+                                            lstTipos.Add(t)
+                                            ctl.AdoRecordset = Registros(7, "A1", "Main", 9, "B2", "Bogotá")
+                                        End Sub
+        Dim frm = Mostrar(ctl)
+        AceptarCadaForma(lstFormas)
+        DirectCast(Hallar(ctl, "cmdEntidad"), Button).PerformClick()
+        Assert.Equal({0}, lstTipos.ToArray())
+        Assert.Single(lstFormas)
+        Assert.Equal("A1", ctl.ID) : Assert.True(frm.Enabled)
         frm.Close()
     End Sub
     ' Job 12 (issue 13): the dialog's timer (Elapsed, off the UI thread) empties the type-ahead
