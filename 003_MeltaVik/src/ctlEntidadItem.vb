@@ -1121,9 +1121,7 @@ l0:
             If ForzarExista Then
                 If prvBlnHayCambio And Not GblEsBlanco(ID) Then
                     prvIntControlInicial = EnumItemControl.EnumItemControlId
-                    ' Once a lookup has reported no match, prvNoExisteEntidad stays True. Leaving
-                    ' txtID then does not search again until a later lookup finds a record.
-                    If prvIntControlInicial <> EnumItemControl.EnumItemControlNada And Not prvNoExisteEntidad Then LeerDatosItem()
+                    If prvIntControlInicial <> EnumItemControl.EnumItemControlNada Then LeerDatosItem()
                 End If
             Else
                 If prvBlnHayCambio And Not GblEsBlanco(ID) Then

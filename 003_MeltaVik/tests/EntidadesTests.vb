@@ -206,7 +206,7 @@ Public Class EntidadesTests
         AddHandler ctl.CambioModoEntidad, Sub(ByRef a As ctlEntidadItem.EnumEntidad, ByRef b As ctlEntidadItem.EnumEntidad) lstModos.Add(b)
         AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short, ByRef m As ctlEntidadItem.EnumEntidad)
                                             lstConsultas.Add(t & ":" & m.ToString())
-                                            ctl.pubRecEntidad = Registros(31, "IT-9", "Arroz")
+                                            ctl.pubRecEntidad = If(ctl.ID = "999", Nothing, Registros(31, "IT-9", "Arroz"))
                                         End Sub
         Dim txtOtro As TextBox = Nothing
         Dim frm = MostrarConSalida(ctl, txtOtro)
@@ -218,10 +218,13 @@ Public Class EntidadesTests
         btnModo.PerformClick() : btnModo.PerformClick()
         Assert.Equal(ctlEntidadItem.EnumEntidad.EnumCodBarras, ctl.ModoEntidad())
         Dim txtId As Control = ctl.ObtenerControl(ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadTextID)
-        txtId.Focus() : Eventos()
-        txtId.Text = "7701234"
-        txtOtro.Focus() : Eventos()
-        Assert.Equal({"1:EnumCodBarras"}, lstConsultas.ToArray())
+        ' Issue 21: a code not found first does not stop the next one's lookup.
+        For Each strCodigo In {"999", "7701234"}
+            txtId.Focus() : Eventos()
+            txtId.Text = strCodigo
+            txtOtro.Focus() : Eventos()
+        Next
+        Assert.Equal({"1:EnumCodBarras", "1:EnumCodBarras"}, lstConsultas.ToArray())
         Assert.Equal("IT-9", ctl.ID) : Assert.Equal("Arroz", ctl.Desc) : Assert.Equal(31, ctl.Rowid)
         frm.Close()
     End Sub
