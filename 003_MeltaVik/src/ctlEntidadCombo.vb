@@ -1213,10 +1213,10 @@ L0:
         RaiseEvent ConsultarEntidad(0)
         If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(AdoRecordset) Then
             If AdoRecordset.RecordCount() = 1 Then
-                Clear()
+                ClearNoCombo()
                 ID = AdoRecordset.Fields(m_NumParametroId).Value
                 ' IIf evaluates both branches, so a negative index raises here and Resume Next
-                ' skips the line. Rowid then keeps the 0 set by Clear.
+                ' skips the line. Rowid then keeps the 0 set by ClearNoCombo.
                 Rowid = IIf(m_NumParametroRowid < 0, 0, AdoRecordset.Fields(m_NumParametroRowid).Value)
                 Desc = AdoRecordset.Fields(m_NumParametroDesc).Value
                 prvBlnHayCambio = False

@@ -334,6 +334,21 @@ Public Class EntidadesTests
         frm.Close()
     End Sub
 
+    ' Job 14 (issue 21): loading the only entity keeps the plan list and its choice.
+    <Fact>
+    Public Sub EntidadCombo_CargarUnicaEntidadConservaLosPlanes()
+        Dim ctl As New ctlEntidadComboVb6
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.AdoRecordset = Registros(5, "D01", "Distributor")
+        Dim frm = Mostrar(ctl)
+        ctl.LlenarCombo(Registros(1, "P1", "Uno", 2, "P2", "Dos"), False)
+        ctl.BuscarCombo("2")
+        ctl.CargarUnicaEntidad()
+        Assert.Equal("D01", ctl.ID) : Assert.Equal("Distributor", ctl.Desc)
+        Dim cbo As ComboBox = ctl.pubCombo()
+        Assert.Equal(2, cbo.Items.Count) : Assert.Equal(1, cbo.SelectedIndex)
+        frm.Close()
+    End Sub
+
     ' Job 15 (ctlEntidadPeriodo is Friend: hosts place the Vb6 twin)
     <Fact>
     Public Sub EntidadPeriodo_PeriodoTecleadoSeLlenaOInexistente()
