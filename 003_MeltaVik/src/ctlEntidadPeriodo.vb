@@ -4,7 +4,7 @@ Option Explicit On
 Imports MeltaVik.ctlEntidadEstandar
 Imports UnoEEGeneral
 
-Partial Class ctlEntidadPeriodo
+Partial Public Class ctlEntidadPeriodo
 
     Public pubRecEntidad As UnoEEDatos.clsRecordset
     
