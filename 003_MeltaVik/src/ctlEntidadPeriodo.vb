@@ -395,7 +395,7 @@ Salir:
         ID = ""
     End Sub
     
-    Private Sub cmdEntidad_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEntidad.Click, prvObjControl.Click
+    Private Sub cmdEntidad_Click(ByVal sender As Object, ByVal e As EventArgs) Handles prvObjControl.Click
         On Error GoTo Salir
     
         RaiseEvent Click(sender, e)

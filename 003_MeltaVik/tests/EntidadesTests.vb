@@ -349,7 +349,25 @@ Public Class EntidadesTests
         frm.Close()
     End Sub
 
-    ' Job 15 (ctlEntidadPeriodo is Friend: hosts place the Vb6 twin)
+    ' Job 15 (issue 21): a host places ctlEntidadPeriodo; one click on its button, one lookup.
+    <Fact>
+    Public Sub EntidadPeriodo_UnClicUnaConsulta()
+        Dim ctl As New ctlEntidadPeriodo
+        Dim lstTipos As New List(Of Integer), lstFormas As New List(Of Form)
+        AddHandler ctl.ConsultarEntidad, Sub(t)
+                                            lstTipos.Add(t)
+                                            ctl.pubRecEntidad = Registros(5, "202401", "Enero 2024", 6, "202402", "Febrero 2024")
+                                        End Sub
+        Dim frm = Mostrar(ctl)
+        AceptarCadaForma(lstFormas)
+        DirectCast(Hallar(ctl, "cmdEntidad"), Button).PerformClick()
+        Assert.Equal({0}, lstTipos.ToArray())
+        Assert.Single(lstFormas)
+        Assert.Equal("202401", ctl.ID) : Assert.True(frm.Enabled)
+        frm.Close()
+    End Sub
+
+    ' Job 15
     <Fact>
     Public Sub EntidadPeriodo_PeriodoTecleadoSeLlenaOInexistente()
         Dim ctl As New ctlEntidadPeriodoVb6
