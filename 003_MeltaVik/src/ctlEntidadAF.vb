@@ -1603,9 +1603,9 @@ L0:
 
         PierdeFocoControl = False
         ' ActiveControl is Nothing only when focus has left this user control altogether, so
-        ' moving between its own fields skips the check. When Rowid is set but sub-code and
-        ' description are blank, the record is queried again. True tells the caller to take focus
-        ' back.
+        ' moving between its own fields skips the check. When Rowid is set, or a typed ID waits
+        ' for its lookup, but sub-code and description are blank, the record is queried again.
+        ' True tells the caller to take focus back.
         If Me.ActiveControl Is Nothing Then
 
             Dim blnControl As Boolean
@@ -1613,7 +1613,8 @@ L0:
             RaiseEvent ControlActivo(blnControl)
 
             If blnControl Then
-                If Rowid <> 0 And GblEsBlanco(Id_Adicion) And GblEsBlanco(Desc) Then
+                If (Rowid <> 0 Or prvIntControlInicial <> EnumAFControl.EnumAFControlNada) And GblEsBlanco(Id_Adicion) And GblEsBlanco(Desc) Then
+                    prvIntControlInicial = EnumAFControl.EnumAFControlNada
                     RaiseEvent ConsultarEntidad(1)
                     DisplayControl()
                     If prvNoExisteEntidad Then

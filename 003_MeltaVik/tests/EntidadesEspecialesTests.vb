@@ -132,6 +132,34 @@ Public Class EntidadesEspecialesTests
         frm.Close()
     End Sub
 
+    ' Job 17 (issue 21): after a loaded asset, a second ID typed and left is looked up.
+    <Fact>
+    Public Sub EntidadAF_SegundoIdTecleadoSeConsulta()
+        Dim ctl As New ctlEntidadAF
+        Dim lstIds As New List(Of String), lstRowids As New List(Of Integer), intNoExiste As Integer
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short)
+                                             lstIds.Add(ctl.ID)
+                                             ctl.pubRecEntidad = If(ctl.ID = "ZZ-99", Nothing, Registros(CamposExt, If(ctl.ID = "AF-20", 20, 10), If(ctl.ID = "AF-20", "AF-20", "AF-10"), "1", "Truck"))
+                                         End Sub
+        AddHandler ctl.EntidadNoExiste, Sub() intNoExiste += 1
+        Dim frm = Mostrar(ctl)
+        Dim txtOtro As New TextBox With {.Top = 400}
+        frm.Controls.Add(txtOtro)
+        DirectCast(Hallar(ctl, "cmdEntidad"), Button).PerformClick()
+        lstRowids.Add(ctl.Rowid)
+        Dim txtId = Hallar(ctl, "txtID")
+        For Each strId In {"AF-20", "ZZ-99"}
+            txtId.Focus() : System.Windows.Forms.Application.DoEvents()
+            txtId.Text = strId
+            txtOtro.Focus() : System.Windows.Forms.Application.DoEvents()
+            lstRowids.Add(ctl.Rowid)
+        Next
+        Assert.Equal({"", "AF-20", "ZZ-99"}, lstIds.ToArray())
+        Assert.Equal({10, 20, 0}, lstRowids.ToArray())
+        Assert.Equal(1, intNoExiste)
+        frm.Close()
+    End Sub
+
     ' Jobs 21 and 22 (frmConsultaUnoee): typing "BO" finds the row, Aceptar returns it.
     <Fact>
     Public Sub Consulta_EstiloUnoEEBuscaYDevuelveLaFila()
