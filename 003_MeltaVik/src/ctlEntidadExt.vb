@@ -260,11 +260,13 @@ Public Class ctlEntidadExt
         End If
     End Sub
 
-    Private Sub UserControl_EnterFocus()
+    Private Sub UserControl_EnterFocus() Handles Me.Enter
         cmdEntidad.TabStop = True
     End Sub
 
-    Private Sub UserControl_ExitFocus()
+    ' Joined to Validated, not Leave: Leave comes before txtID's Validating, which sets the
+    ' pending marker that this clears.
+    Private Sub UserControl_ExitFocus() Handles Me.Validated
         cmdEntidad.TabStop = False
         cmdCambiarEntidad.TabStop = False
         prvIntControlInicial = EnumExtControl.EnumExtControlNada

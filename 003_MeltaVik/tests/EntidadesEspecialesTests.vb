@@ -112,6 +112,29 @@ Public Class EntidadesEspecialesTests
         frm.Close()
     End Sub
 
+    ' Job 18 (issue 21): leaving the control drops the pending lookup, so going back into the
+    ' code box neither repeats the lookup nor sends the focus to the description.
+    <Fact>
+    Public Sub EntidadExt_VolverAlCodigoNoRepiteLaConsulta()
+        Dim ctl As New ctlEntidadExt
+        Dim lstTipos As New List(Of Short)
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short)
+                                             lstTipos.Add(t)
+                                             ctl.pubRecEntidad = Registros(CamposExt, 5, "T1", "02", "Tienda")
+                                         End Sub
+        Dim frm = Mostrar(ctl)
+        Dim txtOtro As New TextBox With {.Top = 400}
+        frm.Controls.Add(txtOtro)
+        Dim txtId = Hallar(ctl, "txtID")
+        txtId.Focus() : System.Windows.Forms.Application.DoEvents()
+        txtId.Text = "T1"
+        txtOtro.Focus() : System.Windows.Forms.Application.DoEvents()
+        txtId.Focus() : System.Windows.Forms.Application.DoEvents()
+        Assert.Equal({1S}, lstTipos.ToArray())
+        Assert.True(txtId.Focused)
+        frm.Close()
+    End Sub
+
     ' Jobs 17 and 22 (frmEntidadVb6): several assets, the second row is picked in the dialog.
     <Fact>
     Public Sub EntidadAF_VariasFilasSeEligenEnElDialogo()
