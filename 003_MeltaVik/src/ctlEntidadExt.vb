@@ -1193,12 +1193,17 @@ error_Renamed:
             ' show no dialog.
             If pubRecEntidad.RecordCount = 1 Then
                 Clear()
+                ' As in LLenarControles: off while detail and description are written, so the
+                ' Desc write does not raise EntidadSeleccionada before Rowid is set.
+                DispararEntidadSeleccionada = False
                 ID = pubRecEntidad.Fields(prvIntNumParametroId).Value
+                Id_DetalleExt = pubRecEntidad.Fields(prvIntNumParametroIdDetalleExt).Value
+                Desc = pubRecEntidad.Fields(prvIntNumParametroDesc).Value
+                DispararEntidadSeleccionada = True
                 ' A negative column number means there is no row id column. IIf evaluates both
                 ' branches, so the field read still errors; On Error Resume Next skips the line
                 ' and Rowid keeps the 0 set by Clear.
                 Rowid = IIf(prvIntNumParametroRowid < 0, 0, pubRecEntidad.Fields(prvIntNumParametroRowid).Value)
-                Desc = pubRecEntidad.Fields(prvIntNumParametroDesc).Value
             End If
         End If
     End Sub

@@ -135,6 +135,17 @@ Public Class EntidadesEspecialesTests
         frm.Close()
     End Sub
 
+    ' Job 18 (issue 21): the only entity loads with its detail code and keeps its Rowid.
+    <Fact>
+    Public Sub EntidadExt_CargarUnicaEntidadLlenaDetalleYRowid()
+        Dim ctl As New ctlEntidadExt
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.pubRecEntidad = Registros(CamposExt, 7, "T2", "01", "Bodega")
+        Dim frm = Mostrar(ctl)
+        ctl.CargarUnicaEntidad()
+        Assert.Equal("T2", ctl.ID) : Assert.Equal("01", ctl.Id_DetalleExt) : Assert.Equal("Bodega", ctl.Desc) : Assert.Equal(7, ctl.Rowid)
+        frm.Close()
+    End Sub
+
     ' Jobs 17 and 22 (frmEntidadVb6): several assets, the second row is picked in the dialog.
     <Fact>
     Public Sub EntidadAF_VariasFilasSeEligenEnElDialogo()
@@ -299,4 +310,5 @@ Public Class EntidadesEspecialesTests
         Assert.Equal("11", ctl.pubStrRowidTercero) : Assert.Equal("F1", ctl.pubStrIdFuncionarios)
         frm.Close()
     End Sub
+
 End Class
