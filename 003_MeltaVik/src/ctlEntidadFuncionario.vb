@@ -272,6 +272,7 @@ Public Class ctlEntidadFuncionario
         End Get
         Set(ByVal Value As String)
             ' The name lookup also fills the row id and staff id lists.
+            Clear()
             txtFunc.Text = traerNombreXTercero(Value)
         End Set
     End Property
@@ -281,6 +282,7 @@ Public Class ctlEntidadFuncionario
             Return prvStrIdFuncionarios
         End Get
         Set(ByVal Value As String)
+            Clear()
             txtFunc.Text = traerNombreXFunc(Value)
         End Set
     End Property

@@ -311,4 +311,18 @@ Public Class EntidadesEspecialesTests
         frm.Close()
     End Sub
 
+    ' Job 20 (issue 21): each list a host assigns starts the lists anew.
+    <Fact>
+    Public Sub EntidadFuncionario_ListaAsignadaEmpiezaDeNuevo()
+        Dim ctl As New ctlEntidadFuncionario()
+        ctl.pubRecEntidad = Registros({"f_rowid_tercero", "f_id", "f_nombre_tercero"}, 11, "F1", "Ana Gómez", 13, "F3", "Luis Pérez", 17, "F7", "Marta Ruiz")
+        Dim frm = Mostrar(ctl)
+        ctl.pubStrIdFuncionarios = "F3;F1"
+        ctl.pubStrRowidTercero = "17"
+        Assert.Equal("Marta Ruiz", Hallar(ctl, "txtFunc").Text)
+        Assert.Equal("17", ctl.pubStrRowidTercero) : Assert.Equal("F7", ctl.pubStrIdFuncionarios)
+        ctl.pubStrIdFuncionarios = "F1"
+        Assert.Equal("11", ctl.pubStrRowidTercero) : Assert.Equal("F1", ctl.pubStrIdFuncionarios)
+        frm.Close()
+    End Sub
 End Class
