@@ -25,6 +25,7 @@ Public Class frmEjemplo
         entCiudad.CaptionCommand = "Ciudad"
         ' Which columns of the host's recordset hold the code, the description and the row id.
         entCiudad.NumParametroId = 1 : entCiudad.NumParametroDesc = 2 : entCiudad.NumParametroRowid = 0
+        entCiudad.DispararEntidadSeleccionada = True
         cmdCiudades.Estilo = clsGeneral.pubEnumEstilo.VB6
         entCiudad.SetBounds(12, 48, 460, 26)
         cmdCiudades.SetBounds(480, 48, 120, 26)
