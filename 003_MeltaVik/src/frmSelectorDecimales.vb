@@ -16,6 +16,7 @@ Public Class frmSelectorDecimales
         If cmdAplicar.Enabled Then
             ActualizarFlexGridConsulta()
         End If
+        Me.Close()
         Me.Dispose()
     End Sub
 
@@ -28,6 +29,7 @@ Public Class frmSelectorDecimales
     Private Sub cmdCerrar_Click(sender As Object, e As EventArgs) Handles cmdCerrar.Click
         ' Closing drops any changes that were not applied.
         On Error GoTo L0
+        Me.Close()
         Me.Dispose()
         Exit Sub
 L0:

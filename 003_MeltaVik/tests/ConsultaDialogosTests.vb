@@ -322,31 +322,42 @@ Public Class ConsultaDialogosTests
     End Function
 
     ' Job 36: quantity 0 -> 2 decimals and Aplicar update the structure and the grid's format; a rate given
-    ' 9 is held to 4; Cerrar drops what was not applied.
+    ' 9 is held to 4; Cerrar drops what was not applied; Aceptar applies. Opened from the toolbar, each close
+    ' gives the host form back (issue 18).
     <Fact>
     Public Sub SelectorDecimales_AplicarCambiaEstructuraYFormato()
         Dim ctl = Consulta()
-        Dim frm As New frmSelectorDecimales With {.pubCtlFlexInterno = Hallar(ctl, "ctlFlexGridInternoConsulta")}
-        frm.LLenarFilasFlexGrid()
-        frm.Show()
-        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(frm, "fgSelectorDecimal")
-        Assert.Equal({"Cantidad", "Tasa"}, Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) CStr(fg.GetData(r, 0))).ToArray())
-        For Each par In {({1, "2"}), ({2, "9"})}
-            fg.Row = par(0) : fg.Col = 1
-            fg.StartEditing()
-            fg.Editor.Text = par(1)
-            fg.FinishEditing(False)
-        Next
-        Assert.Equal(4, CInt(fg.GetData(2, 1)))
-        Assert.Empty(Clic(frm, "cmdAplicar"))
+        Dim lstFilas As String() = Nothing, intTasa As Integer, lstMensajes As List(Of String) = Nothing
+        Dim Editar = Sub(fg As C1.Win.C1FlexGrid.C1FlexGrid, intFila As Integer, strValor As String)
+                         fg.Row = intFila : fg.Col = 1
+                         fg.StartEditing() : fg.Editor.Text = strValor : fg.FinishEditing(False)
+                     End Sub
+        AlAbrir(Of frmSelectorDecimales)(Sub(frm)
+                                             Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(frm, "fgSelectorDecimal")
+                                             lstFilas = Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) CStr(fg.GetData(r, 0))).ToArray()
+                                             Editar(fg, 1, "2") : Editar(fg, 2, "9")
+                                             intTasa = CInt(fg.GetData(2, 1))
+                                             lstMensajes = Clic(frm, "cmdAplicar")
+                                             Editar(fg, 1, "0")
+                                             Hallar(Of Button)(frm, "cmdCerrar").PerformClick()
+                                         End Sub)
+        Herramienta(ctl, "tool", "bSelectorDecimales")
+        Assert.Equal({"Cantidad", "Tasa"}, lstFilas)
+        Assert.Equal(4, intTasa)
+        Assert.Empty(lstMensajes)
+        Assert.True(ctl.FindForm().Enabled)
         Assert.Equal(2, CInt(Estructura(ctl, "cant", "nro_decimal")))
         Assert.Equal(4, CInt(Estructura(ctl, "tasa", "nro_decimal")))
         Dim flex = ctl.pubVSFlexConsulta
         Assert.Equal(Format(5, flex.Cols(ctl.BuscarColIndex("cant")).Format), flex.GetDataDisplay(1, ctl.BuscarColIndex("cant")))
         Assert.Contains("00", flex.Cols(ctl.BuscarColIndex("cant")).Format)
-        fg.Row = 1 : fg.StartEditing() : fg.Editor.Text = "0" : fg.FinishEditing(False)
-        Clic(frm, "cmdCerrar")
-        Assert.Equal(2, CInt(Estructura(ctl, "cant", "nro_decimal")))
+        AlAbrir(Of frmSelectorDecimales)(Sub(frm)
+                                             Editar(Hallar(frm, "fgSelectorDecimal"), 1, "1")
+                                             Hallar(Of Button)(frm, "cmdAceptar").PerformClick()
+                                         End Sub)
+        Herramienta(ctl, "tool", "bSelectorDecimales")
+        Assert.True(ctl.FindForm().Enabled)
+        Assert.Equal(1, CInt(Estructura(ctl, "cant", "nro_decimal")))
     End Sub
 
     ' Job 34 (issue 13): a new formula "Margen" over two columns, money, totalled by Sum, is saved in the
