@@ -114,6 +114,7 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
+        Me.Close()
         Me.Dispose()
 
         Exit Sub

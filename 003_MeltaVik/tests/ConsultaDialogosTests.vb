@@ -211,21 +211,27 @@ Public Class ConsultaDialogosTests
         frm.Close()
     End Sub
 
-    ' Job 37: the current row as a list of its visible columns; the navigator steps to the next row.
+    ' Job 37: the current row as a list of its visible columns; the navigator steps to the next row. Opened
+    ' from the toolbar, Cerrar gives the host form back (issue 18).
     <Fact>
     Public Sub Zoom_MuestraLaFilaYNavega()
-        Dim flex = Grilla(3)
-        flex.Row = 2
-        Dim frm As New frmZoom With {.pubVSFlexConsulta = flex, .pubCtlFlexGridInternoConsulta = New ctlFlexGridInterno, .Height = 400}
-        frm.Show()
-        Dim zoom As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(frm, "fgZoom")
-        Dim Filas = Function() Enumerable.Range(1, zoom.Rows.Count - 1).Select(Function(r) zoom.GetData(r, 0) & zoom.GetData(r, 1)).ToArray()
-        Assert.Equal({"Código :C2", "Valor :20"}, Filas())
-        Assert.Equal(zoom.Rows.Count * zoom.Rows(1).HeightDisplay + 77, frm.Height)
-        Herramienta(Hallar(frm, "ctlFlexNavegar"), "Tool", "btnTool_2")
-        Assert.Equal({"Código :C3", "Valor :30"}, Filas())
-        Clic(frm, "cmdCerrar")
-        Assert.True(frm.IsDisposed)
+        Dim ctl = Consulta()
+        ctl.pubVSFlexConsulta.Row = 1
+        Dim lstVistas As New List(Of String()), intAlto As Integer
+        AlAbrir(Of frmZoom)(Sub(frm)
+                                Dim zoom As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(frm, "fgZoom")
+                                Dim Filas = Function() Enumerable.Range(1, zoom.Rows.Count - 1).Select(Function(r) CStr(zoom.GetData(r, 0) & zoom.GetData(r, 1))).ToArray()
+                                lstVistas.Add(Filas())
+                                intAlto = frm.Height - zoom.Rows.Count * zoom.Rows(1).HeightDisplay
+                                Herramienta(Hallar(frm, "ctlFlexNavegar"), "Tool", "btnTool_2")
+                                lstVistas.Add(Filas())
+                                Hallar(Of Button)(frm, "cmdCerrar").PerformClick()
+                            End Sub)
+        Herramienta(ctl, "tool", "bZoom")
+        Assert.Equal(77, intAlto)
+        Assert.Equal({"Código :A1", "Cantidad :5", "Tasa :3"}, lstVistas(0))
+        Assert.Equal({"Código :B2", "Cantidad :7", "Tasa :1"}, lstVistas(1))
+        Assert.True(ctl.FindForm().Enabled)
     End Sub
     ' Job 41 (issue 13): the host lists three saved reports and the last used one is preselected; picking
     ' another loads it; a blank title falls back to "Reporte #<TipoReporte>"; the combo's focus sets its help id.
