@@ -27,8 +27,8 @@ Public Class frmEditarTitulo
         Else
             pubStrCaptionDisplay = txtTituloActual.Text
         End If
-        ' Hidden, not closed, so the caller can still read pubStrCaptionDisplay and pubBlnAceptar.
-        Me.Hide()
+        ' Closed, which only hides a modal form, so the caller can still read pubStrCaptionDisplay and pubBlnAceptar.
+        Me.Close()
         Exit Sub
 L0:
         MsgBox(Err.Description, MsgBoxStyle.Critical)
@@ -41,7 +41,7 @@ L0:
 
         pubBlnAceptar = False
 
-        Me.Hide()
+        Me.Close()
         Exit Sub
 L0:
         MsgBox(Err.Description, MsgBoxStyle.Critical)

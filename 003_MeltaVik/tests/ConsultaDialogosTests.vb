@@ -29,20 +29,36 @@ Public Class ConsultaDialogosTests
         Return rs
     End Function
 
-    ' Job 39
+    ' Job 39: F4 on a detail row of the field selector opens the title dialog: Aceptar renames the row (a blank
+    ' title falls back to the default), Cerrar keeps it. Each gives the selector back, and the selector's Cerrar
+    ' gives the host form back (issue 18).
     <Fact>
     Public Sub EditarTitulo_TituloEnBlancoVuelveAlPredeterminado()
-        Dim frm As New frmEditarTitulo With {.pubStrCaption = "Total", .pubStrCaptionDisplay = "Total"}
-        For Each strEscrito In {"Total COP", "   "}
-            Dim t = AlAbrir(Of frmEditarTitulo)(Sub(f)
-                                                    Hallar(f, "txtTituloActual").Text = strEscrito
-                                                    Clic(f, "cmdAceptar")
-                                                End Sub)
-            frm.ShowDialog()
-            Assert.True(frm.pubBlnAceptar)
-            Assert.Equal(If(strEscrito.Trim() = "", "Total", strEscrito), frm.pubStrCaptionDisplay)
-        Next
-        frm.Dispose()
+        Dim ctl = Consulta()
+        Dim lstTitulos As New List(Of String), lstSelectorHabilitado As New List(Of Boolean)
+        AlAbrir(Of frmSelectorCampos)(Sub(sel)
+                                          Dim fgDetalle As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(sel, "fgDetalle")
+                                          fgDetalle.Row = Enumerable.Range(1, fgDetalle.Rows.Count - 1).Single(Function(r) CStr(fgDetalle.GetData(r, 0)) = "cant")
+                                          For Each strEscrito In {"   ", "Total COP", Nothing}
+                                              AlAbrir(Of frmEditarTitulo)(Sub(f)
+                                                                              If strEscrito Is Nothing Then
+                                                                                  Hallar(Of Button)(f, "cmdCerrar").PerformClick()
+                                                                              Else
+                                                                                  Hallar(f, "txtTituloActual").Text = strEscrito
+                                                                                  Hallar(Of Button)(f, "cmdAceptar").PerformClick()
+                                                                              End If
+                                                                          End Sub)
+                                              GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fgDetalle, {New KeyEventArgs(Keys.F4)})
+                                              lstTitulos.Add(CStr(fgDetalle.GetData(fgDetalle.Row, 4)))
+                                              lstSelectorHabilitado.Add(sel.Enabled)
+                                          Next
+                                          Hallar(Of Button)(sel, "cmdCerrar").PerformClick()
+                                      End Sub)
+        Herramienta(ctl, "tool", "bSelectorCampo")
+        Assert.Equal({"Cantidad", "Total COP", "Total COP"}, lstTitulos)
+        Assert.Equal({True, True}, lstSelectorHabilitado.Take(2))
+        Assert.True(lstSelectorHabilitado(2))
+        Assert.True(ctl.FindForm().Enabled)
     End Sub
 
     ' Job 38: a blank name keeps Aceptar off; a selector with no columns refuses the save and the dialog
