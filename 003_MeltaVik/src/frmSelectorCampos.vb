@@ -183,6 +183,7 @@ L0:
         On Error GoTo L0
         ' Closing here discards the edits, because only ActualizarEstructuraConsulta writes the
         ' grids, notes and title back to the structure.
+        Me.Close()
         Me.Dispose()
         Exit Sub
 L0:
