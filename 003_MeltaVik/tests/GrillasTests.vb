@@ -66,6 +66,50 @@ Public Class GrillasTests
         End Try
     End Sub
 
+    ' Job 47 (issue 20): a typed value commits once, through AfterColUpdate's refresh, into the recordset
+    <Fact>
+    Public Sub TrueDbGridVb6_ValorTecleadoSeGuardaEnElRecordset()
+        Dim g As New UnoEETrueDbGridVb6
+        Dim frm As Form = Mostrar(g)
+        Try
+            Dim rs As New clsRecordset
+            rs.Fields.Append("codigo", DbType.String)
+            rs.Fields.Append("valor", DbType.Decimal)
+            rs.Open()
+            rs.AddNew({"codigo", "valor"}, {"01", 1234.5D})
+            rs.AddNew({"codigo", "valor"}, {"02", 7D})
+            rs.AddNew({"codigo", "valor"}, {"03", 8.25D})
+            g.DataSource = rs
+            System.Windows.Forms.Application.DoEvents()
+            Dim intErrores As Integer
+            AddHandler g.Error_Vb6, Sub() intErrores += 1
+            g.Focus()
+            g.Row = 1
+            g.Col = 1
+            SendKeys.SendWait("99")
+            g.Update()
+            Assert.Equal(99D, rs.Fields("valor").Value)
+            ' "abc" does not parse: one message and one Error_Vb6 for one Update (each message box is closed and counted).
+            Dim lstMensajes As New List(Of Form)
+            g.Row = 1
+            g.Col = 1
+            SendKeys.SendWait("abc")
+            Dim tmr As Timer = Nothing
+            tmr = AlAbrir(Of Form)(Sub(f)
+                                       lstMensajes.Add(f)
+                                       f.Close()
+                                       tmr.Start()
+                                   End Sub, Function(f) f.GetType().Name.Contains("MessageBox") AndAlso Not lstMensajes.Contains(f))
+            g.Update()
+            tmr.Stop()
+            Assert.Equal(1, lstMensajes.Count)
+            Assert.Equal(1, intErrores)
+            Assert.True(frm.Enabled)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Job 48
     <Fact>
     Public Sub TrueDBDropdownVb6_MarcadorEsFilaDeLaTabla()

@@ -63,6 +63,7 @@ Namespace C1.Win.C1TrueDBGrid
         Private prvBlnEnValidacion As Boolean
         Private prvBlnFinEdicion As Boolean
         Private prvBlnColCambiada As Boolean
+        Private prvBlnColActualizada As Boolean
         Private prvBlnCambios As Boolean
         Private prvIntFilaNueva As Integer = -1
         Private prvBlnIniciado As Boolean
@@ -653,11 +654,6 @@ Namespace C1.Win.C1TrueDBGrid
             If vBlnNueva Then RaiseEvent AfterInsert(Me, EventArgs.Empty) Else RaiseEvent AfterUpdate(Me, EventArgs.Empty)
         End Sub
 
-        Public Shadows Sub Update()
-            UpdateData()
-            MyBase.Update()
-        End Sub
-
         Friend Sub MarcarFila(ByVal pvIntFila As Integer, ByVal pvBlnMarcar As Boolean)
             If pvIntFila >= 0 AndAlso pvIntFila < MyBase.Rows.Count Then MyBase.Rows(pvIntFila).Selected = pvBlnMarcar
         End Sub
@@ -864,13 +860,18 @@ Namespace C1.Win.C1TrueDBGrid
                 prvBlnColCambiada = False
                 prvBlnCambios = True
                 prvColumnas(e.ColumnIndex).DataChanged = True
-                RaiseEvent AfterColUpdate(Me, New ColEventArgs(e.ColumnIndex, prvColumnas(e.ColumnIndex).prvVisual))
+                prvBlnColActualizada = True
             End If
         End Sub
 
+        ''' <summary>AfterColUpdate comes once the edit is committed and the cell has left edit mode, before AfterColEdit.</summary>
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
             MyBase.OnCellEndEdit(e)
             If e.ColumnIndex >= 0 AndAlso e.ColumnIndex < prvColumnas.Count Then
+                If prvBlnColActualizada Then
+                    prvBlnColActualizada = False
+                    RaiseEvent AfterColUpdate(Me, New ColEventArgs(e.ColumnIndex, prvColumnas(e.ColumnIndex).prvVisual))
+                End If
                 RaiseEvent AfterColEdit(Me, New ColEventArgs(e.ColumnIndex, prvColumnas(e.ColumnIndex).prvVisual))
             End If
         End Sub
@@ -941,11 +942,13 @@ Namespace C1.Win.C1TrueDBGrid
             ArmarFiltros()
         End Sub
 
+        ''' <summary>Error, then the message unless handled; a failed commit drops the edit, so it is reported once.</summary>
         Protected Overrides Sub OnDataError(ByVal displayErrorDialogIfNoHandler As Boolean, ByVal e As DataGridViewDataErrorEventArgs)
             Dim vArgs As New ErrorEventArgs(e.Exception)
             RaiseEvent [Error](Me, vArgs)
             e.ThrowException = False
             If Not vArgs.Handled AndAlso e.Exception IsNot Nothing Then MessageBox.Show(e.Exception.Message, Name, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            If IsCurrentCellInEditMode AndAlso (e.Context And DataGridViewDataErrorContexts.Commit) <> 0 Then MyBase.CancelEdit()
         End Sub
 
         ''' <summary>Clicks on check-box, cycling, combo, button or drop-down columns act on the cell.</summary>
