@@ -21,7 +21,6 @@ End Class
 Public Class UnoeeDataGridViewProgressCell
 	Inherits DataGridViewImageCell
 
-	Private prvClrProgress As Color = Color.LimeGreen
 	Sub New()
 		Me.ValueType = System.Type.GetType("Integer")
 	End Sub
@@ -61,7 +60,7 @@ Public Class UnoeeDataGridViewProgressCell
 			' cell gives 41 px. Values of zero or below draw no bar, only text.
 			If sngPercentage > 0.0 Then
 				' Draw the cell background.
-				g.FillRectangle(New SolidBrush(prvClrProgress), cellBounds.X + 2, _
+				g.FillRectangle(New SolidBrush(DirectCast(OwningColumn, UnoeeDataGridViewProgressColumn).ProgressColor), cellBounds.X + 2, _
 					cellBounds.Y + 2, Convert.ToInt32(sngPercentage * cellBounds.Width - 4), _
 					cellBounds.Height - 4)
 

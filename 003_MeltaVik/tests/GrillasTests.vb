@@ -185,11 +185,11 @@ Public Class GrillasTests
         End Try
     End Sub
 
-    ' Job 51
+    ' Job 51 (issue 20: the bars take the column's ProgressColor)
     <Fact>
     Public Sub DataGridView_BarraDeProgresoYPosicion()
         Dim g As New UnoeeDataGridView With {.AutoGenerateColumns = False, .RowHeadersVisible = False}
-        g.Columns.Add(New UnoeeDataGridViewProgressColumn With {.DataPropertyName = "avance", .Width = 100})
+        g.Columns.Add(New UnoeeDataGridViewProgressColumn With {.DataPropertyName = "avance", .Width = 100, .ProgressColor = Color.Blue})
         Dim frm As Form = Mostrar(g)
         Try
             Dim rs As clsRecordset = Datos({"avance"}, {"45"}, {"0"}, {"80"})
@@ -198,12 +198,12 @@ Public Class GrillasTests
             Assert.Equal(3, rs.AbsolutePosition)
             Using bmp As New Bitmap(g.Width, g.Height)
                 g.DrawToBitmap(bmp, New Rectangle(0, 0, g.Width, g.Height))
-                Dim verdes = Function(fila As Integer)
+                Dim azules = Function(fila As Integer)
                                  Dim r As Rectangle = g.GetCellDisplayRectangle(0, fila, False)
-                                 Return Enumerable.Range(r.Left, r.Width).Count(Function(x) bmp.GetPixel(x, r.Top + 2).ToArgb() = Color.LimeGreen.ToArgb())
+                                 Return Enumerable.Range(r.Left, r.Width).Count(Function(x) bmp.GetPixel(x, r.Top + 2).ToArgb() = Color.Blue.ToArgb())
                              End Function
-                Assert.InRange(verdes(0), 40, 42)
-                Assert.Equal(0, verdes(1))
+                Assert.InRange(azules(0), 40, 42)
+                Assert.Equal(0, azules(1))
             End Using
         Finally
             frm.Close()
