@@ -122,6 +122,10 @@ Public Class RenvoZaTrueDBGrid
         PrintInfo.PrintPreview()
     End Sub
 
+    Private Sub MenuItemImprimir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        PrintInfo.PrintData()
+    End Sub
+
     Private Sub MenuItemFiltro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         FilterBar = Not FilterBar
     End Sub
@@ -177,6 +181,7 @@ Public Class RenvoZaTrueDBGrid
             End With
 
             AddHandler mnuVistaPrevia.Click, AddressOf MenuItemExpVistaPrevia_Click
+            AddHandler mnuPrint.Click, AddressOf MenuItemImprimir_Click
             AddHandler mnuFiltro.Click, AddressOf MenuItemFiltro_Click
             AddHandler mnuAgrupar.Click, AddressOf MenuItemAgupar_Click
             AddHandler mnuExportToExcel.Click, AddressOf MenuItemExpExcel_Click

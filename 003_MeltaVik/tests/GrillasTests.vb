@@ -185,6 +185,42 @@ Public Class GrillasTests
         End Try
     End Sub
 
+    ' Job 50 (issue 20): "Imprimir ..." prints the grid's rows on the default printer (.ci/run's cups-pdf printer)
+    <Fact>
+    Public Sub RenvoZaTrueDBGrid_ImprimirEnviaLasFilasALaImpresora()
+        Dim g As New GrillaPrueba
+        Dim frm As Form = Mostrar(g)
+        Try
+            g.DataSourceExt = Tres()
+            Dim dtmInicio As Date = Now
+            g.ClicDerecho()
+            System.Windows.Forms.Application.DoEvents()
+            g.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Imprimir ...").PerformClick()
+            Assert.True(frm.Enabled)
+            ' cups-pdf writes the job a moment later, into the user's ~/PDF or its ANONYMOUS folder.
+            Dim strCarpetas = {IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
+            Dim strTexto As String = Nothing
+            For intIntento As Integer = 1 To 60
+                Threading.Thread.Sleep(500)
+                strTexto = strCarpetas.Where(AddressOf IO.Directory.Exists).SelectMany(Function(d) IO.Directory.GetFiles(d, "*.pdf")) _
+                    .Where(Function(f) IO.File.GetLastWriteTime(f) >= dtmInicio).Select(AddressOf TextoPdf).FirstOrDefault(Function(t) t.Contains("Norte"))
+                If strTexto IsNot Nothing Then Exit For
+            Next
+            Assert.Matches("01\s+Norte\s+02\s+Sur\s+03\s+Este", strTexto)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    Private Shared Function TextoPdf(strPdf As String) As String
+        Dim psi As New ProcessStartInfo("pdftotext", "-layout """ & strPdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using prc As Process = Process.Start(psi)
+            Dim strTexto As String = prc.StandardOutput.ReadToEnd()
+            prc.WaitForExit()
+            Return strTexto
+        End Using
+    End Function
+
     ' Job 51 (issue 20: the bars take the column's ProgressColor)
     <Fact>
     Public Sub DataGridView_BarraDeProgresoYPosicion()

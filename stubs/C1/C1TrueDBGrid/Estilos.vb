@@ -236,7 +236,7 @@ Namespace C1.Win.C1TrueDBGrid
         Public Property ZoomFactor As Double = 100.0R
     End Class
 
-    ''' <summary>Printing of the grid: the page settings and a preview of the visible cells.</summary>
+    ''' <summary>Printing of the grid: the page settings, and a preview or a print of the visible cells.</summary>
     Public Class PrintInfo
         Private prvGrilla As C1TrueDBGrid
         Public Property PageSettings As System.Drawing.Printing.PageSettings
@@ -247,8 +247,19 @@ Namespace C1.Win.C1TrueDBGrid
 
         ''' <summary>Shows the preview window with the grid's visible columns and rows.</summary>
         Public Sub PrintPreview()
+            Imprimir(True)
+        End Sub
+
+        ''' <summary>Prints the grid's visible columns and rows, as the preview shows them, on the default printer.</summary>
+        Public Sub PrintData()
+            Imprimir(False)
+        End Sub
+
+        Private Sub Imprimir(ByVal pvBlnVistaPrevia As Boolean)
             Dim vLineas As List(Of String()) = prvGrilla.TextosVisibles()
             Dim vIntLinea As Integer = 0
+            ' Mono's printer graphics drop text clipped to its layout rectangle: it is drawn unclipped.
+            Dim vFormato As New StringFormat(StringFormatFlags.NoClip)
             Using vDocumento As New System.Drawing.Printing.PrintDocument, vDialogo As New PrintPreviewDialog
                 If PageSettings IsNot Nothing Then vDocumento.DefaultPageSettings = PageSettings
                 AddHandler vDocumento.BeginPrint, Sub() vIntLinea = 0
@@ -259,13 +270,17 @@ Namespace C1.Win.C1TrueDBGrid
                         Do While vIntLinea < vLineas.Count AndAlso vSngY + prvGrilla.Font.Height <= e.MarginBounds.Bottom
                             For vIntCol As Integer = 0 To vLineas(vIntLinea).Length - 1
                                 e.Graphics.DrawString(vLineas(vIntLinea)(vIntCol), prvGrilla.Font, Brushes.Black,
-                                                      New RectangleF(e.MarginBounds.Left + vIntCol * vSngAncho, vSngY, vSngAncho, prvGrilla.Font.Height))
+                                                      New RectangleF(e.MarginBounds.Left + vIntCol * vSngAncho, vSngY, vSngAncho, prvGrilla.Font.Height), vFormato)
                             Next
                             vSngY += prvGrilla.Font.Height
                             vIntLinea += 1
                         Loop
                         e.HasMorePages = vIntLinea < vLineas.Count
                     End Sub
+                If Not pvBlnVistaPrevia Then
+                    vDocumento.Print()
+                    Exit Sub
+                End If
                 vDialogo.Document = vDocumento
                 If Not prvGrilla.PreviewInfo.Size.IsEmpty Then
                     vDialogo.StartPosition = FormStartPosition.Manual
