@@ -654,6 +654,11 @@ Namespace C1.Win.C1TrueDBGrid
             If vBlnNueva Then RaiseEvent AfterInsert(Me, EventArgs.Empty) Else RaiseEvent AfterUpdate(Me, EventArgs.Empty)
         End Sub
 
+        Public Shadows Sub Update()
+            UpdateData()
+            MyBase.Update()
+        End Sub
+
         Friend Sub MarcarFila(ByVal pvIntFila As Integer, ByVal pvBlnMarcar As Boolean)
             If pvIntFila >= 0 AndAlso pvIntFila < MyBase.Rows.Count Then MyBase.Rows(pvIntFila).Selected = pvBlnMarcar
         End Sub
