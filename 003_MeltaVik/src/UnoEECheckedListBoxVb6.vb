@@ -285,6 +285,9 @@ Partial Public Class UnoEECheckedListBoxVb6
         If pvIntIndex >= 0 Then
             Items.Insert(pvIntIndex, pvStrItem)
             prvIntNewIndex = pvIntIndex
+            ReDim Preserve prvObjItemData(Items.Count - 1)
+            Array.Copy(prvObjItemData, pvIntIndex, prvObjItemData, pvIntIndex + 1, Items.Count - 1 - pvIntIndex)
+            prvObjItemData(pvIntIndex) = 0
         Else
             If Not GblEsBlanco(pvStrItem) Then
                 Items.Add(pvStrItem)
@@ -298,7 +301,7 @@ Partial Public Class UnoEECheckedListBoxVb6
 
     Public Sub Clear()
         Items.Clear()
-        ' ItemData reads Nothing after Clear until the next append resizes it.
+        ' ItemData reads Nothing after Clear until the next AddItem resizes it.
         prvObjItemData = Nothing
         prvIntNewIndex = 0
         SelectedIndex = -1

@@ -282,7 +282,7 @@ Partial Public Class UnoEEComboBoxVb6
     End Property
 
     ''' <summary>
-    ''' Each added item grows ItemData by one slot at its end. For example, with 3 items the bounds
+    ''' Each added item grows ItemData by one slot, at Index or else at its end. With 3 items the bounds
     ''' are 0 to 2, and after the next add they are 0 to 3. Data is not stored.
     ''' </summary>
     Public Sub AddItem(ByVal Item As String, Optional ByVal Index As Object = -1, Optional ByVal Data As Object = -1)
@@ -297,6 +297,8 @@ Partial Public Class UnoEEComboBoxVb6
             Else
                 ReDim Preserve prvObjItemData(prvObjItemData.Count)
             End If
+            Array.Copy(prvObjItemData, CInt(Index), prvObjItemData, CInt(Index) + 1, prvObjItemData.Count - 1 - CInt(Index))
+            prvObjItemData(Index) = 0
 
             prvIntNewIndex = Index
 
@@ -555,6 +557,8 @@ Partial Public Class UnoEEComboBoxVb6
     Public Sub RemoveItem(ByRef Index As Short)
         If Index >= 0 Then
             Me.Items.RemoveAt(Index)
+            Array.Copy(prvObjItemData, Index + 1, prvObjItemData, Index, prvObjItemData.Count - 1 - Index)
+            ReDim Preserve prvObjItemData(prvObjItemData.Count - 2)
         End If
     End Sub
 
