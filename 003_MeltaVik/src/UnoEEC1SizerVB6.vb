@@ -207,7 +207,7 @@ Partial Public Class UnoEEC1SizerVB6
 
             If MyBase.Grid.Rows.Count > 1 Then
                 For intCounter = 0 To MyBase.Grid.Rows.Count - 1
-                    MyBase.Grid.Rows.Remove(intCounter)
+                    MyBase.Grid.Rows.Remove(0)
                 Next
             End If
 
