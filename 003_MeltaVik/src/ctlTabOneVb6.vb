@@ -53,7 +53,7 @@ Public Class ctlTabOneVb6
 
 #Region "Eventos Compatibilidad VB6"
 
-    Public Event Switch(ByVal OldTab As Integer, ByVal NewTab As Integer, ByVal Cancel As Integer)
+    Public Event Switch(ByVal OldTab As Integer, ByVal NewTab As Integer, ByRef Cancel As Integer)
     Public Event Click_vb6()
 
 #End Region
@@ -79,8 +79,9 @@ Public Class ctlTabOneVb6
             prvIntTabSigueinte = CInt(e.TabPage.Tag.item(2))
 
             ' Deselected runs before Selecting, so the old tab number is already stored here.
-            ' CInt(True) is -1, so Cancel arrives as -1 or 0.
-            RaiseEvent Switch(prvIntTabAnterior, prvIntTabSigueinte, CInt(e.Cancel))
+            ' CInt(True) is -1, so Cancel arrives as -1 or 0. It is passed ByRef, so a handler's
+            ' nonzero Cancel is copied back into e.Cancel, which keeps the tab.
+            RaiseEvent Switch(prvIntTabAnterior, prvIntTabSigueinte, e.Cancel)
         Catch
             'Ocurre solo cuando tabcount = 0 y se esta inicializando y no hay Tag por eso es necesario controlarlo Controlado
         End Try
@@ -394,7 +395,7 @@ Public Class ctlTabOneVb6
     ''' <summary>
     ''' Switch_vb6 repeats Switch with ByRef arguments for handlers written in the old style.
     ''' </summary>
-    Private Sub ctlTabOneVb6_Switch(ByVal OldTab As Integer, ByVal NewTab As Integer, ByVal Cancel As Integer) Handles Me.Switch
+    Private Sub ctlTabOneVb6_Switch(ByVal OldTab As Integer, ByVal NewTab As Integer, ByRef Cancel As Integer) Handles Me.Switch
         'Funcion para forzar a que el click suceda despues del switch
 
         RaiseEvent Switch_vb6(OldTab, NewTab, Cancel)
