@@ -77,11 +77,11 @@ Partial Public Class UnoEETabControlDXVb6
                     SelectedTabPage = oPage
                     If Not IsNothing(Parent) Then
                         ' Click_vb6 is raised only when the control has a parent, no TabEnabled
-                        ' change is running, and the index really changed. It passes the index now
-                        ' selected, not the one left.
+                        ' change is running, and the index really changed. It passes the index
+                        ' left, as VB6's Click passes PreviousTab.
                         If prvintPropiedadActiva <> prvTabEnumPropiedadActiva.prvTabEnumPropiedadActivaTabEnabled Then
                             If value <> tabActual Then
-                                RaiseEvent Click_vb6(SelectedTabPageIndex)
+                                RaiseEvent Click_vb6(tabActual)
                             End If
                         End If
                     End If
