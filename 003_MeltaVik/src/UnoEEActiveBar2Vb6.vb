@@ -290,11 +290,12 @@ Public Class UnoEEActiveBar2Vb6
                 ' the links are shown again, so each band open starts uncancelled. ToolClick_vb6
                 ' below is raised whether or not the open was cancelled.
                 If pubObjCancelBandOpenEvent.Value = True Then
-                    ' Hides every child link of the band (False) and then shows them all (True).
-                    ' Afterwards every direct child link is visible, including any that were
+                    ' A cancelled band hides every direct child link (False); the next open that
+                    ' is not cancelled shows them all again (True), including any that were
                     ' hidden before the click.
                     MostrarTodosSusHijos(mObjBand, False)
                     pubObjCancelBandOpenEvent.Value = False
+                Else
                     MostrarTodosSusHijos(mObjBand, True)
                 End If
             End If
