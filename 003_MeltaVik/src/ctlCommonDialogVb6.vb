@@ -455,6 +455,7 @@ Public Class ctlCommonDialogVb6
             .Filter = Filter
             .FilterIndex = FilterIndex
             .DefaultExt = DefaultExt
+            .InitialDirectory = InitDir
             ' Cleared so the dialog opens with no name. After a cancel without CancelError,
             ' FileName ends up empty.
             .FileName = ""
@@ -500,6 +501,7 @@ Public Class ctlCommonDialogVb6
             .Filter = Filter
             .FilterIndex = FilterIndex
             .DefaultExt = DefaultExt
+            .InitialDirectory = InitDir
             .RestoreDirectory = True
 
             .ShowDialog()
