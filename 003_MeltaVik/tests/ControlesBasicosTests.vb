@@ -1,4 +1,4 @@
-Imports MeltaVik
+﻿Imports MeltaVik
 Imports UnoEEDatos
 
 ' Jobs 55-66: text boxes, labels, buttons, checks, lists, dates, containers, tabs, scroll and progress bars.
@@ -39,6 +39,11 @@ Public Class ControlesBasicosTests
         Using g = ctl.CreateGraphics()
             Return CInt(intTwips * g.DpiX / 1440)
         End Using
+    End Function
+
+    ''' <summary>The control and every control inside it, as a user finds them on screen.</summary>
+    Private Shared Function Todos(ctl As Control) As IEnumerable(Of Control)
+        Return {ctl}.Concat(ctl.Controls.Cast(Of Control)().SelectMany(AddressOf Todos))
     End Function
 
     ' Job 55: MaxLength cuts the text; Validate_vb6 with Cancel keeps the focus.
@@ -223,6 +228,27 @@ Public Class ControlesBasicosTests
         frm.Close()
     End Sub
 
+    ' Job 61 (issue 23): an Index insert puts its ItemData slot at Index; RemoveItem drops the item's slot.
+    <Fact>
+    Public Sub Listas_InsertarYQuitarMantienenItemData()
+        Dim cbo As New UnoEEComboBoxVb6()
+        Dim frm = Mostrar(cbo)
+        cbo.AddItem("Rojo") : cbo.ItemData(cbo.NewIndex) = 10
+        cbo.AddItem("Verde") : cbo.ItemData(cbo.NewIndex) = 20
+        cbo.AddItem("Azul", 0) : cbo.ItemData(cbo.NewIndex) = 5
+        Assert.Equal({5, 10, 20}, cbo.ItemData)
+        cbo.RemoveItem(1)
+        Assert.Equal({5, 20}, cbo.ItemData)
+
+        Dim chl As New UnoEECheckedListBoxVb6 With {.Top = 150}
+        frm.Controls.Add(chl)
+        chl.AddItem("A") : chl.ItemData(chl.NewIndex) = 10
+        chl.AddItem("C") : chl.ItemData(chl.NewIndex) = 30
+        chl.AddItem("B", 1) : chl.ItemData(chl.NewIndex) = 20
+        Assert.Equal({10, 20, 30}, chl.ItemData)
+        frm.Close()
+    End Sub
+
     ' Job 62: a day past the month's end is clamped; an impossible month is reported, the date stays.
     <Fact>
     Public Sub Fecha_DiaSeAjustaYMesInvalidoSeAvisa()
@@ -282,6 +308,17 @@ Public Class ControlesBasicosTests
         frm.Close()
     End Sub
 
+    ' Job 63 (issue 23): fewer sizer rows after more leaves that many rows.
+    <Fact>
+    Public Sub Sizer_GridRowsMenosQueAntes()
+        Dim szr As New UnoEEC1SizerVB6 With {.Height = 300}
+        Dim frm = Mostrar(szr)
+        szr.GridRows = 4
+        szr.GridRows = 2
+        Assert.Equal(2, szr.GridRows)
+        frm.Close()
+    End Sub
+
     ' Job 64: Tabs adds numbered pages; the DX width keeps 615 twips a page; ctlTabOneVb6 hides and switches.
     <Fact>
     Public Sub Fichas_TabsAgregaPaginasYAnchoMinimo()
@@ -313,6 +350,28 @@ Public Class ControlesBasicosTests
         one.CurrTab = 2
         Assert.Equal("0>2", strCambio)
         Assert.Equal("oculta", one.TabData(1))
+        frm.Close()
+    End Sub
+
+    ' Job 64 (issue 23): Cancel = -1 in Switch_vb6 keeps the tab; the DX Click_vb6 passes the tab left.
+    <Fact>
+    Public Sub Fichas_SwitchCanceladoYClickConFichaAnterior()
+        Dim one As New ctlTabOneVb6()
+        Dim frm = Mostrar(one)
+        one.AddTab("Segunda") : one.AddTab("Tercera")
+        AddHandler one.Switch_vb6, Sub(ByRef OldTab As Integer, ByRef NewTab As Integer, ByRef Cancel As Integer) Cancel = -1
+        Dim tab = Hallar(Of TabControl)(one, "ctlUnoEETabVb6")
+        tab.SelectedIndex = 2
+        Assert.Equal(0, tab.SelectedIndex)
+
+        Dim dx As New UnoEETabControlDXVb6 With {.Top = 200}
+        For i = 0 To 2 : dx.TabPages.Add(New UnoEETabPageDXVb6()) : Next
+        frm.Controls.Add(dx)
+        dx.Tab = 2
+        Dim intAnterior As Short = -1
+        AddHandler dx.Click_vb6, Sub(ByRef PreviousTab As Short) intAnterior = PreviousTab
+        dx.Tab = 0
+        Assert.Equal(2S, intAnterior)
         frm.Close()
     End Sub
 
@@ -348,5 +407,48 @@ Public Class ControlesBasicosTests
         Eventos()
         Assert.Equal(200, pgb.Max)
         frm.Close()
+    End Sub
+
+    ' Job 72 (issue 23): a band whose BandOpen_vb6 cancels shows none of its tools; the next open shows them.
+    <Fact>
+    Public Sub BarraActiveBar_BandaCanceladaNoMuestraSusHerramientas()
+        Dim bar As New UnoEEActiveBar2Vb6(), blnCancelar As Boolean = True
+        AddHandler bar.BandOpen_vb6, Sub(b As Object, ByRef c As Object) c.Value = blnCancelar
+        Dim frm As Form = Mostrar(bar)
+        bar.AgregarColgante("mnuArchivo", "Archivo")
+        bar.AgregarBoton("btnAbrir", "Abrir", , , "mnuArchivo")
+        Dim banda = Todos(bar).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripDropDownItem)()).First(Function(i) i.Text = "Archivo")
+        banda.PerformClick()
+        Assert.False(banda.DropDownItems(0).Available)
+        blnCancelar = False
+        banda.PerformClick()
+        Assert.True(banda.DropDownItems(0).Available)
+        frm.Close()
+    End Sub
+
+    ' Job 75 (issue 23): the save and open dialogs start in InitDir, so a bare name is taken from there.
+    <Fact>
+    Public Sub DialogoComun_InitDirEsLaCarpetaDeLosDialogos()
+        Dim strCarpeta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "initdir" & Guid.NewGuid().ToString("N"))).FullName
+        Dim dlg As New ctlCommonDialogVb6 With {.InitDir = strCarpeta}
+        Dim frm = Mostrar(dlg)
+        Dim Escribir = Sub(strNombre As String) AlAbrirDialogoArchivo(Sub(d)
+                                                                         Todos(d).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strNombre
+                                                                         CType(d.AcceptButton, Button).PerformClick()
+                                                                         If d.Visible Then d.Close()
+                                                                     End Sub)
+        Escribir("c.txt")
+        dlg.ShowSave()
+        Assert.Equal(IO.Path.Combine(strCarpeta, "c.txt"), dlg.FileName)
+        ' A folder of its own, away from where the save dialog closed (a missing file is reported and closed).
+        dlg.InitDir = IO.Directory.CreateDirectory(IO.Path.Combine(strCarpeta, "otra")).FullName
+        IO.File.WriteAllText(IO.Path.Combine(dlg.InitDir, "b.txt"), "x")
+        CerrarMensaje(New List(Of String))
+        Escribir("b.txt")
+        dlg.ShowOpen()
+        Assert.Equal(IO.Path.Combine(dlg.InitDir, "b.txt"), dlg.FileName)
+        Assert.True(frm.Enabled)
+        frm.Close()
+        IO.Directory.Delete(strCarpeta, True)
     End Sub
 End Class
