@@ -448,7 +448,7 @@ Public Class ControlesBasicosTests
         dlg.ShowOpen()
         Assert.Equal(IO.Path.Combine(dlg.InitDir, "b.txt"), dlg.FileName)
         Assert.True(frm.Enabled)
+        ' The folders stay: Mono's next file dialog starts in the last one and hangs when it is gone.
         frm.Close()
-        IO.Directory.Delete(strCarpeta, True)
     End Sub
 End Class
