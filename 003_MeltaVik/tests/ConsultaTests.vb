@@ -172,9 +172,9 @@ Public Class ConsultaTests
             Raton(flex, flex.Cols(3).Left + 10 - intPaso, 5 - intPaso)
         Next
         Raton(flex, flex.Cols(3).Left - 30, -35, False)
-        Assert.Equal({"Bogotá $5,700.00", "Cali $350.50", "Gran total $6,050.50"}, Totales())
+        Assert.Equal({"Bogotá " & 5700D.ToString("C"), "Cali " & 350.5D.ToString("C"), "Gran total " & 6050.5D.ToString("C")}, Totales())
         Boton(ctl, "bDesagrupar")
-        Assert.Equal({"Gran total $6,050.50"}, Totales())
+        Assert.Equal({"Gran total " & 6050.5D.ToString("C")}, Totales())
         Assert.Equal(6, flex.Rows.Count)
         Assert.DoesNotContain(Controles(ctl), Function(c) c.Name = "picGrupo1")
     End Sub
