@@ -1201,7 +1201,6 @@ L0:
     Public Sub ClearNoCombo()
         ID = ""
         Desc = ""
-        IdPlan = ""
         Rowid = 0
     End Sub
     ''' <summary>

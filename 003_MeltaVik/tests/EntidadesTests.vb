@@ -345,7 +345,7 @@ Public Class EntidadesTests
         ctl.CargarUnicaEntidad()
         Assert.Equal("D01", ctl.ID) : Assert.Equal("Distributor", ctl.Desc)
         Dim cbo As ComboBox = ctl.pubCombo()
-        Assert.Equal(2, cbo.Items.Count) : Assert.Equal(1, cbo.SelectedIndex)
+        Assert.Equal(2, cbo.Items.Count) : Assert.Equal(1, cbo.SelectedIndex) : Assert.Equal("2", ctl.IdPlan)
         frm.Close()
     End Sub
 
