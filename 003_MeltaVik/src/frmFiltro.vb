@@ -252,6 +252,7 @@ ErrProcedure:
 		pubStrFiltro = strResultado
 		pubBlnAceptar = True
 		' The result stays in the public fields after the form is disposed.
+		Me.Close()
 		Me.Dispose()
 		
 		Exit Sub
@@ -261,6 +262,7 @@ ErrProcedure:
 	
 	Private Sub cmdCerrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCerrar.Click
 		On Error GoTo ErrProcedure
+		Me.Close()
 		Me.Dispose()
 		Exit Sub
 ErrProcedure: 

@@ -47,6 +47,7 @@ Partial Public Class frmFormatoFilas
         If cmdAplicar.Enabled Then
             AplicarFormatoFlexGrid()
         End If
+        Me.Close()
         Me.Dispose()
     End Sub
 
@@ -60,6 +61,7 @@ Partial Public Class frmFormatoFilas
 
     Private Sub cmdCerrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCerrar.Click
         On Error GoTo Err_cmdCerrar
+        Me.Close()
         Me.Dispose()
         Exit Sub
 Err_cmdCerrar:

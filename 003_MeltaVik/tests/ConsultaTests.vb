@@ -438,6 +438,7 @@ Public Class ConsultaTests
                                        End Sub)
         Clic(flexFiltro, x, 3)
         tmr.Stop()
+        Assert.True(ctl.FindForm().Enabled)
         Assert.Contains("numerico", msgs.Single())
         Assert.Equal("[@alias] > 100 AND [@alias] < 500", CStr(flexFiltro.GetData(0, intCol)).Trim())
         Assert.Equal("([valor] > 100 AND [valor] < 500)", ctl.PubRecConsulta.Filter.Trim())
@@ -448,6 +449,7 @@ Public Class ConsultaTests
         tmr = AlAbrir(Of frmFiltro)(Sub(frm) DirectCast(frm.Controls.Find("cmdCerrar", True)(0), Button).PerformClick())
         Clic(flexFiltro, x, 3)
         tmr.Stop()
+        Assert.True(ctl.FindForm().Enabled)
         Assert.Equal("[@alias] > 100 AND [@alias] < 500", CStr(flexFiltro.GetData(0, intCol)).Trim())
         Boton(ctl, "bFiltro")
         Assert.False(flexFiltro.Visible)
@@ -524,6 +526,7 @@ Public Class ConsultaTests
             End Sub)
         Boton(ctl, "bPropiedades")
         tmr.Stop()
+        Assert.True(ctl.FindForm().Enabled)
         Assert.Equal({False, True, False}, lstAplicar)
         Assert.Equal(Color.Yellow.ToArgb(), flex.BackColor.ToArgb())
         Assert.Equal(C1.Win.C1FlexGrid.BorderStyleEnum.Raised, flex.GetCellRange(0, 1).StyleDisplay.Border.Style)
@@ -534,6 +537,7 @@ Public Class ConsultaTests
                                          End Sub)
         Boton(ctl, "bPropiedades")
         tmr.Stop()
+        Assert.True(ctl.FindForm().Enabled)
         Assert.Equal(5, intLinea)
     End Sub
 End Class
