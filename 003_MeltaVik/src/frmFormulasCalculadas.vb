@@ -262,7 +262,7 @@ L0:
 
 
     Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmdEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEliminar.Click
@@ -285,10 +285,10 @@ L0:
                 End If
             End With
         End If
-        ' The form is hidden, not closed, so the caller can still read pubBlnAceptar. It is set
+        ' A modal form's Close only hides it, so the caller can still read pubBlnAceptar. It is set
         ' only after a save or a delete.
         pubBlnAceptar = True
-        Me.Hide()
+        Me.Close()
         Exit Sub
 L0:
         MsgBox(Err.Description, MsgBoxStyle.Critical)
@@ -442,7 +442,7 @@ L0:
         End With
         ' Signals the caller that the structure was saved.
         pubBlnAceptar = True
-        Me.Hide()
+        Me.Close()
         Exit Sub
 L0:
         MsgBox(Err.Description, MsgBoxStyle.Critical)

@@ -383,50 +383,57 @@ Public Class ConsultaDialogosTests
     End Sub
 
     ' Job 34 (issue 13): a new formula "Margen" over two columns, money, totalled by Sum, is saved in the
-    ' structure; unchecking the total resets the operation; delete asks first.
+    ' structure; unchecking the total resets the operation; delete asks first. Opened from the toolbar, each
+    ' close gives the host form back (issue 18).
     <Fact>
     Public Sub FormulasCalculadas_NuevaFormulaSeGuardaEnLaEstructura()
         Dim ctl = Consulta()
-        Dim intSalvar As Integer
+        Dim intSalvar As Integer, lstCampos As String() = Nothing, lstMensajes As List(Of String) = Nothing, frmAbierto As frmFormulasCalculadas = Nothing
         AddHandler ctl.Salvar, Sub() intSalvar += 1
-        Dim frm As New frmFormulasCalculadas With {.pubCtlFlexConsulta = ctl, .pubCtlFlexInterno = Hallar(ctl, "ctlFlexGridInternoConsulta")}
-        frm.Show()
-        frm.Width += 40 : WinApp.DoEvents()     ' the sizer's resize runs its handler
-        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(frm, "fgCampos")
-        Assert.Equal({"Cantidad", "Tasa"}, Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) CStr(fg.GetData(r, 0))).ToArray())
-        Dim chk As CheckBox = Hallar(frm, "ckhIndTotalizarFormula")
-        Dim cboOper As ComboBox = Hallar(frm, "cboIndTotalOperacion"), cboTipo As ComboBox = Hallar(frm, "cboTipoDato")
-        Hallar(frm, "txtCaption").Text = "Margen"
-        cboTipo.SelectedIndex = 1
-        chk.Checked = True
-        cboOper.SelectedIndex = 1
-        Hallar(frm, "txtFormula").Text = "[cant]-[tasa]"
-        Assert.Equal("", String.Join("|", Clic(frm, "cmdAceptar")))
-        Assert.True(frm.pubBlnAceptar)
-        Assert.False(frm.Visible)
+        AlAbrir(Of frmFormulasCalculadas)(Sub(frm)
+                                              frmAbierto = frm
+                                              frm.Width += 40 : WinApp.DoEvents()     ' the sizer's resize runs its handler
+                                              Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Hallar(frm, "fgCampos")
+                                              lstCampos = Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) CStr(fg.GetData(r, 0))).ToArray()
+                                              Hallar(frm, "txtCaption").Text = "Margen"
+                                              Hallar(Of ComboBox)(frm, "cboTipoDato").SelectedIndex = 1
+                                              Hallar(Of CheckBox)(frm, "ckhIndTotalizarFormula").Checked = True
+                                              Hallar(Of ComboBox)(frm, "cboIndTotalOperacion").SelectedIndex = 1
+                                              Hallar(frm, "txtFormula").Text = "[cant]-[tasa]"
+                                              lstMensajes = Clic(frm, "cmdAceptar")
+                                          End Sub)
+        Herramienta(ctl, "tool", "bFormula")
+        Assert.Equal({"Cantidad", "Tasa"}, lstCampos)
+        Assert.Empty(lstMensajes)
+        Assert.True(frmAbierto.pubBlnAceptar)
+        Assert.True(ctl.FindForm().Enabled)
         Assert.Equal("Margen", Estructura(ctl, "f_mc_Margen", "caption"))
         Assert.Equal("[cant]-[tasa]", Estructura(ctl, "f_mc_Margen", "formula_linea"))
         Assert.Equal(4, CInt(Estructura(ctl, "f_mc_Margen", "ind_TipoDato")))
         Assert.Equal(2, CInt(Estructura(ctl, "f_mc_Margen", "ind_total_oper")))
         Assert.Equal("Código", Estructura(ctl, "codigo", "caption"))
         Assert.True(intSalvar > 0)
-        frm.Dispose()
         ' Opened again, the form lists the formula and loads it; unchecking the total puts the operation back
-        ' to "Ninguno"; delete asks first, and answering with anything but Yes keeps the formula.
-        frm = New frmFormulasCalculadas With {.pubCtlFlexConsulta = ctl, .pubCtlFlexInterno = Hallar(ctl, "ctlFlexGridInternoConsulta")}
-        frm.Show()
-        Dim cboFormulas As ComboBox = Hallar(frm, "cboFormulas")
-        cboFormulas.SelectedIndex = 1
-        Assert.Equal("Margen", Hallar(frm, "txtCaption").Text)
-        chk = Hallar(frm, "ckhIndTotalizarFormula") : cboOper = Hallar(frm, "cboIndTotalOperacion")
-        Assert.True(chk.Checked)
-        Assert.Equal(1, cboOper.SelectedIndex)
-        chk.Checked = False
-        Assert.Equal(0, cboOper.SelectedIndex)
-        Assert.False(cboOper.Enabled)
-        Assert.Contains("Desea eliminar Margen?", Clic(frm, "cmdEliminar").Single())
+        ' to "Ninguno"; delete asks first, and answering with anything but Yes keeps the formula; Cancelar closes.
+        Dim strCaption As String = Nothing, blnTotal As Boolean, intOper As Integer, blnOperTrasDesmarcar As Boolean?
+        AlAbrir(Of frmFormulasCalculadas)(Sub(frm)
+                                              Hallar(Of ComboBox)(frm, "cboFormulas").SelectedIndex = 1
+                                              strCaption = Hallar(frm, "txtCaption").Text
+                                              Dim chk As CheckBox = Hallar(frm, "ckhIndTotalizarFormula"), cboOper As ComboBox = Hallar(frm, "cboIndTotalOperacion")
+                                              blnTotal = chk.Checked : intOper = cboOper.SelectedIndex
+                                              chk.Checked = False
+                                              blnOperTrasDesmarcar = cboOper.SelectedIndex = 0 AndAlso Not cboOper.Enabled
+                                              lstMensajes = Clic(frm, "cmdEliminar")
+                                              Hallar(Of Button)(frm, "cmdCancelar").PerformClick()
+                                          End Sub)
+        Herramienta(ctl, "tool", "bFormula")
+        Assert.Equal("Margen", strCaption)
+        Assert.True(blnTotal)
+        Assert.Equal(1, intOper)
+        Assert.True(blnOperTrasDesmarcar)
+        Assert.Contains("Desea eliminar Margen?", lstMensajes.Single())
         Assert.Equal("Margen", Estructura(ctl, "f_mc_Margen", "caption"))
-        frm.Dispose()
+        Assert.True(ctl.FindForm().Enabled)
     End Sub
     ' Issue 11: every dialog that reads its own resources opens (and closes); an image and strings come back
     ' through the library's code.
