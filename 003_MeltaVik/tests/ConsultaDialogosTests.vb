@@ -61,23 +61,38 @@ Public Class ConsultaDialogosTests
         Assert.True(ctl.FindForm().Enabled)
     End Sub
 
-    ' Job 38: a blank name keeps Aceptar off; a selector with no columns refuses the save and the dialog
-    ' stays; Cerrar closes it. (Shown modeless: under Mono a modal dialog that disposes itself never returns.)
+    ' Job 38: "Salvar como" in the field selector: a blank name keeps Aceptar off; a save the host refuses
+    ' keeps the dialog open; Cerrar closes it and gives the selector back, whose Cerrar gives the host form
+    ' back (issue 18).
     <Fact>
     Public Sub SalvarComo_NombreEnBlancoYSalvarFallido()
-        Dim frm As New frmSalvarComo With {.PubFrmSelector = New frmSelectorCampos}
-        frm.Show()
-        Dim txt = Hallar(frm, "txtNombreConsulta"), cmd = Hallar(frm, "cmdAceptar")
-        Assert.False(cmd.Enabled)
-        txt.Text = "  "
-        Assert.False(cmd.Enabled)
-        txt.Text = "Ventas Q1"
-        Assert.True(cmd.Enabled)
-        Assert.Contains("columnas en el detalle", Clic(frm, "cmdAceptar").Single())
-        Assert.True(frm.Visible)
-        Clic(frm, "cmdCerrar")
-        Assert.False(frm.pubBlnSalvar)
-        Assert.True(frm.IsDisposed)
+        Dim ctl = Consulta()
+        AddHandler ctl.Salvar, Sub() If ctl.ctlInfo.PubBlnValidarNombreConsulta Then ctl.ctlInfo.PubBlnSalvarValido = False
+        Dim lstAceptar As New List(Of Boolean), lstMensajes As List(Of String) = Nothing, blnAbiertoTrasFallo As Boolean
+        Dim frmSalvar As frmSalvarComo = Nothing, blnSelectorHabilitado As Boolean
+        AlAbrir(Of frmSelectorCampos)(Sub(sel)
+                                          AlAbrir(Of frmSalvarComo)(Sub(frm)
+                                                                        frmSalvar = frm
+                                                                        Dim txt = Hallar(frm, "txtNombreConsulta"), cmd = Hallar(frm, "cmdAceptar")
+                                                                        lstAceptar.Add(cmd.Enabled)
+                                                                        txt.Text = "  " : lstAceptar.Add(cmd.Enabled)
+                                                                        txt.Text = "Ventas Q1" : lstAceptar.Add(cmd.Enabled)
+                                                                        lstMensajes = Clic(frm, "cmdAceptar")
+                                                                        blnAbiertoTrasFallo = frm.Visible
+                                                                        Hallar(Of Button)(frm, "cmdCerrar").PerformClick()
+                                                                    End Sub)
+                                          Hallar(Of Button)(sel, "cmdSalvarComo").PerformClick()
+                                          blnSelectorHabilitado = sel.Enabled AndAlso sel.Visible
+                                          Hallar(Of Button)(sel, "cmdCerrar").PerformClick()
+                                      End Sub)
+        Herramienta(ctl, "tool", "bSelectorCampo")
+        Assert.Equal({False, False, True}, lstAceptar)
+        Assert.Empty(lstMensajes)
+        Assert.True(blnAbiertoTrasFallo)
+        Assert.False(frmSalvar.pubBlnSalvar)
+        Assert.True(frmSalvar.IsDisposed)
+        Assert.True(blnSelectorHabilitado)
+        Assert.True(ctl.FindForm().Enabled)
     End Sub
 
     ' Job 45
