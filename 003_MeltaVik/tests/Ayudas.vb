@@ -37,6 +37,15 @@ Public Module Ayudas
         Return DirectCast(Hallar(padre, strNombre), T)
     End Function
 
+    ''' <summary>The control and every control under it, as a user finds them on screen.</summary>
+    Public Function Controles(ctl As Control) As List(Of Control)
+        Dim lst As New List(Of Control) From {ctl}
+        For Each hijo As Control In ctl.Controls
+            lst.AddRange(Controles(hijo))
+        Next
+        Return lst
+    End Function
+
     ''' <summary>A member of one of the library's Friend modules (ModEntidad, ModFlexGrid...), called by name as its controls call it.</summary>
     Public Function Modulo(strModulo As String, strMetodo As String, ParamArray args() As Object) As Object
         Return GetType(MeltaVik.FPS).Assembly.GetType("MeltaVik." & strModulo).GetMethod(strMetodo).Invoke(Nothing, args)

@@ -81,14 +81,6 @@ Public Class ConsultaTests
         Return ctl
     End Function
 
-    Private Shared Function Controles(ctl As Control) As List(Of Control)
-        Dim lst As New List(Of Control) From {ctl}
-        For Each hijo As Control In ctl.Controls
-            lst.AddRange(Controles(hijo))
-        Next
-        Return lst
-    End Function
-
     ' A click on a toolbar button of the query grid.
     Private Shared Sub Boton(ctl As ctlFlexConsulta, strNombre As String)
         Controles(ctl).OfType(Of ToolStrip)().First(Function(t) t.Items.ContainsKey(strNombre)).Items(strNombre).PerformClick()

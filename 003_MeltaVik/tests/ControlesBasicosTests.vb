@@ -41,11 +41,6 @@ Public Class ControlesBasicosTests
         End Using
     End Function
 
-    ''' <summary>The control and every control inside it, as a user finds them on screen.</summary>
-    Private Shared Function Todos(ctl As Control) As IEnumerable(Of Control)
-        Return {ctl}.Concat(ctl.Controls.Cast(Of Control)().SelectMany(AddressOf Todos))
-    End Function
-
     ' Job 55: MaxLength cuts the text; Validate_vb6 with Cancel keeps the focus.
     <Fact>
     Public Sub TextBox_MaxLengthCortaYValidateCancelaRetieneFoco()
@@ -417,7 +412,7 @@ Public Class ControlesBasicosTests
         Dim frm As Form = Mostrar(bar)
         bar.AgregarColgante("mnuArchivo", "Archivo")
         bar.AgregarBoton("btnAbrir", "Abrir", , , "mnuArchivo")
-        Dim banda = Todos(bar).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripDropDownItem)()).First(Function(i) i.Text = "Archivo")
+        Dim banda = Controles(bar).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripDropDownItem)()).First(Function(i) i.Text = "Archivo")
         banda.PerformClick()
         Assert.False(banda.DropDownItems(0).Available)
         blnCancelar = False
@@ -433,7 +428,7 @@ Public Class ControlesBasicosTests
         Dim dlg As New ctlCommonDialogVb6 With {.InitDir = strCarpeta}
         Dim frm = Mostrar(dlg)
         Dim Escribir = Sub(strNombre As String) AlAbrirDialogoArchivo(Sub(d)
-                                                                         Todos(d).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strNombre
+                                                                         Controles(d).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strNombre
                                                                          CType(d.AcceptButton, Button).PerformClick()
                                                                          If d.Visible Then d.Close()
                                                                      End Sub)
