@@ -78,6 +78,26 @@ Public Module Ayudas
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (d As IntPtr, intPantalla As Integer, x As Integer, y As Integer, intDemora As Integer) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (d As IntPtr, intBoton As Integer, blnPresionado As Boolean, intDemora As Integer) As Integer
+    Private Declare Function XFlush Lib "libX11" (d As IntPtr) As Integer
+
+    ''' <summary>
+    ''' The real mouse on the X display: moves to a point of ctl (and presses or releases a button, the
+    ''' right one unless told) and lets the forms handle it.
+    ''' </summary>
+    Public Sub RatonReal(ctl As Control, x As Integer, y As Integer, Optional blnPresionar As Boolean? = Nothing, Optional boton As MouseButtons = MouseButtons.Right)
+        Dim dsp As IntPtr = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim ptPantalla = ctl.PointToScreen(New Point(x, y))
+        XTestFakeMotionEvent(dsp, -1, ptPantalla.X, ptPantalla.Y, 0)
+        If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, If(boton = MouseButtons.Left, 1, 3), blnPresionar.Value, 0)
+        XFlush(dsp)
+        For i = 1 To 10
+            Threading.Thread.Sleep(20)
+            System.Windows.Forms.Application.DoEvents()
+        Next
+    End Sub
+
     ''' <summary>
     ''' Runs accion on the first visible form of type T once it opens (also inside a ShowDialog or
     ''' MsgBox loop). Stop the returned timer if the form may never open.

@@ -124,23 +124,6 @@ Public Class ConsultaTests
         Assert.Equal(4, strLineas.Length)
     End Sub
 
-    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (d As IntPtr, intPantalla As Integer, x As Integer, y As Integer, intDemora As Integer) As Integer
-    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (d As IntPtr, intBoton As Integer, blnPresionado As Boolean, intDemora As Integer) As Integer
-    Private Declare Function XFlush Lib "libX11" (d As IntPtr) As Integer
-
-    ' The real mouse on the X display: moves to a point of ctl (or presses/releases button 3, the right one) and lets the forms handle it.
-    Private Shared Sub Raton(ctl As Control, x As Integer, y As Integer, Optional blnPresionar As Boolean? = Nothing)
-        Dim dsp As IntPtr = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        Dim ptPantalla = ctl.PointToScreen(New Point(x, y))
-        XTestFakeMotionEvent(dsp, -1, ptPantalla.X, ptPantalla.Y, 0)
-        If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, 3, blnPresionar.Value, 0)
-        XFlush(dsp)
-        For i = 1 To 10
-            Threading.Thread.Sleep(20)
-            System.Windows.Forms.Application.DoEvents()
-        Next
-    End Sub
-
     ' Job 25 (issue 19): a right press on the Ciudad header, a drag to the group bar and a release group the rows
     ' by city with subtotals and the grand total; "Desagrupar" removes the group.
     <Fact>
@@ -159,11 +142,11 @@ Public Class ConsultaTests
         Dim flex = ctl.pubVSFlexConsulta
         ' The total rows: the group's (or grand total's) label and its "valor" cell.
         Dim Totales = Function() Enumerable.Range(1, flex.Rows.Count - 1).Where(Function(r) flex.Rows(r).IsNode).Select(Function(r) String.Join("", {1, 2}.Select(Function(c) CStr(flex.GetDataDisplay(r, c)))).Trim() & " " & CStr(flex.GetDataDisplay(r, 4))).ToList()
-        Raton(flex, flex.Cols(3).Left + 10, 5, True)
+        RatonReal(flex, flex.Cols(3).Left + 10, 5, True)
         For intPaso = 0 To 40 Step 10
-            Raton(flex, flex.Cols(3).Left + 10 - intPaso, 5 - intPaso)
+            RatonReal(flex, flex.Cols(3).Left + 10 - intPaso, 5 - intPaso)
         Next
-        Raton(flex, flex.Cols(3).Left - 30, -35, False)
+        RatonReal(flex, flex.Cols(3).Left - 30, -35, False)
         Assert.Equal({"Bogotá " & 5700D.ToString("C"), "Cali " & 350.5D.ToString("C"), "Gran total " & 6050.5D.ToString("C")}, Totales())
         Boton(ctl, "bDesagrupar")
         Assert.Equal({"Gran total " & 6050.5D.ToString("C")}, Totales())
