@@ -138,7 +138,8 @@ Err_Proc:
 #Region "Metodo para Interfaz de usuario referente a los grupos"
     ''' <summary>
     ''' A click sorts by the group's column unless it ends a drag. The drag flag is reset at the
-    ''' end so the next click sorts.
+    ''' end so the next click sorts, unless a right-button drag is still captured: Mono raises the
+    ''' label's Click before its MouseUp, which still has to end that drag.
     ''' </summary>
     Private Sub picGrupo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         'Esta es la opcion de ordenamiento
@@ -176,7 +177,7 @@ Err_Proc:
         UpdateLayout(True)
         GblIconDefaultExt()
 
-        prvBlnDragging = False
+        prvBlnDragging = prvBlnCapture
     End Sub
 
     Private Sub picGrupo_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)

@@ -210,8 +210,11 @@ Public Class ConsultaDialogosTests
         Return flex
     End Function
 
+    ' A click on a toolbar button, which a user can give only to an enabled button.
     Private Shared Sub Herramienta(ctl As Control, strBarra As String, strBoton As String)
-        DirectCast(Hallar(ctl, strBarra), ToolStrip).Items(strBoton).PerformClick()
+        Dim objBoton = DirectCast(Hallar(ctl, strBarra), ToolStrip).Items(strBoton)
+        Assert.True(objBoton.Enabled, strBoton)
+        objBoton.PerformClick()
         WinApp.DoEvents()
     End Sub
 
@@ -403,6 +406,10 @@ Public Class ConsultaDialogosTests
     <Fact>
     Public Sub FormulasCalculadas_NuevaFormulaSeGuardaEnLaEstructura()
         Dim ctl = Consulta()
+        ' Formulas belong to a saved report: the host lists "Ventas" beside the default one, as the last one used.
+        AddHandler ctl.LeerTodosReportes, Sub() ctl.ctlInfo.AdoRecordset = Recordset({"s_nombre", "s_parametros"}, {"<Predeterminado>", ""}, {"Ventas", ""})
+        AddHandler ctl.LeerUltimoUsado, Sub(intTipo As Integer, ByRef strNombre As String, ByRef strUsuario As String, ByRef strCreador As String) strNombre = "Ventas"
+        ctl.ctlInfo.LlenarComboReportes()
         Dim intSalvar As Integer, lstCampos As String() = Nothing, lstMensajes As List(Of String) = Nothing, frmAbierto As frmFormulasCalculadas = Nothing
         AddHandler ctl.Salvar, Sub() intSalvar += 1
         AlAbrir(Of frmFormulasCalculadas)(Sub(frm)

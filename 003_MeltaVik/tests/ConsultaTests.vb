@@ -81,9 +81,11 @@ Public Class ConsultaTests
         Return ctl
     End Function
 
-    ' A click on a toolbar button of the query grid.
+    ' A click on a toolbar button of the query grid, which a user can give only to an enabled button.
     Private Shared Sub Boton(ctl As ctlFlexConsulta, strNombre As String)
-        Controles(ctl).OfType(Of ToolStrip)().First(Function(t) t.Items.ContainsKey(strNombre)).Items(strNombre).PerformClick()
+        Dim objBoton = Controles(ctl).OfType(Of ToolStrip)().First(Function(t) t.Items.ContainsKey(strNombre)).Items(strNombre)
+        Assert.True(objBoton.Enabled, strNombre)
+        objBoton.PerformClick()
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
@@ -124,8 +126,9 @@ Public Class ConsultaTests
         Assert.Equal(4, strLineas.Length)
     End Sub
 
-    ' Job 25 (issue 19): a right press on the Ciudad header, a drag to the group bar and a release group the rows
-    ' by city with subtotals and the grand total; "Desagrupar" removes the group.
+    ' Job 25 (issues 19, 27): a right press on the Ciudad header, a drag to the group bar and a release group the rows
+    ' by city with subtotals and the grand total; "Desagrupar", enabled then, removes the group, and so does the
+    ' group's label dragged back onto the rows. Valor is not groupable: its header dragged there groups nothing.
     <Fact>
     Public Sub Agrupar_ArrastrandoTituloConBotonDerecho()
         Dim rsDatos As New clsRecordset
@@ -138,20 +141,38 @@ Public Class ConsultaTests
             rsDatos.AddNew({"codigo", "producto", "ciudad", "valor"}, objFila)
         Next
         rsDatos.MoveFirst()
-        Dim ctl = Consulta(Nothing, Estructura({"codigo", "Código", 1, 0}, {"producto", "Producto", 1, 0}, {"ciudad", "Ciudad", 1, 0}, {"valor", "Valor", 4, 2}), rsDatos)
+        Dim rsEstructura = Estructura({"codigo", "Código", 1, 0}, {"producto", "Producto", 1, 0}, {"ciudad", "Ciudad", 1, 0}, {"valor", "Valor", 4, 2})
+        rsEstructura.MoveLast()
+        rsEstructura.Fields("ind_agrupable").Value = 0
+        rsEstructura.MoveFirst()
+        Dim ctl = Consulta(Nothing, rsEstructura, rsDatos)
         Dim flex = ctl.pubVSFlexConsulta
         ' The total rows: the group's (or grand total's) label and its "valor" cell.
         Dim Totales = Function() Enumerable.Range(1, flex.Rows.Count - 1).Where(Function(r) flex.Rows(r).IsNode).Select(Function(r) String.Join("", {1, 2}.Select(Function(c) CStr(flex.GetDataDisplay(r, c)))).Trim() & " " & CStr(flex.GetDataDisplay(r, 4))).ToList()
-        RatonReal(flex, flex.Cols(3).Left + 10, 5, True)
-        For intPaso = 0 To 40 Step 10
-            RatonReal(flex, flex.Cols(3).Left + 10 - intPaso, 5 - intPaso)
-        Next
-        RatonReal(flex, flex.Cols(3).Left - 30, -35, False)
-        Assert.Equal({"Bogotá " & 5700D.ToString("C"), "Cali " & 350.5D.ToString("C"), "Gran total " & 6050.5D.ToString("C")}, Totales())
+        Dim strAgrupado = {"Bogotá " & 5700D.ToString("C"), "Cali " & 350.5D.ToString("C"), "Gran total " & 6050.5D.ToString("C")}
+        ' A right drag from (x, y) of a control by (dx, dy), in steps as a hand moves.
+        Dim Arrastrar = Sub(ctlDesde As Control, x As Integer, y As Integer, dx As Integer, dy As Integer)
+                            RatonReal(ctlDesde, x, y, True)
+                            For intPaso = 1 To 4
+                                RatonReal(ctlDesde, x + dx * intPaso \ 4, y + dy * intPaso \ 4)
+                            Next
+                            RatonReal(ctlDesde, x + dx, y + dy, False)
+                        End Sub
+        Arrastrar(flex, flex.Cols(ctl.BuscarColIndex("valor")).Left + 10, 5, -40, -40)
+        Assert.Equal({"Gran total " & 6050.5D.ToString("C")}, Totales())
+        Assert.DoesNotContain(Controles(ctl), Function(c) c.Name.StartsWith("picGrupo"))
+        Arrastrar(flex, flex.Cols(ctl.BuscarColIndex("ciudad")).Left + 10, 5, -40, -40)
+        Assert.Equal(strAgrupado, Totales())
         Boton(ctl, "bDesagrupar")
         Assert.Equal({"Gran total " & 6050.5D.ToString("C")}, Totales())
         Assert.Equal(6, flex.Rows.Count)
-        Assert.DoesNotContain(Controles(ctl), Function(c) c.Name = "picGrupo1")
+        Assert.DoesNotContain(Controles(ctl), Function(c) c.Name.StartsWith("picGrupo"))
+        Arrastrar(flex, flex.Cols(ctl.BuscarColIndex("ciudad")).Left + 10, 5, -40, -40)
+        Assert.Equal(strAgrupado, Totales())
+        Dim ptGrupo = flex.PointToClient(Controles(ctl).Single(Function(c) c.Name.StartsWith("picGrupo")).PointToScreen(New Point(10, 5)))
+        Arrastrar(flex, ptGrupo.X, ptGrupo.Y, 0, 50 - ptGrupo.Y)
+        Assert.Equal({"Gran total " & 6050.5D.ToString("C")}, Totales())
+        Assert.DoesNotContain(Controles(ctl), Function(c) c.Name.StartsWith("picGrupo"))
     End Sub
 
     ' Job 26 (issues 7, 10, 12): csv, xls and pdf files hold the visible cells; opening Excel throws nothing out of the export.

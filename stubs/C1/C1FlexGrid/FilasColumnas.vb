@@ -207,6 +207,11 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
+        ' A column reads as its name (the library names each column after its field alias).
+        Public Overrides Function ToString() As String
+            Return prvStrNombre
+        End Function
+
         ' The caption is the text of the first fixed row.
         Public Property Caption As String
             Get
