@@ -265,14 +265,19 @@ Namespace C1.Win.C1TrueDBGrid
                 AddHandler vDocumento.BeginPrint, Sub() vIntLinea = 0
                 AddHandler vDocumento.PrintPage,
                     Sub(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
-                        Dim vSngY As Single = e.MarginBounds.Top
-                        Dim vSngAncho As Single = e.MarginBounds.Width / Math.Max(1, vLineas(0).Length)
-                        Do While vIntLinea < vLineas.Count AndAlso vSngY + prvGrilla.Font.Height <= e.MarginBounds.Bottom
+                        ' Mono's printer graphics (the ones with an empty visible clip) draw the default unit (Display, 1/100
+                        ' inch) as points, and its preview places text in that unit only: a printer page is laid out in points.
+                        Dim vSngEscala As Single = If(e.Graphics.VisibleClipBounds.IsEmpty, 0.72F, 1.0F)
+                        If vSngEscala < 1 Then e.Graphics.PageUnit = GraphicsUnit.Point
+                        Dim vMargen As New RectangleF(e.MarginBounds.X * vSngEscala, e.MarginBounds.Y * vSngEscala, e.MarginBounds.Width * vSngEscala, e.MarginBounds.Height * vSngEscala)
+                        Dim vSngY As Single = vMargen.Top
+                        Dim vSngAncho As Single = vMargen.Width / Math.Max(1, vLineas(0).Length)
+                        Do While vIntLinea < vLineas.Count AndAlso vSngY + prvGrilla.Font.Height * vSngEscala <= vMargen.Bottom
                             For vIntCol As Integer = 0 To vLineas(vIntLinea).Length - 1
                                 e.Graphics.DrawString(vLineas(vIntLinea)(vIntCol), prvGrilla.Font, Brushes.Black,
-                                                      New RectangleF(e.MarginBounds.Left + vIntCol * vSngAncho, vSngY, vSngAncho, prvGrilla.Font.Height), vFormato)
+                                                      New RectangleF(vMargen.Left + vIntCol * vSngAncho, vSngY, vSngAncho, prvGrilla.Font.Height * vSngEscala), vFormato)
                             Next
-                            vSngY += prvGrilla.Font.Height
+                            vSngY += prvGrilla.Font.Height * vSngEscala
                             vIntLinea += 1
                         Loop
                         e.HasMorePages = vIntLinea < vLineas.Count
