@@ -185,28 +185,30 @@ Public Class GrillasTests
         End Try
     End Sub
 
-    ' Job 50 (issue 20): "Imprimir ..." prints the grid's rows on the default printer (.ci/run's cups-pdf printer)
+    ' Job 50 (issues 20, 29): "Imprimir ..." prints every row of the grid, over several pages, on the default printer
+    ' (.ci/run's cups-pdf printer)
     <Fact>
     Public Sub RenvoZaTrueDBGrid_ImprimirEnviaLasFilasALaImpresora()
         Dim g As New GrillaPrueba
         Dim frm As Form = Mostrar(g)
         Try
-            g.DataSourceExt = Tres()
+            Dim strCodigos As String() = Enumerable.Range(1, 150).Select(Function(i) i.ToString("000")).ToArray()
+            g.DataSourceExt = Datos({"codigo", "nombre"}, strCodigos.Select(Function(c) {c, "Fila"}).ToArray())
             Dim dtmInicio As Date = Now
             g.ClicDerecho()
             System.Windows.Forms.Application.DoEvents()
             g.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Imprimir ...").PerformClick()
             Assert.True(frm.Enabled)
-            ' cups-pdf writes the job a moment later, into the user's ~/PDF or its ANONYMOUS folder.
+            ' cups-pdf writes the job a moment later, into the user's ~/PDF or its ANONYMOUS folder; it is whole once the last page is.
             Dim strCarpetas = {IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
             Dim strTexto As String = Nothing
             For intIntento As Integer = 1 To 60
                 Threading.Thread.Sleep(500)
                 strTexto = strCarpetas.Where(AddressOf IO.Directory.Exists).SelectMany(Function(d) IO.Directory.GetFiles(d, "*.pdf")) _
-                    .Where(Function(f) IO.File.GetLastWriteTime(f) >= dtmInicio).Select(AddressOf TextoPdf).FirstOrDefault(Function(t) t.Contains("Norte"))
+                    .Where(Function(f) IO.File.GetLastWriteTime(f) >= dtmInicio).Select(AddressOf TextoPdf).FirstOrDefault(Function(t) t.Contains("Fila") AndAlso t.Contains("150"))
                 If strTexto IsNot Nothing Then Exit For
             Next
-            Assert.Matches("01\s+Norte\s+02\s+Sur\s+03\s+Este", strTexto)
+            Assert.Equal(strCodigos, Text.RegularExpressions.Regex.Matches(strTexto, "\b\d{3}\b").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Value))
         Finally
             frm.Close()
         End Try
