@@ -420,6 +420,7 @@ Public Class ctlValorTextBox
 
                         'Đonde comienzo el borrado y que caracteres borro?
                         prvStrBufferedString = Me.Text.Remove(prvintPosActual, prvintSeleccionTotal)
+                        lngBuffer = prvStrBufferedString.Length - prvintPosActual
 
                         If prvStrBufferedString = String.Empty Then
                             If prvStrMascara.LastIndexOf(strCurrDec) > -1 Then
@@ -437,17 +438,11 @@ Public Class ctlValorTextBox
                         If prvintPosSeparadorDec > -1 Then
                             'Reconstruimos el Texto del Control
                             Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
-
-                            If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
-                                Me.SelectionStart = prvintPosActual - 1
-                            Else
-                                Me.SelectionStart = prvintPosActual
-                            End If
+                            Me.SelectionStart = Math.Max(0, Me.Text.Length - lngBuffer)
                         Else
                             'No hay separador quiere decir que solo se ha borrado un número entero
-                            'Corremos el control al primer valor 
                             Me.Text = prvStrBufferedString
-                            Me.SelectionStart = 0
+                            Me.SelectionStart = Math.Max(0, Me.Text.Length - lngBuffer)
                         End If
 
                         e.Handled = True
@@ -575,9 +570,8 @@ Public Class ctlValorTextBox
         prvintSeleccionTotal = Me.SelectionLength
 
         ' Exceptions are swallowed and the function then returns False, so the TextBox applies its
-        ' default behaviour for the key. This happens when an index such as Text(prvintPosActual +
-        ' 1) runs past the end. Unmatched keys also return False, and MyBase.ProcessCmdKey is
-        ' never called.
+        ' default behaviour for the key. Unmatched keys also return False, and MyBase.ProcessCmdKey
+        ' is never called.
         Try
             Dim lngBuffer As Integer
             Dim strDecimales As String
@@ -655,6 +649,7 @@ Public Class ctlValorTextBox
 
                             'Đonde comienzo el borrado y que caracteres borro?
                             prvStrBufferedString = Me.Text.Remove(prvintPosActual, prvintSeleccionTotal)
+                            lngBuffer = prvStrBufferedString.Length - prvintPosActual
 
                             If prvStrBufferedString = String.Empty Then
                                 If prvStrMascara.LastIndexOf(strCurrDec) > -1 Then
@@ -670,17 +665,11 @@ Public Class ctlValorTextBox
                             If prvintPosSeparadorDec > -1 Then
                                 'Reconstruimos el Texto del Control
                                 Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
-
-                                If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
-                                    Me.SelectionStart = prvintPosActual
-                                Else
-                                    Me.SelectionStart = prvintPosActual + 1
-                                End If
+                                Me.SelectionStart = Math.Max(0, Me.Text.Length - lngBuffer)
                             Else
                                 'No hay separador quiere decir que solo se ha borrado un número entero
-                                'Corremos el control al primer valor 
                                 Me.Text = prvStrBufferedString
-                                Me.SelectionStart = 0
+                                Me.SelectionStart = Math.Max(0, Me.Text.Length - lngBuffer)
                             End If
 
                             Return True
@@ -706,7 +695,7 @@ Public Class ctlValorTextBox
                         'Buscamos donde está la Posicion del cusor (Donde se ubica
                         'Se Debe considerar Solo los Valores del Texto 
                         'Se debe reconstruir el el cursor se mueve a la posición
-                        lngBuffer = Me.Text.Substring(0, prvintPosActual).Length
+                        lngBuffer = Me.Text.Length
 
                         ' Delete just left of the decimal separator is ignored. With no separator
                         ' shown, this also covers the cursor at the end.
@@ -724,7 +713,7 @@ Public Class ctlValorTextBox
                             Me.SelectionStart = prvintPosActual + 1
                             Return True
 
-                        ElseIf prvintPosActual >= 0 And Me.Text(prvintPosActual + 1) = strCurrSep Then
+                        ElseIf prvintPosActual + 1 < Me.Text.Length AndAlso Me.Text(prvintPosActual + 1) = strCurrSep Then
 
                             ' Deleting a digit whose right neighbour is a group separator removes
                             ' both. "1,234" with the cursor at 0 becomes "234".
@@ -766,8 +755,9 @@ Public Class ctlValorTextBox
                         'Reconstruimos el Texto del Control
                         Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
 
-                        If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
-                            Me.SelectionStart = prvintPosActual + 1
+                        ' A group separator that goes with the digit stands left of the caret, unless the caret is at the start.
+                        If Me.Text.Length = (lngBuffer - 2) And prvintPosActual > 0 Then
+                            Me.SelectionStart = prvintPosActual - 1
                         Else
                             Me.SelectionStart = prvintPosActual
                         End If

@@ -80,8 +80,9 @@ Public Class ctlTabOneVb6
 
             ' Deselected runs before Selecting, so the old tab number is already stored here.
             ' CInt(True) is -1, so Cancel arrives as -1 or 0. It is passed ByRef, so a handler's
-            ' nonzero Cancel is copied back into e.Cancel, which keeps the tab.
+            ' nonzero Cancel is copied back into e.Cancel, which keeps the tab, and CurrTab with it.
             RaiseEvent Switch(prvIntTabAnterior, prvIntTabSigueinte, e.Cancel)
+            If e.Cancel Then prvIntCurrTab = prvIntTabAnterior
         Catch
             'Ocurre solo cuando tabcount = 0 y se esta inicializando y no hay Tag por eso es necesario controlarlo Controlado
         End Try

@@ -348,16 +348,25 @@ Public Class ControlesBasicosTests
         frm.Close()
     End Sub
 
-    ' Job 64 (issue 23): Cancel = -1 in Switch_vb6 keeps the tab; the DX Click_vb6 passes the tab left.
+    ' Job 64 (issues 23, 30): Cancel = -1 in Switch_vb6 keeps the tab, and CurrTab with it; the DX Click_vb6 passes the tab left.
     <Fact>
     Public Sub Fichas_SwitchCanceladoYClickConFichaAnterior()
         Dim one As New ctlTabOneVb6()
         Dim frm = Mostrar(one)
         one.AddTab("Segunda") : one.AddTab("Tercera")
-        AddHandler one.Switch_vb6, Sub(ByRef OldTab As Integer, ByRef NewTab As Integer, ByRef Cancel As Integer) Cancel = -1
+        Dim lstNuevas As New List(Of Integer)
+        AddHandler one.Switch_vb6, Sub(ByRef OldTab As Integer, ByRef NewTab As Integer, ByRef Cancel As Integer)
+                                       lstNuevas.Add(NewTab)
+                                       Cancel = -1
+                                   End Sub
         Dim tab = Hallar(Of TabControl)(one, "ctlUnoEETabVb6")
-        tab.SelectedIndex = 2
+        Dim intCurrTab = one.CurrTab
+        Dim ptTercera = tab.GetTabRect(2).Location + New Size(tab.GetTabRect(2).Width \ 2, tab.GetTabRect(2).Height \ 2)
+        RatonReal(tab, ptTercera.X, ptTercera.Y, True, MouseButtons.Left)
+        RatonReal(tab, ptTercera.X, ptTercera.Y, False, MouseButtons.Left)
         Assert.Equal(0, tab.SelectedIndex)
+        Assert.Equal({2}, lstNuevas)
+        Assert.Equal(intCurrTab, one.CurrTab)
 
         Dim dx As New UnoEETabControlDXVb6 With {.Top = 200}
         For i = 0 To 2 : dx.TabPages.Add(New UnoEETabPageDXVb6()) : Next

@@ -106,7 +106,14 @@ Public Class EntradaNumericaTests
         Assert.Equal({987.65D}, lstCambios)
     End Sub
 
-    <Fact> ' Job 3 (issue 22): Backspace at the end of a whole-number mask leaves the caret at the end
+    ' Delete reaches ProcessCmdKey through the key-down preprocessing of the message loop, as a key press does.
+    Private Shared Sub Suprimir(ctl As Control)
+        ctl.PreProcessMessage(Message.Create(ctl.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+    End Sub
+
+    ' Job 3 (issues 22, 30): Backspace at the end of a whole-number mask leaves the caret at the end; Delete before
+    ' the last digit, or where a group separator goes, keeps the caret before the digits that follow
+    <Fact>
     Public Sub ValorTextBox_RetrocesoAlFinalDejaElCursorAlFinal()
         Dim ctl As New ctlValorTextBox()
         Forma(ctl)
@@ -116,9 +123,22 @@ Public Class EntradaNumericaTests
         ctl.SelectionStart = ctl.Text.Length
         SendKeys.SendWait("{BACKSPACE}1")
         Assert.Equal("56,781", ctl.Text)
+        For Each caso In {({"1234", 4, "123", 3}), ({"1234", 3, "124", 2})}
+            ctl.SetValor = caso(0)
+            ctl.SelectionStart = caso(1)
+            Suprimir(ctl)
+            Assert.Equal({caso(2), caso(3)}, {ctl.Text, ctl.SelectionStart})
+        Next
+        ctl.Mascara = "###,###,##0.00"
+        ctl.SetValor = "1234.56"
+        ctl.SelectionStart = 4
+        Suprimir(ctl)
+        Assert.Equal({"123.56", 3}, {ctl.Text, ctl.SelectionStart})
     End Sub
 
-    <Fact> ' Job 3 (issue 22): replacing or deleting the whole text pads the decimals with zeros
+    ' Job 3 (issues 22, 30): replacing or deleting the whole text pads the decimals with zeros; Backspace or Delete
+    ' over the end of a whole number leaves the caret at the end
+    <Fact>
     Public Sub ValorTextBox_SeleccionReemplazadaRellenaDecimalesConCeros()
         Dim ctl As New ctlValorTextBox()
         Forma(ctl)
@@ -129,13 +149,19 @@ Public Class EntradaNumericaTests
         SendKeys.SendWait("8")
         Assert.Equal("8.00", ctl.Text)
         ctl.SelectAll()
-        ' Delete reaches ProcessCmdKey through the key-down preprocessing, as a key press does.
-        ctl.PreProcessMessage(Message.Create(ctl.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+        Suprimir(ctl)
         Assert.Equal("0.00", ctl.Text)
         ctl.SetValor = "1.25"
         ctl.SelectAll()
         SendKeys.SendWait("{BACKSPACE}")
         Assert.Equal("0.00", ctl.Text)
+        ctl.Mascara = "###,###,##0"
+        For Each Borrar As Action In {Sub() SendKeys.SendWait("{BACKSPACE}"), Sub() Suprimir(ctl)}
+            ctl.SetValor = "1234567"
+            ctl.Select(4, 5)
+            Borrar()
+            Assert.Equal({"123", 3}, {ctl.Text, ctl.SelectionStart})
+        Next
     End Sub
 
     <Fact> ' Job 4
