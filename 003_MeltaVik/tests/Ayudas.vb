@@ -84,13 +84,15 @@ Public Module Ayudas
 
     ''' <summary>
     ''' The real mouse on the X display: moves to a point of ctl (and presses or releases a button, the
-    ''' right one unless told) and lets the forms handle it.
+    ''' right one unless told) and lets the forms handle it. With blnSoltar the release follows the
+    ''' press at once, as in a quick tap: the forms get both before they handle either.
     ''' </summary>
-    Public Sub RatonReal(ctl As Control, x As Integer, y As Integer, Optional blnPresionar As Boolean? = Nothing, Optional boton As MouseButtons = MouseButtons.Right)
+    Public Sub RatonReal(ctl As Control, x As Integer, y As Integer, Optional blnPresionar As Boolean? = Nothing, Optional boton As MouseButtons = MouseButtons.Right, Optional blnSoltar As Boolean = False)
         Dim dsp As IntPtr = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
         Dim ptPantalla = ctl.PointToScreen(New Point(x, y))
         XTestFakeMotionEvent(dsp, -1, ptPantalla.X, ptPantalla.Y, 0)
         If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, If(boton = MouseButtons.Left, 1, 3), blnPresionar.Value, 0)
+        If blnSoltar Then XTestFakeButtonEvent(dsp, If(boton = MouseButtons.Left, 1, 3), False, 0)
         XFlush(dsp)
         For i = 1 To 10
             Threading.Thread.Sleep(20)
