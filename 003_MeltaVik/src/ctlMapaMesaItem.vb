@@ -189,12 +189,17 @@ Public Class ctlMapaMesaItem
         ' handlers read the new Checked.
         Me.OnClick(e)
     End Sub
+    ' The focused tile's frame is drawn by ctlMapaMesaItem_Paint in a 1-px padding that keeps the
+    ' children off it. A new BorderStyle would make Mono recreate the windows mid-click, and that
+    ' press would then raise no MouseUp or Click.
     Private Sub ctlItemMatriz_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
-        Me.BorderStyle = Windows.Forms.BorderStyle.FixedSingle
+        Me.Padding = New Padding(1)
+        Me.Invalidate()
     End Sub
 
     Private Sub ctlItemMatriz_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
-        Me.BorderStyle = Windows.Forms.BorderStyle.None
+        Me.Padding = New Padding(0)
+        Me.Invalidate()
     End Sub
 
     Public Sub New()
@@ -218,6 +223,7 @@ Public Class ctlMapaMesaItem
 
             e.Graphics.FillRectangle(mySolidBrush, e.ClipRectangle)
         End If
+        If Me.Focused Then ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, Color.Black, ButtonBorderStyle.Solid)
     End Sub
 
     Private Sub imgIcono_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles imgIcono.Paint, pnlCheck.Paint, lblEtiqueta.Paint, lblStatus.Paint
