@@ -440,12 +440,28 @@ Public Class ControlesPdvTests
         Dim mesas = Buscar(Of Panel)(mapa, Function(p) p.Controls.OfType(Of ctlMapaMesaItem).Any()).Controls.OfType(Of ctlMapaMesaItem).ToList()
         Assert.Equal({Color.Green, Color.Red, Color.Green}, mesas.Take(3).Select(Function(x) x.ColorEstado))
         Dim clicEn As String = ""
-        AddHandler mapa.ItemClick, Sub(it, e) clicEn = it.Text & "/" & rst.Fields("f_id").Value
-        Invocar(Buscar(Of Label)(mesas(1), Function(x) x.Text = "Mesa 2"), "OnMouseClick", Raton())
-        Assert.Equal("Mesa 2/M2", clicEn)
+        AddHandler mapa.ItemClick, Sub(it, e) clicEn &= it.Text & "/" & rst.Fields("f_id").Value & " "
+        ' A quick tap with the real pointer on table i's caption, each at its own spot (Mono makes two
+        ' presses on one spot within the double-click time a double click, even on two windows), and
+        ' the colour on screen of a table's top edge, where its status bar is.
+        Dim Tocar = Sub(i As Integer)
+                        Dim lbl = Buscar(Of Label)(mesas(i), Function(x) x.Text = mesas(i).Text)
+                        RatonReal(lbl, 10 + 10 * i, lbl.Height \ 2, True, MouseButtons.Left, True)
+                    End Sub
+        Dim Borde = Function(mesa As ctlMapaMesaItem)
+                        Using bmp As New Bitmap(1, 1), gr = Graphics.FromImage(bmp)
+                            gr.CopyFromScreen(mesa.PointToScreen(New Point(mesa.Width \ 2, 0)), Point.Empty, New Size(1, 1))
+                            Return bmp.GetPixel(0, 0).ToArgb()
+                        End Using
+                    End Function
+        Tocar(1)
+        Tocar(0)
+        Assert.Equal("Mesa 2/M2 Mesa 1/M1 ", clicEn)
+        ' Only the focused table shows its single-line frame.
+        Assert.Equal({Color.Black.ToArgb(), Color.Red.ToArgb()}, {Borde(mesas(0)), Borde(mesas(1))})
         ' A decoration (f_tipo 2) raises no ItemClick.
         clicEn = ""
-        Invocar(Buscar(Of Label)(mesas(3), Function(x) x.Text = "Mesa 4"), "OnMouseClick", Raton())
+        Tocar(3)
         Assert.Equal("", clicEn)
         ' A recordset bound again adds one table per AddNew.
         mapa.DataSourceExt = rst
