@@ -90,9 +90,10 @@ Public Module Ayudas
     Public Sub RatonReal(ctl As Control, x As Integer, y As Integer, Optional blnPresionar As Boolean? = Nothing, Optional boton As MouseButtons = MouseButtons.Right, Optional blnSoltar As Boolean = False)
         Dim dsp As IntPtr = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
         Dim ptPantalla = ctl.PointToScreen(New Point(x, y))
+        Dim intBoton = If(boton = MouseButtons.Left, 1, 3)
         XTestFakeMotionEvent(dsp, -1, ptPantalla.X, ptPantalla.Y, 0)
-        If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, If(boton = MouseButtons.Left, 1, 3), blnPresionar.Value, 0)
-        If blnSoltar Then XTestFakeButtonEvent(dsp, If(boton = MouseButtons.Left, 1, 3), False, 0)
+        If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, intBoton, blnPresionar.Value, 0)
+        If blnSoltar Then XTestFakeButtonEvent(dsp, intBoton, False, 0)
         XFlush(dsp)
         For i = 1 To 10
             Threading.Thread.Sleep(20)

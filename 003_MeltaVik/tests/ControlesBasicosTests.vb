@@ -361,7 +361,8 @@ Public Class ControlesBasicosTests
                                    End Sub
         Dim tab = Hallar(Of TabControl)(one, "ctlUnoEETabVb6")
         Dim intCurrTab = one.CurrTab
-        Dim ptTercera = tab.GetTabRect(2).Location + New Size(tab.GetTabRect(2).Width \ 2, tab.GetTabRect(2).Height \ 2)
+        Dim rctTercera = tab.GetTabRect(2)
+        Dim ptTercera = rctTercera.Location + New Size(rctTercera.Width \ 2, rctTercera.Height \ 2)
         RatonReal(tab, ptTercera.X, ptTercera.Y, True, MouseButtons.Left)
         RatonReal(tab, ptTercera.X, ptTercera.Y, False, MouseButtons.Left)
         Assert.Equal(0, tab.SelectedIndex)
