@@ -281,11 +281,15 @@ Public Class ctlValorTextBox
                     'Reconstruimos el Texto del Control
                     Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
 
-                    If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
-                        Me.SelectionStart = prvintPosActual
-                    Else
+                    ' A selection that began among the decimals reaches further into them than its own length;
+                    ' one that began in the whole part leaves the caret after the digit, at the separator.
+                    If intTamañoDecimales > prvintSeleccionTotal Then
                         Me.SelectionStart = prvintPosActual + 1
+                    Else
+                        Me.SelectionStart = prvintPosSeparadorDec
                     End If
+                    ' Mono keeps the length of the replaced selection through Text and SelectionStart.
+                    Me.SelectionLength = 0
                     e.Handled = True
 
                 Else
@@ -300,6 +304,7 @@ Public Class ctlValorTextBox
 
                     'Asignamos una cadena de SeleccionStyle
                     prvStrBufferedString = Me.Text.Remove(prvintPosActual, prvintSeleccionTotal).Insert(prvintPosActual, c)
+                    lngBuffer = prvStrBufferedString.Length - prvintPosActual - 1
 
                     prvDecValorReal = Convert.ToDecimal(prvStrBufferedString)
                     prvStrBufferedString = Format(prvDecValorReal, prvStrMascara)
@@ -316,11 +321,8 @@ Public Class ctlValorTextBox
                     'Reconstruimos el Texto del Control
                     Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
 
-                    If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
-                        Me.SelectionStart = prvintPosActual
-                    Else
-                        Me.SelectionStart = prvintPosActual + 1
-                    End If
+                    Me.SelectionStart = Me.Text.Length - lngBuffer
+                    Me.SelectionLength = 0
                     e.Handled = True
 
 
@@ -401,11 +403,13 @@ Public Class ctlValorTextBox
                         'Reconstruimos el Texto del Control
                         Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
 
-                        If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
-                            Me.SelectionStart = prvintPosActual - 1
-                        Else
+                        ' The caret stays among the decimals where the selection began there, else it goes to the separator.
+                        If intTamañoDecimales > prvintSeleccionTotal Then
                             Me.SelectionStart = prvintPosActual
+                        Else
+                            Me.SelectionStart = prvintPosSeparadorDec
                         End If
+                        Me.SelectionLength = 0
                         e.Handled = True
 
                     Else
@@ -444,6 +448,7 @@ Public Class ctlValorTextBox
                             Me.Text = prvStrBufferedString
                             Me.SelectionStart = Math.Max(0, Me.Text.Length - lngBuffer)
                         End If
+                        Me.SelectionLength = 0
 
                         e.Handled = True
 
@@ -630,11 +635,12 @@ Public Class ctlValorTextBox
                             'Reconstruimos el Texto del Control
                             Me.Text = prvStrBufferedString.Substring(0, prvintPosSeparadorDec) + strDecimales
 
-                            If lngBuffer > prvStrBufferedString.Substring(0, prvintPosActual).Length Then
+                            If intTamañoDecimales > prvintSeleccionTotal Then
                                 Me.SelectionStart = prvintPosActual
                             Else
-                                Me.SelectionStart = prvintPosActual + 1
+                                Me.SelectionStart = prvintPosSeparadorDec
                             End If
+                            Me.SelectionLength = 0
                             Return True
 
                         Else
@@ -671,6 +677,7 @@ Public Class ctlValorTextBox
                                 Me.Text = prvStrBufferedString
                                 Me.SelectionStart = Math.Max(0, Me.Text.Length - lngBuffer)
                             End If
+                            Me.SelectionLength = 0
 
                             Return True
 
@@ -705,12 +712,12 @@ Public Class ctlValorTextBox
                             Return True
 
                         ElseIf prvintPosActual > prvintPosSeparadorDec Then
-                            prvStrBufferedString = Me.Text.Remove(prvintPosActual + 1, 1)
+                            prvStrBufferedString = Me.Text.Remove(prvintPosActual, 1)
 
                             prvStrBufferedString = prvStrBufferedString.Substring(prvintPosSeparadorDec) + "0"
                             Me.Text = Me.Text.Substring(0, prvintPosSeparadorDec) + prvStrBufferedString
 
-                            Me.SelectionStart = prvintPosActual + 1
+                            Me.SelectionStart = prvintPosActual
                             Return True
 
                         ElseIf prvintPosActual + 1 < Me.Text.Length AndAlso Me.Text(prvintPosActual + 1) = strCurrSep Then
