@@ -111,8 +111,9 @@ Public Class EntradaNumericaTests
         ctl.PreProcessMessage(Message.Create(ctl.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
     End Sub
 
-    ' Job 3 (issues 22, 30): Backspace at the end of a whole-number mask leaves the caret at the end; Delete before
-    ' the last digit, or where a group separator goes, keeps the caret before the digits that follow
+    ' Job 3 (issues 22, 30, 33): Backspace at the end of a whole-number mask leaves the caret at the end; Delete before
+    ' the last digit, or where a group separator goes, keeps the caret before the digits that follow; Delete in the
+    ' decimals removes the digit after the caret, pads a zero at the end, and the next digit lands at the caret
     <Fact>
     Public Sub ValorTextBox_RetrocesoAlFinalDejaElCursorAlFinal()
         Dim ctl As New ctlValorTextBox()
@@ -134,33 +135,49 @@ Public Class EntradaNumericaTests
         ctl.SelectionStart = 4
         Suprimir(ctl)
         Assert.Equal({"123.56", 3}, {ctl.Text, ctl.SelectionStart})
+        For Each caso In {({3, "12.40", "12.54"}), ({4, "12.30", "12.35"})}
+            ctl.SetValor = "12.34"
+            ctl.SelectionStart = caso(0)
+            Suprimir(ctl)
+            Assert.Equal({caso(1), caso(0)}, {ctl.Text, ctl.SelectionStart})
+            SendKeys.SendWait("5")
+            Assert.Equal(caso(2), ctl.Text)
+        Next
     End Sub
 
-    ' Job 3 (issues 22, 30): replacing or deleting the whole text pads the decimals with zeros; Backspace or Delete
-    ' over the end of a whole number leaves the caret at the end
+    ' Job 3 (issues 22, 30, 33): a selection replaced by a digit, or removed with Backspace or Delete, pads the decimals
+    ' with zeros and leaves no selection, with the caret after the digit or where the selection began, so the next digit
+    ' lands there
     <Fact>
     Public Sub ValorTextBox_SeleccionReemplazadaRellenaDecimalesConCeros()
         Dim ctl As New ctlValorTextBox()
         Forma(ctl)
         ctl.Mascara = "###,###,##0.00"
-        ctl.SetValor = "1.25"
         Enfocar(ctl)
-        ctl.SelectAll()
-        SendKeys.SendWait("8")
-        Assert.Equal("8.00", ctl.Text)
-        ctl.SelectAll()
-        Suprimir(ctl)
-        Assert.Equal("0.00", ctl.Text)
-        ctl.SetValor = "1.25"
-        ctl.SelectAll()
-        SendKeys.SendWait("{BACKSPACE}")
-        Assert.Equal("0.00", ctl.Text)
-        ctl.Mascara = "###,###,##0"
-        For Each Borrar As Action In {Sub() SendKeys.SendWait("{BACKSPACE}"), Sub() Suprimir(ctl)}
-            ctl.SetValor = "1234567"
-            ctl.Select(4, 5)
-            Borrar()
-            Assert.Equal({"123", 3}, {ctl.Text, ctl.SelectionStart})
+        ' Decimals in the mask, value, selection start and length, key ("{DEL}" is Delete), text and caret after it, and
+        ' the text after one more digit
+        For Each caso In {({True, "1.25", 0, 4, "8", "8.00", 1, "3", "83.00"}),
+                          ({True, "1.25", 0, 4, "{DEL}", "0.00", 1, "5", "5.00"}),
+                          ({True, "1.25", 0, 4, "{BACKSPACE}", "0.00", 1, "5", "5.00"}),
+                          ({False, "1234567", 4, 5, "{BACKSPACE}", "123", 3, "8", "1,238"}),
+                          ({False, "1234567", 4, 5, "{DEL}", "123", 3, "8", "1,238"}),
+                          ({False, "1234567", 2, 4, "9", "19,567", 3, "8", "198,567"}),
+                          ({False, "123", 1, 1, "9", "193", 2, "8", "1,983"}),
+                          ({True, "1234.56", 0, 3, "9", "934.56", 1, "8", "9,834.56"}),
+                          ({True, "1234.56", 2, 2, "9", "194.56", 2, "8", "1,984.56"}),
+                          ({True, "1234.56", 4, 3, "9", "1,239.60", 5, "8", "12,398.60"}),
+                          ({True, "123.45", 3, 2, "9", "1,239.50", 5, "8", "12,398.50"}),
+                          ({True, "12.34", 3, 2, "{BACKSPACE}", "12.00", 3, "5", "12.50"}),
+                          ({True, "12.34", 3, 2, "{DEL}", "12.00", 3, "5", "12.50"}),
+                          ({True, "1234.56", 4, 3, "{BACKSPACE}", "123.60", 3, "8", "1,238.60"}),
+                          ({True, "1234.56", 4, 3, "{DEL}", "123.60", 3, "8", "1,238.60"})}
+            ctl.Mascara = If(caso(0), "###,###,##0.00", "###,###,##0")
+            ctl.SetValor = caso(1)
+            ctl.Select(caso(2), caso(3))
+            If caso(4) = "{DEL}" Then Suprimir(ctl) Else SendKeys.SendWait(caso(4))
+            Assert.Equal({caso(5), caso(6), 0}, {ctl.Text, ctl.SelectionStart, ctl.SelectionLength})
+            SendKeys.SendWait(caso(7))
+            Assert.Equal(caso(8), ctl.Text)
         Next
     End Sub
 
