@@ -252,10 +252,6 @@ Public Class ctlValorTextBox
                     prvintPosSeparadorDec = Me.Text.Length
                 End If
 
-                'Obtenemos la posicion "Textual" del cursor para -
-                'Reposicionar
-                lngBuffer = Me.Text.Substring(0, prvintPosActual).Length
-
                 'Analisamos la situación primer si el control tiene una parte entera 
                 'y una Parte Decimal
                 If prvintPosActual + prvintSeleccionTotal > prvintPosSeparadorDec Then
@@ -364,11 +360,6 @@ Public Class ctlValorTextBox
                     'Los separadores o punto son Solo Dos Caracteres
                     '_0,00 || _0.00
                     'Eso solo ocurre cuando se esta borrando completamente 
-
-                    'Buscamos donde está la Posicion del cusor (Donde se ubica
-                    'Se Debe considerar Solo los Valores del Texto 
-                    'Se debe reconstruir el el cursor se mueve a la posición
-                    lngBuffer = Me.Text.Substring(0, prvintPosActual).Length
 
 
                     'Analisamos la situación primer si el control tiene una parte entera 
@@ -599,11 +590,6 @@ Public Class ctlValorTextBox
                         'Los separadores o punto son Solo Dos Caracteres
                         '_0,00 || _0.00
                         'Eso solo ocurre cuando se esta borrando completamente 
-
-                        'Buscamos donde está la Posicion del cusor (Donde se ubica
-                        'Se Debe considerar Solo los Valores del Texto 
-                        'Se debe reconstruir el el cursor se mueve a la posición
-                        lngBuffer = Me.Text.Substring(0, prvintPosActual).Length
 
 
                         'Analisamos la situación primer si el control tiene una parte entera 
