@@ -258,6 +258,8 @@ Public Class ctlValorTextBox
                     'Si el largo de lo seleccionado abarca también parte de la parte decimal 
                     Dim intTamañoDecimales As Integer = ((prvintPosActual + prvintSeleccionTotal) - prvintPosSeparadorDec)
                     strDecimales = Me.Text.Substring(prvintPosActual + prvintSeleccionTotal)
+                    ' A selection that began among the decimals keeps those before it, then the digit.
+                    If prvintPosActual > prvintPosSeparadorDec Then strDecimales = Me.Text.Substring(prvintPosSeparadorDec + 1, prvintPosActual - prvintPosSeparadorDec - 1) + c + strDecimales
                     'Como el valor de la película cumple con las condiciones 
                     'se inserta en (Textbase) el valor de la posición actual
                     prvStrBufferedString = Me.Text.Substring(0, prvintPosActual) + c
@@ -368,6 +370,8 @@ Public Class ctlValorTextBox
                         'Si el largo de lo seleccionado abarca también parte de la parte decimal 
                         Dim intTamañoDecimales As Integer = ((prvintPosActual + prvintSeleccionTotal) - prvintPosSeparadorDec)
                         strDecimales = Me.Text.Substring(prvintPosActual + prvintSeleccionTotal)
+                        ' A selection that began among the decimals keeps those before it.
+                        If prvintPosActual > prvintPosSeparadorDec Then strDecimales = Me.Text.Substring(prvintPosSeparadorDec + 1, prvintPosActual - prvintPosSeparadorDec - 1) + strDecimales
 
                         'como se está borrando primero verificamos los lugares que "comen"
                         'caracteres Invisibles (Decimales)
@@ -598,6 +602,8 @@ Public Class ctlValorTextBox
                             'Si el largo de lo seleccionado abarca también parte de la parte decimal 
                             Dim intTamañoDecimales As Integer = ((prvintPosActual + prvintSeleccionTotal) - prvintPosSeparadorDec)
                             strDecimales = Me.Text.Substring(prvintPosActual + prvintSeleccionTotal)
+                            ' A selection that began among the decimals keeps those before it.
+                            If prvintPosActual > prvintPosSeparadorDec Then strDecimales = Me.Text.Substring(prvintPosSeparadorDec + 1, prvintPosActual - prvintPosSeparadorDec - 1) + strDecimales
 
                             'como se está borrando primero verificamos los lugares que "comen"
                             'caracteres Invisibles (Decimales)
