@@ -52,9 +52,10 @@ Public Class CtlEntidadActionList
   Public Sub PropertiesControl()
     ' The form receives the control instance itself. ShowDialog blocks the designer until the form
     ' closes.
-    Dim f As New frmProperties
-    f.pubTipoEntidad = Me.ctlEntidad
-    f.ShowDialog()
+    Using f As New frmProperties
+      f.pubTipoEntidad = Me.ctlEntidad
+      f.ShowDialog()
+    End Using
   End Sub
   '----------------------------------------------------------------------------------------
   ' Devuelve la colección de elementos de tarea.
