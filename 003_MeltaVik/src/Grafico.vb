@@ -32,12 +32,14 @@ Public Class Grafico
     Public Sub DibujarLinea(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal grosor As Integer, ByVal color As Color)
         Dim pincel As Pen = New Pen(color, grosor)
         GraficoBuffer.DrawLine(pincel, x1, y1, x2, y2)
+        pincel.Dispose()
     End Sub
 
 
     Public Sub DibujarRectangulo(ByVal x As Integer, ByVal y As Integer, ByVal ancho As Integer, ByVal alto As Integer, ByVal color As Color)
         Dim brocha As SolidBrush = New SolidBrush(color)
         GraficoBuffer.FillRectangle(brocha, x, y, ancho, alto)
+        brocha.Dispose()
     End Sub
 
 
@@ -46,6 +48,8 @@ Public Class Grafico
         Dim font As Font = New Font("Arial", tamano, GraphicsUnit.Pixel)
         Dim br As SolidBrush = New SolidBrush(color)
         GraficoBuffer.DrawString(Texto, font, br, x, y)
+        br.Dispose()
+        font.Dispose()
     End Sub
 
     Public Sub Actualizar()
