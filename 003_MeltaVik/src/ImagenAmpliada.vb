@@ -77,5 +77,7 @@ Public Class ImagenAmpliada
 
 		' Modal; returns only once the window closes.
 		Me.ShowDialog()
+		Me.PictureBox1.Image = Nothing
+		proc_Imagen.Dispose()
 	End Sub
 End Class
