@@ -256,7 +256,7 @@ Module ModFlexGrid
 
             Case EnumTipoDato.EnumTipoDatoTasa
                 ' With 2 decimals the format is "#,##0.00%".
-                strFormato = "#,##0" & IIf(intNroDecimales > 0, "." & New String("0", intNroDecimales) & "%", "")
+                strFormato = "#,##0" & IIf(intNroDecimales > 0, "." & New String("0", intNroDecimales), "") & "%"
 
             Case EnumTipoDato.EnumTipoDatoTasaEditable
                 If pvBlnEsPredeterminada Then
@@ -267,7 +267,7 @@ Module ModFlexGrid
                     End If
                 End If
 
-                strFormato = "#,##0" & IIf(intNroDecimales > 0, "." & New String("0", intNroDecimales) & "%", "")
+                strFormato = "#,##0" & IIf(intNroDecimales > 0, "." & New String("0", intNroDecimales), "") & "%"
 
             Case EnumTipoDato.EnumTipoDatoNumerico, EnumTipoDato.EnumTipoDatoCantidad
                 strFormato = "#,###0" & IIf(intNroDecimales > 0, "." & New String("0", intNroDecimales), "")
@@ -358,21 +358,24 @@ Module ModFlexGrid
 
     Public Function ConvertTwipsToXPixels(ByVal ctl As Object, ByVal pvTwips As Integer) As Integer
         ' ctl is late bound and must expose CreateGraphics.
-        Dim g As System.Drawing.Graphics = ctl.CreateGraphics
-        ' There are 1440 twips per inch, so at 96 DPI 1440 twips is 96 pixels and 15 twips is 1
-        ' pixel. The result is rounded when converted to Integer.
-        Return pvTwips * (1 / 1440) * g.DpiX
+        Using g As System.Drawing.Graphics = ctl.CreateGraphics
+            ' There are 1440 twips per inch, so at 96 DPI 1440 twips is 96 pixels and 15 twips is 1
+            ' pixel. The result is rounded when converted to Integer.
+            Return pvTwips * (1 / 1440) * g.DpiX
+        End Using
     End Function
 
     Public Function ConvertTwipsToYPixels(ByVal ctl As Object, ByVal pvTwips As Integer) As Integer
-        Dim g As System.Drawing.Graphics = ctl.CreateGraphics
-        Return pvTwips * (1 / 1440) * g.DpiY
+        Using g As System.Drawing.Graphics = ctl.CreateGraphics
+            Return pvTwips * (1 / 1440) * g.DpiY
+        End Using
     End Function
 
     Public Function ConvertPixelsToXTwips(ByVal ctl As Object, ByVal pvPixels As Integer) As Integer
-        Dim g As System.Drawing.Graphics = ctl.CreateGraphics
-        ' At 96 DPI, 96 pixels gives 1440 twips.
-        Return CInt((pvPixels / g.DpiX) * 1440.0)
+        Using g As System.Drawing.Graphics = ctl.CreateGraphics
+            ' At 96 DPI, 96 pixels gives 1440 twips.
+            Return CInt((pvPixels / g.DpiX) * 1440.0)
+        End Using
     End Function
 
     Public Function Clonar(ByVal obj As Object) As Object
