@@ -45,7 +45,7 @@ Public Class RenvoZaTreeView
         For Each ObjItemOfTreeview As T In pvIEitems
             Dim pvIntGetId As Integer = pvgetId(ObjItemOfTreeview)
             Dim pvStrGetText As String = pvgetDisplayName(ObjItemOfTreeview)
-            Dim pvBlnPrivilegio As Boolean = pvgetPrivilegio(ObjItemOfTreeview).Value <> 0
+            Dim pvBlnPrivilegio As Boolean = pvgetPrivilegio(ObjItemOfTreeview).GetValueOrDefault() <> 0
             Dim pvObjNode = New TreeNode With {.Name = pvIntGetId.ToString(), .Text = pvStrGetText, .Tag = ObjItemOfTreeview, .Checked = pvBlnPrivilegio}
             prvObjtreeNodes.Add(pvgetId(ObjItemOfTreeview), pvObjNode)
         Next
@@ -55,7 +55,7 @@ Public Class RenvoZaTreeView
         For Each key As Integer In prvObjtreeNodes.Keys
             Dim pvObjtreeNode = GetNode(key)
             Dim pvItemTreeview = CType(pvObjtreeNode.Tag, T)
-            Dim pvIntParentId As Integer?
+            Dim pvIntParentId As Integer? = Nothing
             ' Only InvalidOperationException from the parent-id getter is absorbed; any other
             ' exception propagates.
             Try
