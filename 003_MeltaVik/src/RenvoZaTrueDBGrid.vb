@@ -66,7 +66,6 @@ Public Class RenvoZaTrueDBGrid
             If prvDataSourceExt.pubOjbDtView.Table IsNot Nothing Then
                 If BindingContext IsNot Nothing Then
                     prvObjCurr = (CType(BindingContext(prvDataSourceExt.pubOjbDtView), Windows.Forms.CurrencyManager))
-                    AddHandler prvObjCurr.CurrentChanged, AddressOf objCurrMenager_currentChanged
                 End If
             End If
 
@@ -234,7 +233,7 @@ Public Class RenvoZaTrueDBGrid
                 End Select
             End With
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, File.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             File.Dispose()
         End Try
