@@ -173,9 +173,9 @@ Partial Public Class UnoEEButtonVb6
                 ' only be set once the button is placed.
                 Me.FindForm().CancelButton = Me
             Else
-                ' False clears the form's cancel button even when another button currently holds
+                ' False clears the form's cancel button only when this button currently holds
                 ' that role.
-                Me.FindForm().CancelButton = Nothing
+                If Me.FindForm().CancelButton Is Me Then Me.FindForm().CancelButton = Nothing
             End If
         End Set
     End Property
@@ -186,9 +186,9 @@ Partial Public Class UnoEEButtonVb6
             If value Then
                 Me.FindForm().AcceptButton = Me
             Else
-                ' False clears the form's accept button even when another button currently holds
+                ' False clears the form's accept button only when this button currently holds
                 ' that role.
-                Me.FindForm().AcceptButton = Nothing
+                If Me.FindForm().AcceptButton Is Me Then Me.FindForm().AcceptButton = Nothing
             End If
         End Set
     End Property
@@ -308,9 +308,15 @@ Partial Public Class UnoEEButtonVb6
 
     Public Event KeyPress_vb6(ByRef KeyAscii As Short)
     Private Sub UnoEEButtonVb6_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        ' Asc uses the current ANSI code page, so 'A' gives 65. Changing KeyAscii in a handler
-        ' does not change the typed character.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' Asc uses the current ANSI code page, so 'A' gives 65. A handler that sets KeyAscii to 0
+        ' drops the key; another value changes the typed character.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        If KeyAscii = 0 Then
+            e.Handled = True
+        ElseIf KeyAscii <> Asc(e.KeyChar) Then
+            e.KeyChar = Chr(KeyAscii)
+        End If
     End Sub
 
     Public Event KeyUp_vb6(ByRef KeyCode As Short, ByRef Shift As Short)
