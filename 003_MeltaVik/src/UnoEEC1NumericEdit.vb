@@ -107,9 +107,9 @@ Public Class UnoEEC1NumericEdit
 
             Dim sWork As String
             Dim intValorNumerico As Decimal
-            ' Keeps only digits and the culture decimal separator, e.g. with "," as decimal,
-            ' "1.234,50" becomes "1234,50".
-            Dim strPatron As String = "[^0-9" & Me.DecimalPoint & "]"
+            ' Keeps only digits, the minus sign and the culture decimal separator, e.g. with "," as
+            ' decimal, "1.234,50" becomes "1234,50".
+            Dim strPatron As String = "[^0-9" & Me.DecimalPoint & "-]"
             sWork = System.Text.RegularExpressions.Regex.Replace(MyBase.Text, strPatron, "")
 
             ' Empty or non-numeric text leaves the value at 0, which is still checked against the
