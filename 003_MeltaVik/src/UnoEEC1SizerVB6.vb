@@ -61,7 +61,7 @@ Partial Public Class UnoEEC1SizerVB6
             Return MyBase.Enabled
         End Get
         Set(ByVal value As Boolean)
-            MyBase.Enabled = True
+            MyBase.Enabled = value
         End Set
     End Property
 
@@ -269,11 +269,11 @@ Partial Public Class UnoEEC1SizerVB6
                 Case GridSettings.gsRowTop
                     Grid = PixelsToTwipsYVb6(Me, MyBase.Grid.Rows(pItem).Bounds.Top)
                 Case GridSettings.gsColLeft
-                    Grid = PixelsToTwipsYVb6(Me, MyBase.Grid.Columns(pItem).Bounds.Left)
+                    Grid = PixelsToTwipsXVb6(Me, MyBase.Grid.Columns(pItem).Bounds.Left)
                 Case GridSettings.gsRowHeight
                     Grid = PixelsToTwipsYVb6(Me, MyBase.Grid.Rows(pItem).Size)
                 Case GridSettings.gsColWidth
-                    Grid = PixelsToTwipsYVb6(Me, MyBase.Grid.Columns(pItem).Size)
+                    Grid = PixelsToTwipsXVb6(Me, MyBase.Grid.Columns(pItem).Size)
                 Case GridSettings.gsRowFixed
                     Grid = MyBase.Grid.Rows(pItem).IsFixedSize
                 Case GridSettings.gsColFixed
@@ -297,7 +297,7 @@ Partial Public Class UnoEEC1SizerVB6
 
                     ' Sizes arrive in twips and are converted to pixels with no property-specific
                     ' adjustment.
-                    MyBase.Grid.Rows(pItem).Size = TwipsToPixelsXVb6(Me, CInt(value), ModGenerales.pubEnumPropiedadControl.pubEnumPropiedadControlNinguno, 0)
+                    MyBase.Grid.Rows(pItem).Size = TwipsToPixelsYVb6(Me, CInt(value), ModGenerales.pubEnumPropiedadControl.pubEnumPropiedadControlNinguno, 0)
 
                 Case GridSettings.gsColWidth
 
