@@ -39,12 +39,20 @@ Public Class UnoEECheckBox
     ''' </summary>
     Private Sub UnoEETextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         NavegarUPDown(e, prvBlnNavegarKeyUP, prvBlnNavegarKeyDown)
+        ' An arrow that NavegarUPDown already turned into a Tab is handled, so it does not move
+        ' the focus a second time.
+        If (e.KeyCode = Keys.Down And prvBlnNavegarKeyDown) Or (e.KeyCode = Keys.Up And prvBlnNavegarKeyUP) Then e.Handled = True
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        ' Every command key is raised as KeyDown. The function ends without Return, so it yields
-        ' False and the key is not marked as handled.
-        RaiseEvent KeyDown(Me, New KeyEventArgs(keyData))
+        ' Every command key is raised as KeyDown. A key the handlers mark as handled is consumed;
+        ' any other key goes on to the base command key handling.
+        Dim e As New KeyEventArgs(keyData)
+        RaiseEvent KeyDown(Me, e)
+        If e.Handled Then
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
     Property NavegarKeyDown() As Boolean
