@@ -245,7 +245,7 @@ Public Class UnoEEDataComboVb6
                     Try
                         MyBase.SelectedValue = prvStrBoundText
                     Catch ex As Exception
-                        MyBase.SelectedValue = vbNull
+                        MyBase.SelectedIndex = -1
                     End Try
                 Else
                     MyBase.SelectedValue = prvStrBoundText
@@ -517,8 +517,10 @@ Public Class UnoEEDataComboVb6
         If prvBlnLocked Then
             e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
             Dim t As ComboBox = TryCast(sender, ComboBox)
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Bounds)
-            e.Graphics.DrawString(t.GetItemText(t.Items(e.Index)), e.Font, New SolidBrush(t.ForeColor), New Point(e.Bounds.X, e.Bounds.Y))
+            Using brFondo As New SolidBrush(Color.White), brTexto As New SolidBrush(t.ForeColor)
+                e.Graphics.FillRectangle(brFondo, e.Bounds)
+                If e.Index >= 0 Then e.Graphics.DrawString(t.GetItemText(t.Items(e.Index)), e.Font, brTexto, New Point(e.Bounds.X, e.Bounds.Y))
+            End Using
             e.DrawFocusRectangle()
         End If
     End Sub
