@@ -696,9 +696,14 @@ Partial Public Class UnoEEDateTimePickerVb6
 
     Private Sub UnoEEDateTimePickerVb6_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Me.KeyPress
 
-        ' The key code is passed as a computed value, so changes a handler makes to KeyAscii do
-        ' not reach e.KeyChar.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes e.KeyChar.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        If KeyAscii = 0 Then
+            e.Handled = True
+        ElseIf KeyAscii <> Asc(e.KeyChar) Then
+            e.KeyChar = Chr(KeyAscii)
+        End If
 
         RaiseEvent CallbackKeyDown_vb6(Asc(e.KeyChar), EquivShiftConstants(Control.ModifierKeys), "", Me.Value)
 
@@ -740,7 +745,7 @@ Partial Public Class UnoEEDateTimePickerVb6
 
     Private Sub UnoEEDateTimePickerVb6_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Me.GotFocus
 
-        RaiseEvent GotFocusArray_vb6(Index)
+        ' GotFocus_vb6 and GotFocusArray_vb6 are raised from the Enter handler.
 
     End Sub
 
@@ -751,9 +756,9 @@ Partial Public Class UnoEEDateTimePickerVb6
     End Sub
 
     Private Sub UnoEEDateTimePickerVb6_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyUp
-        ' CShort(True) is -1, so Shift arrives as -1 while Shift is held and 0 otherwise. Changes
+        ' Shift arrives as the VB6 modifier bitmask for Shift, Ctrl and Alt. Changes
         ' a handler makes to KeyCode or Shift are not copied back.
-        RaiseEvent KeyUp_vb6(e.KeyCode, CShort(e.Shift))
+        RaiseEvent KeyUp_vb6(e.KeyCode, EquivShiftConstants(e.Modifiers))
     End Sub
 
 #End Region
