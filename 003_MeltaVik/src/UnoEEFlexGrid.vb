@@ -31,7 +31,7 @@ Public Class UnoEEFlexGrid
     ''' <summary>
     ''' Clone gets its new instance from here. It is a plain new grid with default settings.
     ''' </summary>
-    Protected Function Create() As UnoEEFlexGrid
+    Protected Overridable Function Create() As UnoEEFlexGrid
         Return New UnoEEFlexGrid
     End Function
 End Class
