@@ -593,7 +593,7 @@ Public Class UnoEEFlexGridVb6
                     ' right column. An existing cell style is cloned first, so other cells
                     ' sharing that style keep their colour.
                     If IsNothing(Me.GetCellStyle(Me.Selection.r1, Me.Selection.c2)) Then
-                        MyBase.GetCellStyleDisplay(Me.Selection.r1, Me.Selection.c2).BackColor = ColorTranslator.FromOle(value)
+                        MyBase.GetCellRange(Me.Selection.r1, Me.Selection.c2).StyleNew.BackColor = ColorTranslator.FromOle(value)
                     Else
                         Dim st1 As C1.Win.C1FlexGrid.CellStyle = Me.GetCellStyle(Me.Selection.r1, Me.Selection.c2).Clone()
                         st1.BackColor = ColorTranslator.FromOle(value)
@@ -605,7 +605,7 @@ Public Class UnoEEFlexGridVb6
                     Me.Selection.StyleNew.BackColor = ColorTranslator.FromOle(value)
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
         End Set
@@ -622,14 +622,14 @@ Public Class UnoEEFlexGridVb6
                 ' Unlike CellBackColor, this ignores FillStyle and always changes one cell
                 ' only.
                 If IsNothing(Me.GetCellStyle(Me.Selection.r1, Me.Selection.c2)) Then
-                    MyBase.GetCellStyleDisplay(Me.Selection.r1, Me.Selection.c2).ForeColor = ColorTranslator.FromOle(value)
+                    MyBase.GetCellRange(Me.Selection.r1, Me.Selection.c2).StyleNew.ForeColor = ColorTranslator.FromOle(value)
                 Else
                     Dim st1 As C1.Win.C1FlexGrid.CellStyle = Me.GetCellStyle(Me.Selection.r1, Me.Selection.c2).Clone()
                     st1.ForeColor = ColorTranslator.FromOle(value)
                     Me.SetCellStyle(Me.Selection.r1, Me.Selection.c2, st1)
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
         End Set
     End Property
@@ -675,16 +675,16 @@ Public Class UnoEEFlexGridVb6
 
                         If IsDBNull(prvObjDevolver) Then prvObjDevolver = Nothing
 
-                    ' This reads only a style set on the cell itself. GetCellStyle returns
-                    ' Nothing for a cell without one, which is why CellBackColor tests for it.
+                    ' This reads the style the cell shows, so a cell without its own style
+                    ' gives the grid's colours.
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor
-                        prvObjDevolver = Me.GetCellStyle(Row1, Col1).BackColor
+                        prvObjDevolver = MyBase.GetCellStyleDisplay(Row1, Col1).BackColor
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpChecked
                         prvObjDevolver = Me.GetCellCheck(Row1, Col1)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpFontBold
-                        prvObjDevolver = Me.GetCellStyle(Row1, Col1).Font.Bold
+                        prvObjDevolver = MyBase.GetCellStyleDisplay(Row1, Col1).Font.Bold
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpForeColor
-                        prvObjDevolver = Me.GetCellStyle(Row1, Col1).ForeColor
+                        prvObjDevolver = MyBase.GetCellStyleDisplay(Row1, Col1).ForeColor
                 End Select
             Else
                 Select Case Setting
@@ -697,13 +697,13 @@ Public Class UnoEEFlexGridVb6
                         prvObjDevolver = pubobjFlexGridNativa.GetData(Row1, Col1)
                         If IsDBNull(prvObjDevolver) Then prvObjDevolver = Nothing
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor
-                        prvObjDevolver = pubobjFlexGridNativa.GetCellStyle(Row1, Col1).BackColor
+                        prvObjDevolver = pubobjFlexGridNativa.GetCellStyleDisplay(Row1, Col1).BackColor
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpChecked
                         prvObjDevolver = pubobjFlexGridNativa.GetCellCheck(Row1, Col1)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpFontBold
-                        prvObjDevolver = pubobjFlexGridNativa.GetCellStyle(Row1, Col1).Font.Bold
+                        prvObjDevolver = pubobjFlexGridNativa.GetCellStyleDisplay(Row1, Col1).Font.Bold
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpForeColor
-                        prvObjDevolver = pubobjFlexGridNativa.GetCellStyle(Row1, Col1).ForeColor
+                        prvObjDevolver = pubobjFlexGridNativa.GetCellStyleDisplay(Row1, Col1).ForeColor
                 End Select
             End If
             Return prvObjDevolver
@@ -718,9 +718,9 @@ Public Class UnoEEFlexGridVb6
                         SetData(Row1, Col1, Value)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor
                         ' Value must be a System.Drawing.Color here, while CellBackColor takes
-                        ' an OLE colour integer. Every cell coloured through this path gets a
-                        ' style under the same name.
-                        Dim stCellBackColor As C1.Win.C1FlexGrid.CellStyle = Styles.Add("NewStyleBackColor")
+                        ' an OLE colour integer. Every cell coloured through this path gets its
+                        ' own style.
+                        Dim stCellBackColor As C1.Win.C1FlexGrid.CellStyle = MyBase.GetCellRange(Row1, Col1).StyleNew
                         stCellBackColor.BackColor = CType(Value, System.Drawing.Color)
                         SetCellStyle(Row1, Col1, stCellBackColor)
                     ' Value is ignored. The whole column's DataType becomes Boolean so its
@@ -739,7 +739,7 @@ Public Class UnoEEFlexGridVb6
 
                         SetCellStyle(Row1, Col1, stCellBold)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpForeColor
-                        Dim stCellForeColor As C1.Win.C1FlexGrid.CellStyle = Styles.Add("NewStyleForeColor")
+                        Dim stCellForeColor As C1.Win.C1FlexGrid.CellStyle = MyBase.GetCellRange(Row1, Col1).StyleNew
                         stCellForeColor.ForeColor = CType(Value, System.Drawing.Color)
                         SetCellStyle(Row1, Col1, stCellForeColor)
 
@@ -751,7 +751,7 @@ Public Class UnoEEFlexGridVb6
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpValue
                         pubobjFlexGridNativa.SetData(Row1, Col1, Value)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor
-                        Dim stCellBackColor As C1.Win.C1FlexGrid.CellStyle = pubobjFlexGridNativa.Styles.Add("NewStyleBackColor")
+                        Dim stCellBackColor As C1.Win.C1FlexGrid.CellStyle = pubobjFlexGridNativa.GetCellRange(Row1, Col1).StyleNew
                         stCellBackColor.BackColor = CType(Value, System.Drawing.Color)
                         pubobjFlexGridNativa.SetCellStyle(Row1, Col1, stCellBackColor)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpChecked
@@ -766,7 +766,7 @@ Public Class UnoEEFlexGridVb6
 
                         pubobjFlexGridNativa.SetCellStyle(Row1, Col1, stCellBold)
                     Case ctlFlexConsulta.EnumCellPropertySettings.flexcpForeColor
-                        Dim stCellForeColor As C1.Win.C1FlexGrid.CellStyle = pubobjFlexGridNativa.Styles.Add("NewStyleForeColor")
+                        Dim stCellForeColor As C1.Win.C1FlexGrid.CellStyle = pubobjFlexGridNativa.GetCellRange(Row1, Col1).StyleNew
                         stCellForeColor.ForeColor = CType(Value, System.Drawing.Color)
                         pubobjFlexGridNativa.SetCellStyle(Row1, Col1, stCellForeColor)
 
@@ -1532,7 +1532,6 @@ Public Class UnoEEFlexGridVb6
                 MyBase.Cols(Col)(Row) = value
             Else
                 pubobjFlexGridNativa.Cols(Col)(Row) = value
-                pubobjFlexGridNativa.Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
             End If
         End Set
     End Property
@@ -1630,7 +1629,7 @@ Public Class UnoEEFlexGridVb6
 
     Public Overloads ReadOnly Property RowPos(ByVal Row As Integer) As Integer
         Get
-            Return TwipsToPixelsYVb6(Me, MyBase.Rows(Row).Top, pubEnumPropiedadControl.pubEnumPropiedadControlNinguno, 0)
+            Return PixelsToTwipsYVb6(Me, MyBase.Rows(Row).Top)
         End Get
     End Property
 
