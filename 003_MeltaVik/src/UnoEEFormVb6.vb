@@ -109,7 +109,7 @@ Public Class UnoEEFormVb6
             Return IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(ByVal value As Object)
-            MyBase.Tag = CStr(value)
+            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
         End Set
     End Property
 
@@ -198,7 +198,13 @@ Public Class UnoEEFormVb6
     End Sub
 
     Private Sub UnoEEFormVb6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        If KeyAscii = 0 Then
+            e.Handled = True
+        ElseIf KeyAscii <> Asc(e.KeyChar) Then
+            e.KeyChar = Chr(KeyAscii)
+        End If
         'LEO EL TAB PARA SACAR DE LA GRILLA.................
         If CStr(e.KeyChar) = vbTab Then
             'Si encuentra en alguna celda de la grilla, hace un enter en Grid
@@ -572,18 +578,17 @@ Public Class UnoEEFormVb6
     Public Overloads Sub Focus(pvobjParentMDI As Form)
         If Not Me.PrvblnDisparoLoad Then
             RaiseEvent Load_vb6()
+            PrvblnDisparoLoad = True
             If Me.MDIChild Then
                 If Me.MdiParent Is Nothing Then
                     Me.MdiParent = pvobjParentMDI
                 End If
-                ' The form passes itself as owner: it is not a container, so Show reuses the
-                ' MdiParent set just above.
-                Me.Show(Me, FormShowConstants.vbModeless)
+                ' The form is shown directly, using the MdiParent set just above.
+                Me.Show()
             Else
-                ' ShowDialog blocks, so the load flag is set only after the dialog closes.
+                ' The load flag is already set, so the dialog's Load does not raise Load_vb6 again.
                 Me.Show(Me, FormShowConstants.vbModal)
             End If
-            PrvblnDisparoLoad = True
         End If
         MyBase.Focus()
     End Sub
