@@ -159,6 +159,7 @@ Public Class UnoEEGroupBoxVb6
         End Get
         Set(Value As Object)
             prvStrText = Value
+            Me.Invalidate()
         End Set
     End Property
 
@@ -202,8 +203,10 @@ Public Class UnoEEGroupBoxVb6
         rect2.Height = szTextSizeF.Height
         ' Fills behind the caption with the back colour to hide the border segment under the text.
         ' The caption starts 6 pixels from the left.
-        e.Graphics.FillRectangle(New SolidBrush(MyBase.BackColor), rect2)
-        e.Graphics.DrawString(Text, MyBase.Font, New SolidBrush(MyBase.ForeColor), rect2)
+        Using brBack As New SolidBrush(MyBase.BackColor), brFore As New SolidBrush(MyBase.ForeColor)
+            e.Graphics.FillRectangle(brBack, rect2)
+            e.Graphics.DrawString(Text, MyBase.Font, brFore, rect2)
+        End Using
 
     End Sub
 
@@ -264,8 +267,17 @@ Public Class UnoEEGroupBoxVb6
     Public Event DragDrop_vb6(ByRef Source As Control, ByRef X As Single, ByRef Y As Single)
 
     Private Sub UnoEEGroupBoxVb6_DragDrop(sender As Object, e As DragEventArgs) Handles Me.DragDrop
-        ' Source is the sender. DragEventArgs gives X and Y in screen coordinates, not client
-        ' coordinates.
-        RaiseEvent DragDrop_vb6(CType(sender, Control), e.X, e.Y)
+        ' Source is the dragged control carried in the data; X and Y are client coordinates.
+        Dim ptCliente As Point = Me.PointToClient(New Point(e.X, e.Y))
+        RaiseEvent DragDrop_vb6(ObtenerControlArrastrado(e.Data), CSng(ptCliente.X), CSng(ptCliente.Y))
     End Sub
+
+    Private Function ObtenerControlArrastrado(ByVal pData As IDataObject) As Control
+        If pData Is Nothing Then Return Nothing
+        For Each strFormato As String In pData.GetFormats()
+            Dim ctlArrastrado As Control = TryCast(pData.GetData(strFormato), Control)
+            If ctlArrastrado IsNot Nothing Then Return ctlArrastrado
+        Next
+        Return Nothing
+    End Function
 End Class
