@@ -44,7 +44,9 @@ Public Class UnoEELabel
             System.Windows.Forms.ControlPaint.DrawBorder(e.Graphics, Me.DisplayRectangle, Color.Black, 3, ButtonBorderStyle.Solid, Color.Black, 3, ButtonBorderStyle.Solid, Color.Black, 3, ButtonBorderStyle.Solid, Color.Black, 3, ButtonBorderStyle.Solid)
         ElseIf prvEnumEstilo = clsGeneral.pubEnumEstilo.WINRT Then
             If Not Me.Enabled Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(160, 255, 255, 255)), e.ClipRectangle)
+                Using objBrush As New SolidBrush(Color.FromArgb(160, 255, 255, 255))
+                    e.Graphics.FillRectangle(objBrush, e.ClipRectangle)
+                End Using
             End If
         End If
     End Sub
