@@ -49,8 +49,9 @@ Public Class UnoEELabelDX
         ElseIf prvEnumEstilo = clsGeneral.pubEnumEstilo.WINRT Then
 
             If Not Enabled Then
-                Dim B As New SolidBrush(Color.FromArgb(160, 255, 255, 255))
-                e.Graphics.FillRectangle(B, e.ClipRectangle)
+                Using B As New SolidBrush(Color.FromArgb(160, 255, 255, 255))
+                    e.Graphics.FillRectangle(B, e.ClipRectangle)
+                End Using
             End If
         End If
     End Sub
