@@ -63,7 +63,7 @@ Public Class UnoEELabelVb6
             Return IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(value As Object)
-            MyBase.Tag = CStr(value)
+            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
         End Set
     End Property
 
@@ -219,6 +219,7 @@ Public Class UnoEELabelVb6
         End Get
         Set(ByVal value As Object)
             prvObjDataSource = value
+            prvObjRecordSet = Nothing
             ' Only a clsRecordset or a ctlAdodc source subscribes to record events; the first
             ' field value is shown at once only if DataField is already set.
             If TypeName(DataSource) = "clsRecordset" Then
