@@ -509,9 +509,8 @@ Partial Public Class UnoEEListBoxVb6
     '     True if specified item is selected; otherwise false.
     Public Shadows Property Selected(pvintIndex As Short) As Boolean
         Get
-            ' The check compares item values, so with duplicate strings an unselected row reports
-            ' True when an equal string elsewhere is selected.
-            Return SelectedItems.Contains(Items.Item(pvintIndex))
+            ' The check uses the row index, so duplicate strings in other rows do not affect it.
+            Return GetSelected(pvintIndex)
         End Get
         Set(value As Boolean)
             SetSelected(pvintIndex, value)
@@ -625,6 +624,7 @@ Partial Public Class UnoEEListBoxVb6
 
         AdicionarEspacioEnLista(prArrIntlista)
         MoverElementosSiguientePosicion(pvIntPosicion, prArrIntlista)
+        prArrIntlista(pvIntPosicion) = 0
     End Sub
 
     Private Sub MoverElementosSiguientePosicion(pvIntPosicionInicial As Integer, ByRef prArrIntlista As Integer())
