@@ -66,11 +66,15 @@ Public Class UnoEETabControlVb6
             If IsNothing(SelectedTab) Then
                 Return Index ' para cuando el control no tiene ninguna pagina visible desde la propiedad tabsvisibles
             Else
-                Return SelectedTab.TabIndex
+                AcomodarIndex()
+                Return CType(SelectedTab, UnoEETabPageVb6).Index
             End If
         End Get
         Set(ByVal value As Short)
-            Me.SelectedIndex = value
+            Dim TabABuscar As UnoEETabPageVb6 = BuscarTabs(value, Me.TabPages)
+            If TabABuscar IsNot Nothing Then
+                Me.SelectedTab = TabABuscar
+            End If
         End Set
     End Property
 
@@ -165,20 +169,26 @@ Public Class UnoEETabControlVb6
             ' Runs (total - requested) times and drops one tab per pass. Example: 5 tabs and a
             ' request for 3 removes 2.
             For intIndex = intTabsCantidadTotales - pIntTabsCantidad To 1 Step -1
-                TabAEliminar = Me.TabPages.Item(Me.TabPages.Count - 1)
+                If Me.TabPages.Count > 0 Then
+                    TabAEliminar = Me.TabPages.Item(Me.TabPages.Count - 1)
+                Else
+                    TabAEliminar = Nothing
+                End If
                 If prvListaTabsVisibles.Count > 0 Then
-                    TabElimnar = prvListaTabsVisibles.Last
+                    TabElimnar = prvListaTabsVisibles.OrderBy(Function(t) t.Index).Last
                 Else
                     ' With no hidden pages, this placeholder has Index 0, so the comparison below
                     ' always takes the last shown page.
                     TabElimnar.Index = 0
                 End If
-                ' Removes whichever of the last shown page and the last hidden page has the higher
-                ' Index, so the highest-numbered tabs go first.
-                If TabElimnar.Index > TabAEliminar.Index Then
+                ' Removes whichever of the last shown page and the highest-Index hidden page has the
+                ' higher Index, so the highest-numbered tabs go first.
+                If TabAEliminar Is Nothing OrElse TabElimnar.Index > TabAEliminar.Index Then
                     prvListaTabsVisibles.Remove(TabElimnar)
+                    TabElimnar.Dispose()
                 Else
                     Me.TabPages.Remove(TabAEliminar)
+                    TabAEliminar.Dispose()
                 End If
             Next
         End If
@@ -227,9 +237,9 @@ Public Class UnoEETabControlVb6
 
         AcomodarIndex()
 
-        intTabsCantidadActual = Me.TabPages.Count
+        intTabsCantidadActual = Me.TabPages.Count + prvListaTabsVisibles.Count
 
-        ' The count of new pages depends only on the pages now in TabPages. Example: 3 shown and a
+        ' The count of new pages depends on all shown and hidden pages. Example: 3 tabs and a
         ' request for 5 adds 2 pages.
         For intCPT = 1 To pIntTabsCantidad - intTabsCantidadActual
             NewTab = New UnoEETabPageVb6
@@ -258,9 +268,9 @@ Public Class UnoEETabControlVb6
                     ' With no page shown, the page goes in first, whatever its Index.
                     Me.TabPages.Insert(Me.TabPages.Count, TabABuscar)
                 Else
-                    ' The page goes back at the position given by its Index, so the strip stays in
-                    ' Index order.
-                    Me.TabPages.Insert(TabABuscar.Index, TabABuscar)
+                    ' The page goes back after the shown pages with a lower Index, so the strip stays
+                    ' in Index order.
+                    Me.TabPages.Insert(Me.TabPages.Cast(Of UnoEETabPageVb6)().Count(Function(t) t.Index < TabABuscar.Index), TabABuscar)
                 End If
                 prvListaTabsVisibles.Remove(TabABuscar)
             End If
