@@ -21,10 +21,8 @@ Public Class UnoEETimerVb6
             Return MyBase.Enabled
         End Get
         Set(ByVal Value As Boolean)
-            ' The = 0 test compares with False, so the first True sticks: later False values reach
-            ' only the base timer and never clear RefEnabled.
-            If prvBlnRefEnabled = 0 Then _
-                prvBlnRefEnabled = Value
+            ' Every value is kept in RefEnabled and also passed to the base timer.
+            prvBlnRefEnabled = Value
 
             MyBase.Enabled = Value
         End Set
@@ -35,12 +33,12 @@ Public Class UnoEETimerVb6
             Return MyBase.Interval
         End Get
         Set(ByVal Value As Integer)
-            ' Zero becomes 1 and stops the timer; a nonzero interval restarts it only once Enabled
-            ' has been set True at least once.
+            ' Zero becomes 1 and stops the timer; a nonzero interval restarts it only while Enabled
+            ' is set True.
             If (Value = 0) Or (prvBlnRefEnabled = False) Then
                 If Value = 0 Then _
                     Value = 1
-                Me.Enabled = False
+                MyBase.Enabled = False
             Else
                 Me.Enabled = True
             End If
