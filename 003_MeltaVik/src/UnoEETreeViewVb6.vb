@@ -189,7 +189,10 @@ Public Class UnoEETreeViewVb6
         ' CObj makes Image resolve at run time. This puts back the picture that AfterExpand
         ' replaced with ExpandedImage.
         With CObj(e.Node)
-            If Not (e.Node.ImageKey = .Image) Then
+            If Not (.Image Is Nothing OrElse TypeOf .Image Is String) Then
+                e.Node.ImageIndex = .Image
+                e.Node.SelectedImageIndex = .Image
+            ElseIf Not (e.Node.ImageKey = .Image) Then
                 e.Node.ImageKey = .Image
                 e.Node.SelectedImageKey = .Image
             End If
@@ -435,9 +438,9 @@ Public Class UnoEETreeViewVb6
                     ' The node must already be in a tree, since TreeView is used directly.
                     TreeView.SelectedNode = Me
                 Else
-                    ' Setting False clears the tree's selection even when another node is the
+                    ' Setting False clears the tree's selection only when this node is the
                     ' selected one.
-                    TreeView.SelectedNode = Nothing
+                    If TreeView.SelectedNode Is Me Then TreeView.SelectedNode = Nothing
                 End If
             End Set
         End Property
@@ -552,10 +555,12 @@ Public Class UnoEETreeViewVb6
                 ' position, until Remove renumbers the tree.
                 _pvNode.Text = Text
                 _pvNode.Name = Key
-                _pvNode.SelectedImageKey = pvStrSelectedImage
                 _pvNode.Image = pvStrImage
+                If pvStrSelectedImage <> "" Then _pvNode.SelectedImageKey = pvStrSelectedImage
                 'self defined constant
-                If pvEnumRelationship = 0 Then
+                If "".Equals(pvEnumRelationship) Then
+                    pvEnumRelationship = TreeRelationshipConstants.tvwLast
+                ElseIf pvEnumRelationship = 0 Then
                     ' Relationship numbers 0 to 4 map onto TreeRelationshipConstants. The default,
                     ' 1, is tvwLast.
                     pvEnumRelationship = TreeRelationshipConstants.tvwFirst
@@ -586,7 +591,7 @@ Public Class UnoEETreeViewVb6
                             ' A numeric relative is a VB6 number, looked up in the list keyed by
                             ' IndexVb6. Any other relative is either a clsTreeNodevb6, searched by
                             ' its Key, or a key string.
-                            _pvgraNode = .Item(pvStrRelative)
+                            _pvgraNode = .Item(CInt(pvStrRelative))
                         End With
                     Else
                         If TypeName(pvStrRelative).Equals("clsTreeNodevb6") Then
@@ -600,21 +605,27 @@ Public Class UnoEETreeViewVb6
                     End If
 
                     ' tvwFirst, tvwLast, tvwNext and tvwPrevious place the new node among the
-                    ' relative's siblings, in its parent's Nodes. Only tvwChild puts it under the
-                    ' relative.
+                    ' relative's siblings, in its parent's Nodes or, at the top level, the tree's
+                    ' Nodes. Only tvwChild puts it under the relative.
+                    Dim _colHermanos As Object
+                    If _pvgraNode.Parent Is Nothing Then
+                        _colHermanos = Me.parent.Nodes
+                    Else
+                        _colHermanos = _pvgraNode.Parent.Nodes
+                    End If
                     If pvEnumRelationship = TreeRelationshipConstants.tvwFirst Then
-                        _pvgraNode.Parent.Nodes.Insert(0, _pvNode)
+                        _colHermanos.Insert(0, _pvNode)
                     ElseIf pvEnumRelationship = TreeRelationshipConstants.tvwLast Then
-                        _pvgraNode.Parent.Nodes.Add(_pvNode)
+                        _colHermanos.Add(_pvNode)
                     ElseIf pvEnumRelationship = TreeRelationshipConstants.tvwNext Then
                         'Próximo nodo sin hijos
-                        _pvgraNode.Parent.Nodes.Insert(_pvgraNode.IndexVbnet + 1, _pvNode)
+                        _colHermanos.Insert(_pvgraNode.IndexVbnet + 1, _pvNode)
                     ElseIf pvEnumRelationship = TreeRelationshipConstants.tvwPrevious Then
                         ' Both this insert and the tvwNext one use IndexVbnet, the 0-based
                         ' position among siblings, not the VB6 number. For a relative at position
                         ' 2, tvwNext inserts at 3, and tvwPrevious inserts at 2 and pushes the
                         ' relative to 3.
-                        _pvgraNode.Parent.Nodes.Insert(_pvgraNode.IndexVbnet, _pvNode)
+                        _colHermanos.Insert(_pvgraNode.IndexVbnet, _pvNode)
                     ElseIf pvEnumRelationship = TreeRelationshipConstants.tvwChild Then
                         _pvgraNode.Nodes.add(_pvNode)
                     End If
@@ -626,7 +637,7 @@ Public Class UnoEETreeViewVb6
                 ' other failure, such as a relative that matches no node, makes Add return Nothing
                 ' without an error.
                 If _intNumError <> 0 Then
-                    Err.Raise(ex.HResult, , ex.Message)
+                    Err.Raise(_intNumError, , ex.Message)
                 End If
                 Exit Function
             End Try
@@ -666,7 +677,7 @@ Public Class UnoEETreeViewVb6
                     Next
                 Else
                     _pvobjNodo = Me.parent.Nodes.Find(index, True)
-                    _pvobjNodo(0) = Value
+                    ReemplazarNodo(_pvobjNodo(0), Value)
                 End If
             End Set
         End Property
@@ -701,7 +712,7 @@ Public Class UnoEETreeViewVb6
             If pvBlnSalir Then Exit Sub
 
             If pvNodes.IndexVb6 = pvIntIndex Then
-                pvNodes = pvObjNodo
+                ReemplazarNodo(pvNodes, pvObjNodo)
                 pvBlnSalir = True
                 Exit Sub
             Else
@@ -712,6 +723,20 @@ Public Class UnoEETreeViewVb6
                     Next
                 End If
             End If
+        End Sub
+
+        Private Sub ReemplazarNodo(ByVal pvNodoActual As TreeNode, ByVal pvNodoNuevo As clsTreeNodevb6)
+            Dim _colHermanos As TreeNodeCollection,
+                _intPosicion As Integer = pvNodoActual.Index
+
+            If pvNodoActual.Parent Is Nothing Then
+                _colHermanos = pvNodoActual.TreeView.Nodes
+            Else
+                _colHermanos = pvNodoActual.Parent.Nodes
+            End If
+            pvNodoNuevo.IndexVb6 = CType(pvNodoActual, clsTreeNodevb6).IndexVb6
+            pvNodoActual.Remove()
+            _colHermanos.Insert(_intPosicion, pvNodoNuevo)
         End Sub
 
         Public Overridable Shadows Sub Clear()

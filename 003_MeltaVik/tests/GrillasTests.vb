@@ -353,7 +353,7 @@ Public Class GrillasTests
             System.Windows.Forms.Application.DoEvents()
             arbol.Clic(arbol.NodesVb6("R1"))
             Assert.Equal("R1", strClic)
-            Assert.Throws(Of Exception)(Function() arbol.NodesVb6.Add(, , "R1", "Otro"))
+            Assert.Throws(Of IndexOutOfRangeException)(Function() arbol.NodesVb6.Add(, , "R1", "Otro"))
             Dim blnHallado As Boolean
             arbol.ExisteNodo(arbol.Nodes(0), 9, blnHallado, Nothing)
             Assert.False(blnHallado)
