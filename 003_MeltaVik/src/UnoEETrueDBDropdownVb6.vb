@@ -116,8 +116,10 @@ Public Class UnoEETrueDBDropdownVb6
             End If
 
             ' The base Bookmark takes a position in the view, so the table index is mapped to the
-            ' view first.
-            MyBase.Bookmark = ConsultaBookmarkVistaDropDown(Value)
+            ' view first. DBNull (no row) leaves the position as it is.
+            If Not IsDBNull(Value) Then
+                MyBase.Bookmark = ConsultaBookmarkVistaDropDown(Value)
+            End If
         End Set
     End Property
 
@@ -180,7 +182,7 @@ Public Class UnoEETrueDBDropdownVb6
             prvObjDataSource = Value
             ' Only a clsRecordset that passes the validity check is bound; any other value is only
             ' stored.
-            If clsGenerales.GblCadenasIguales(Value.GetType.Name, "clsRecordset") Then
+            If Value IsNot Nothing AndAlso clsGenerales.GblCadenasIguales(Value.GetType.Name, "clsRecordset") Then
                 If clsGenerales.GblEsValidoRecordSet(prvObjDataSource) Then
                     DataSourceExt = Value
                 End If
