@@ -63,8 +63,8 @@ Partial Public Class UnoEETrueDbGridVb6
     'Routed Events for UnoEETrueDbGridVb6_MouseDown
     Private Sub UnoEETrueDbGridVb6_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
         Dim IntSplit As Integer
-        prvIntIndexCol = RowContaining(e.X)
-        prvIntIndexRow = ColContaining(e.Y)
+        prvIntIndexCol = ColContaining(e.X)
+        prvIntIndexRow = RowContaining(e.Y)
         prvColLeft = PixelsToTwipsXVb6(Me, e.X)
         ' SplitIndex follows the click only when there are several splits and the point lies
         ' inside one. SplitContaining returns -1 outside any split.
@@ -167,11 +167,11 @@ Partial Public Class UnoEETrueDbGridVb6
     Private Sub UnoEETrueDbGridVb6_Error(sender As Object, e As C1.Win.C1TrueDBGrid.ErrorEventArgs) Handles Me.Error
         Dim prvIntNroError As Short = 1
         Try
-            Dim prvObjErr As System.ComponentModel.Win32Exception = e.Exception
-            If prvObjErr Is Nothing Then prvObjErr = e.Exception.InnerException
+            Dim prvObjErr As System.ComponentModel.Win32Exception = TryCast(e.Exception, System.ComponentModel.Win32Exception)
+            If prvObjErr Is Nothing Then prvObjErr = TryCast(e.Exception.InnerException, System.ComponentModel.Win32Exception)
 
             If prvObjErr IsNot Nothing Then
-                prvIntNroError = prvObjErr.ErrorCode
+                prvIntNroError = prvObjErr.NativeErrorCode
             End If
         Catch ex As Exception
         Finally
