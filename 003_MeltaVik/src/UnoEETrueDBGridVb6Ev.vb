@@ -330,6 +330,7 @@ Partial Public Class UnoEETrueDbGridVb6
         Dim vCancel As Integer = Convert.ToInt32(e.Cancel) 'Bug #11545
         RaiseEvent BeforeDelete_Vb6(vCancel)
         e.Cancel = Convert.ToBoolean(vCancel)
+        If e.Cancel Then prvBlnDesdeBeforeDelete = False
         prvIntEventoActivo = pubEnumEventoTDGrid.NoEjecutandoEventoTDGrid
 
     End Sub
@@ -471,10 +472,8 @@ Partial Public Class UnoEETrueDbGridVb6
         Dim vPunto As System.Drawing.Point
         vPunto = Me.PointToClient(New System.Drawing.Point(e.X, e.Y))
         Dim vState As Integer = 0
-        If e.X < Me.Location.X And e.X > Me.Location.X + Me.Height Then
-            If e.Y < Me.Location.Y And e.Y > Me.Location.Y + Me.Width Then
-                vState = 1
-            End If
+        If vPunto.X < 0 Or vPunto.X > Me.Width Or vPunto.Y < 0 Or vPunto.Y > Me.Height Then
+            vState = 1
         End If
         RaiseEvent DragOver_Vb6(sender, vPunto.X, vPunto.Y, vState)
         ' The drop effect is always Move, whatever the handler decided.
