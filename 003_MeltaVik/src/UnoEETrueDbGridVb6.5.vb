@@ -38,6 +38,8 @@ Partial Public Class UnoEETrueDbGridVb6
             End If
         End Get
         Set(value As Object)
+            ' DBNull (no row) leaves the position as it is.
+            If IsDBNull(value) Then Exit Property
             If prvBlnDesdeArray Then
                 MyBase.Row = value - 1
             Else
@@ -290,7 +292,7 @@ Partial Public Class UnoEETrueDbGridVb6
                 Me.LoadLayout(vStream)
 
                 Me.AdicionarFilas(value)
-            ElseIf TypeName(value.Value).Equals("Object(,)") Then
+            ElseIf TipoValorArray(value).Equals("Object(,)") Then
                 prvArray = value
                 prvBlnDesdeArray = True
                 prvBlnArrayPorRowColChange = True
@@ -310,6 +312,15 @@ Partial Public Class UnoEETrueDbGridVb6
             End If
         End Set
     End Property
+
+    Private Function TipoValorArray(pvObj As Object) As String
+        If pvObj Is Nothing Then Return String.Empty
+        Try
+            Return TypeName(pvObj.Value)
+        Catch ex As Exception
+            Return String.Empty
+        End Try
+    End Function
 
     Private Sub AdicionarFilas(ByVal value)
         prvBlnTieneDatosArray = False
@@ -476,6 +487,7 @@ Partial Public Class UnoEETrueDbGridVb6
             ' AcceptChanges for this call.
             If Me.Columns(Col).DropDown.GetType().Name = "UnoEETrueDBDropdownVb6" Then
                 RaiseEvent BeforeColUpdate_Vb6(Me.Col, vUnoEETrueDBGridColumnVb6.Value, vIntCancel)
+                If vIntCancel <> 0 Then Exit Sub
                 vBlnEjecutarAcceptChanges = False
 
             End If
