@@ -30,6 +30,7 @@ Partial Public Class UnoEETrueDbGridVb6 : Inherits RenvoZaTrueDBGrid
         If pvObjStyle.Trimming.Equals(StringTrimming.Character) Then pvObjStyle.Trimming = pvStyleNew.Trimming
         If pvObjStyle.VerticalAlignment.Equals(AlignVertEnum.Top) Then pvObjStyle.VerticalAlignment = pvStyleNew.VerticalAlignment
         If pvObjStyle.Wrap.Equals(False) Then pvObjStyle.Wrap = pvStyleNew.Wrap
+        pvObjFont.Dispose()
     End Sub
 
     ' Este procedimiento existe unicamente para compatibilidad con Visual Basic 6
@@ -228,7 +229,7 @@ Partial Public Class UnoEETrueDbGridVb6 : Inherits RenvoZaTrueDBGrid
             ' Supongo que está leyendo un array o un Grid
             If prvBlnDesdeArray Then
                 If prvBlnTieneDatosArray Then
-                    Return MyBase.Row + 1
+                    Return pvIntRow + 1
                 Else
                     Return System.DBNull.Value
                 End If
