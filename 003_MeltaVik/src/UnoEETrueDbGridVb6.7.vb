@@ -75,7 +75,7 @@ Partial Public Class UnoEETrueDbGridVb6
                             ' 1500.5 becomes 1500.
                             lobjSplit.DisplayColumns(deducirDataColumn(prvIntColumn)).Width = TwipsToPixelsXVb6(Me._parent, CInt(Value), _
                                      pubEnumPropiedadControl.pubEnumPropiedadControlWidth, _
-                                     lobjSplit.DisplayColumns(prvIntColumn).Width)
+                                     lobjSplit.DisplayColumns(deducirDataColumn(prvIntColumn)).Width)
                         Else
 #Disable Warning IDE0001 ' Simplificar nombres
                             lobjSplit.DisplayColumns(Me).Width = TwipsToPixelsXVb6(Me._parent, CInt(Value), _
