@@ -19,6 +19,7 @@ Public Class UnoEEVScrollBarVb6
     Dim prvHelpContextId As Int32
     Dim prvLngIDAyuda As Long
     Dim prvIntIndex As Short
+    Dim prvBlnArrastrando As Boolean
 
     ''' <summary>
     ''' Hidden from the designer and not serialized, so the Long OLE colour is never written into
@@ -169,16 +170,25 @@ Public Class UnoEEVScrollBarVb6
         End Set
     End Property
     ''' <summary>
-    ''' Change_vb6 is raised from Scroll, not from ValueChanged, so setting Value in code raises
-    ''' neither VB6 event.
+    ''' Change_vb6 is raised from ValueChanged, so setting Value in code raises it; while the thumb
+    ''' is dragged it is held back and raised once at EndScroll.
     ''' </summary>
     Private Sub UnoEEVScrollBarVb6_Scroll(sender As Object, e As ScrollEventArgs) Handles Me.Scroll
-        RaiseEvent Change_vb6()
+        If e.Type = ScrollEventType.ThumbTrack Then
+            prvBlnArrastrando = True
+        ElseIf e.Type = ScrollEventType.EndScroll AndAlso prvBlnArrastrando Then
+            prvBlnArrastrando = False
+            RaiseEvent Change_vb6()
+        End If
+    End Sub
+
+    Private Sub UnoEEVScrollBarVb6_ValueChanged(sender As Object, e As EventArgs) Handles Me.ValueChanged
+        If Not prvBlnArrastrando Then RaiseEvent Change_vb6()
     End Sub
 
     ''' <summary>
-    ''' Both handlers run on every Scroll notification, including each thumb-track step and the
-    ''' final EndScroll, so Change_vb6 and Scroll_vb6 always fire together.
+    ''' Runs on every Scroll notification, including each thumb-track step and the final
+    ''' EndScroll, so Scroll_vb6 fires on each of them.
     ''' </summary>
     Private Sub UnoEEVScrollBarVb6_Scroll_Duplicadovb6(sender As Object, e As ScrollEventArgs) Handles Me.Scroll
         RaiseEvent Scroll_vb6()
