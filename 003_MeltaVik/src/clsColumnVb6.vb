@@ -79,9 +79,9 @@ Partial Public Class UnoEETrueDbGridVb6
 
                     For Each X In parent.Splits
                         If prvBlnSetColumn Then
-                            X.DisplayColumns(deducirDataColumn(prvIntColumn)).Merge = Value
+                            X.DisplayColumns(deducirDataColumn(prvIntColumn)).Merge = If(Value, ColumnMergeEnum.Free, ColumnMergeEnum.None)
                         Else
-                            X.DisplayColumns(Me).Merge = Value
+                            X.DisplayColumns(Me).Merge = If(Value, ColumnMergeEnum.Free, ColumnMergeEnum.None)
                         End If
                     Next
                 End Set

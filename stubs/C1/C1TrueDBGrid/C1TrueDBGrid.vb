@@ -1009,7 +1009,7 @@ Namespace C1.Win.C1TrueDBGrid
                 Dim vCol As C1DataColumn = prvColumnas(e.ColumnIndex)
                 Dim vVisual As C1DisplayColumn = vCol.prvVisual
                 Dim vStrTexto As String = Formatear(vCol, e.RowIndex, If(vCol.prvCampo = "", ValorCelda(vCol, e.RowIndex, False), e.Value))
-                If vVisual.Merge AndAlso e.RowIndex > 0 AndAlso vStrTexto = TextoCelda(vCol, e.RowIndex - 1, False) Then vStrTexto = ""
+                If vVisual.Merge <> ColumnMergeEnum.None AndAlso e.RowIndex > 0 AndAlso vStrTexto = TextoCelda(vCol, e.RowIndex - 1, False) Then vStrTexto = ""
                 e.Value = vStrTexto
                 e.FormattingApplied = True
                 vVisual.Style.AplicarA(e.CellStyle, vCol.EsNumero, True)

@@ -166,7 +166,7 @@ Namespace C1.Win.C1TrueDBGrid
         Public Property ButtonHeader As Boolean
         Public Property FooterDivider As Boolean = True
         ''' <summary>Repeated equal values in consecutive rows are shown once.</summary>
-        Public Property Merge As Boolean
+        Public Property Merge As ColumnMergeEnum
         ''' <summary>The grid raises FetchCellStyle for the cells of this column.</summary>
         Public Property FetchStyle As Boolean
 

@@ -23,6 +23,11 @@ Namespace C1.Win.C1TrueDBGrid
         Stretch = 0
     End Enum
 
+    Public Enum ColumnMergeEnum
+        None = 0
+        Free = 1
+    End Enum
+
     Public Enum DataViewEnum
         Normal = 0
         GroupBy = 1
