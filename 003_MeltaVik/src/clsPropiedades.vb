@@ -42,6 +42,7 @@ Public Class clsPropiedades
             If strValor = EnumVisible.EnumVisibleSi OrElse strValor = EnumVisible.EnumVisibleNo Then
                 If pubRecEstructura.Fields("plan_tipo", False).Value <> 0 And pubRecEstructura.Fields("plan_tipo", False).Value <> ModGenerales.PubEnumPlanTipo.pubEnumPlanTipoCriterios And
                  pubRecEstructura.Fields("plan_tipo", False).Value <> ModGenerales.PubEnumPlanTipo.pubEnumPlanTipoHechoCalculados Then
+                    If pubRecEstructuraAux IsNot Nothing Then pubRecEstructuraAux.Filter(False) = ""
                     If clsGenerales.GblEsValidoRecordSet(pubRecEstructuraAux) Then
                         If (BuscarEstructuraAux(pubRecEstructura.Fields("plan_tipo", False).Value)) Then
                             ' plan_columna is used as a field index into the aux row.
