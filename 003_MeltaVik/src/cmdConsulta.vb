@@ -295,8 +295,10 @@ L0:
             Case 0
                 TituloForma = Trim(Mid(TituloForma, 1, Len(TituloForma) - 3))
         End Select
-        a = UCase(Strings.Left(TituloForma, 1))
-        TituloForma = a + Strings.Right(TituloForma, Len(TituloForma) - 1)
+        If Len(TituloForma) > 0 Then
+            a = UCase(Strings.Left(TituloForma, 1))
+            TituloForma = a + Strings.Right(TituloForma, Len(TituloForma) - 1)
+        End If
     End Function
 
     Function ObtenerVersion() As String
