@@ -445,6 +445,7 @@ Partial Public Class ctlAdodc
         ' Any failure raises MoveComplete and then AdodcError, instead of throwing to the form.
         On Error GoTo Err
         Dim adStatus As EventStatusEnum = EventStatusEnum.adStatusOK
+        Dim pvBlnSinManejador As Boolean = False
 
         RaiseEvent WillMove(EventReasonEnum.adRsnMoveFirst, adStatus, prvObjRecordset)
         If adStatus = EventStatusEnum.adStatusOK Then
@@ -452,6 +453,7 @@ Partial Public Class ctlAdodc
                 ' Detached during the move so the recordset's own MoverPosicion event does not
                 ' refresh the controls as well as the explicit actualizarControles call below.
                 RemoveHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                pvBlnSinManejador = True
                 ' These flags mark the move as coming from this control's buttons for as long as
                 ' it runs. They are cleared straight afterwards so that later moves made elsewhere
                 ' are not tagged.
@@ -465,6 +467,7 @@ Partial Public Class ctlAdodc
                 actualizarControles(PubEnumNav.pubEnumIndMoveFirst)
 
                 AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                pvBlnSinManejador = False
             End If
             ' Raised even when the recordset is not valid, as long as WillMove was not cancelled.
             RaiseEvent IrAPrimero(sender, e)
@@ -473,6 +476,11 @@ Partial Public Class ctlAdodc
         Exit Sub
 
 Err:
+        If pvBlnSinManejador Then
+            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
+            prvObjRecordset.PubBlnDesdeCtlAdodc = False
+            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+        End If
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMoveFirst, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -480,6 +488,7 @@ Err:
     Private Sub btnAnterior_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnterior.Click
         On Error GoTo Err
         Dim adStatus As EventStatusEnum = EventStatusEnum.adStatusOK
+        Dim pvBlnSinManejador As Boolean = False
 
         RaiseEvent WillMove(EventReasonEnum.adRsnMovePrevious, adStatus, prvObjRecordset)
         If adStatus = EventStatusEnum.adStatusOK Then
@@ -488,6 +497,7 @@ Err:
                 ' recordset. IrAAnterior and MoveComplete are still raised.
                 If prvObjRecordset.AbsolutePosition > 1 Then
                     RemoveHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                    pvBlnSinManejador = True
                     prvObjRecordset.PubBlnDesdeCtlAdodc = True
                     prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = True
                     prvObjRecordset.MovePrevious()
@@ -497,6 +507,7 @@ Err:
                     actualizarControles(PubEnumNav.pubEnumIndMovePrevious)
 
                     AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                    pvBlnSinManejador = False
                 End If
             End If
             RaiseEvent IrAAnterior(sender, e)
@@ -505,6 +516,11 @@ Err:
         Exit Sub
 
 Err:
+        If pvBlnSinManejador Then
+            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
+            prvObjRecordset.PubBlnDesdeCtlAdodc = False
+            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+        End If
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMovePrevious, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -512,6 +528,7 @@ Err:
     Private Sub btnSiguiente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSiguiente.Click
         On Error GoTo Err
         Dim adStatus As EventStatusEnum = EventStatusEnum.adStatusOK
+        Dim pvBlnSinManejador As Boolean = False
 
         RaiseEvent WillMove(EventReasonEnum.adRsnMoveNext, adStatus, prvObjRecordset)
 
@@ -522,6 +539,7 @@ Err:
                 ' fire.
                 If prvObjRecordset.AbsolutePosition < prvObjRecordset.RecordCount Then
                     RemoveHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                    pvBlnSinManejador = True
                     prvObjRecordset.PubBlnDesdeCtlAdodc = True
                     prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = True
                     prvObjRecordset.MoveNext()
@@ -531,6 +549,7 @@ Err:
                     actualizarControles(PubEnumNav.pubEnumIndMoveNext)
 
                     AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                    pvBlnSinManejador = False
                 End If
             End If
             RaiseEvent IrASiguiente(sender, e)
@@ -540,6 +559,11 @@ Err:
         Exit Sub
 
 Err:
+        If pvBlnSinManejador Then
+            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
+            prvObjRecordset.PubBlnDesdeCtlAdodc = False
+            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+        End If
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMoveNext, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -547,12 +571,14 @@ Err:
     Private Sub btnUltimo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUltimo.Click
         On Error GoTo Err
         Dim adStatus As EventStatusEnum = EventStatusEnum.adStatusOK
+        Dim pvBlnSinManejador As Boolean = False
 
         RaiseEvent WillMove(EventReasonEnum.adRsnMoveLast, adStatus, prvObjRecordset)
 
         If adStatus = EventStatusEnum.adStatusOK Then
             If clsGenerales.GblEsValidoRecordSet(prvObjRecordset) Then
                 RemoveHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                pvBlnSinManejador = True
                 prvObjRecordset.PubBlnDesdeCtlAdodc = True
                 prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = True
                 prvObjRecordset.MoveLast()
@@ -563,6 +589,7 @@ Err:
                 actualizarControles(PubEnumNav.pubEnumIndMoveLast)
 
                 AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+                pvBlnSinManejador = False
 
             End If
             RaiseEvent IrAUltimo(sender, e)
@@ -571,6 +598,11 @@ Err:
         Exit Sub
 
 Err:
+        If pvBlnSinManejador Then
+            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
+            prvObjRecordset.PubBlnDesdeCtlAdodc = False
+            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+        End If
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMoveLast, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -759,10 +791,10 @@ Err:
         Dim i As Integer
         If pvControl.Controls.count > 0 Then
             For i = 0 To (pvControl.Controls.Count - 1)
-                Dim objControl As Object = Me.ParentForm.Controls(i)
+                Dim objControl As Object = pvControl.Controls(i)
                 If clsGenerales.GblCadenasIguales(objControl.GetType.Name, "UnoEETrueDbGridVb6") Then
                     If clsGenerales.GblCadenasIguales(CStr(objControl.DataSourceVb6), Me.Name.ToString) Then
-                        objControl.Row = prvObjRecordset.AbsolutePosition
+                        objControl.Row = prvObjRecordset.AbsolutePosition - 1
                     End If
                 End If
             Next
