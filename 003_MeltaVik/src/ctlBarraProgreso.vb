@@ -36,6 +36,7 @@ Public Class ctlBarraProgreso
         End Get
         Set(ByVal value As System.Drawing.Image)
             prvImgProgesro = value
+            If prvBlnUsarImagenes Then pnlProgreso.BackgroundImage = value
         End Set
     End Property
     Public Property ColorFondo() As System.Drawing.Color
@@ -103,12 +104,16 @@ Public Class ctlBarraProgreso
         Dim brush As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.Red, Color.Yellow, 90.0F)
         Dim pen As New System.Drawing.Pen(System.Drawing.Color.White, 1)
         Dim g As System.Drawing.Drawing2D.GraphicsPath = New System.Drawing.Drawing2D.GraphicsPath()
+        brush.Dispose()
         brush = New System.Drawing.Drawing2D.LinearGradientBrush(New System.Drawing.Point(0, 0), New System.Drawing.Point(Me.Width, 40), System.Drawing.Color.FromArgb(45, 112, 229), System.Drawing.Color.FromArgb(33, 189, 223))
         ' The fill is inset one pixel so the one-pixel white outline stays inside the bounds.
-        AddRoundedRectangle(g, New Point(1, 1), New Size(Me.Size.Width - 2, Me.Size.Height - 2))
+        AddRoundedRectangle(g, New Point(1, 1), New Size(Me.pnlProgreso.Width - 2, Me.pnlProgreso.Height - 2))
         e.Graphics.FillPath(brush, g)
         e.Graphics.DrawPath(pen, g)
         AddRoundedRectangle(g, New Point(0, 0), Me.Size)
+        brush.Dispose()
+        pen.Dispose()
+        g.Dispose()
 
 
     End Sub
