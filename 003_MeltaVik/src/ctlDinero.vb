@@ -42,6 +42,7 @@ Public Class ctlDinero
         AddHandler tdbn.TextChanged, AddressOf Tdbn_TextChanged
         AddHandler tdbn.GotFocus, AddressOf Tdbn_GotFocus
         AddHandler tdbn.BeforeDropDownOpen, AddressOf Me.tdbn_BeforeDropDownOpen
+        AddHandler tdbn.DropDownClosed, AddressOf Me.tdbn_DropDownClosed
 
         'Setear propiedades generales
         UserControl_InitProperties()
@@ -482,7 +483,12 @@ L0:
     End Function
 
     Private Sub tdbn_BeforeDropDownOpen(sender As Object, e As System.ComponentModel.CancelEventArgs)
-        Me.ParentForm.TopMost = True
+        If Me.ParentForm IsNot Nothing Then Me.ParentForm.TopMost = True
+    End Sub
+
+    Private Sub tdbn_DropDownClosed(sender As Object, e As C1.Win.C1Input.DropDownClosedEventArgs)
+        ' TopMost is held only while the drop-down is open, as in ctlCantidad.
+        If Me.ParentForm IsNot Nothing Then Me.ParentForm.TopMost = False
     End Sub
 
 End Class
