@@ -91,6 +91,7 @@ Public Class ctlEntidad
     Private prvEnumAlinear As EnumAlinearGrilla
     Private prvStrToolTipTextGrilla As String
     Private prvIntWidthGrilla As Int32
+    Private prvIntHelpContextIdGrilla As Int32
     Private prvBlnForzarExista As Boolean
     Private prvBlnDispararLimpioEntidad As Boolean
     Private prvBlnDispararEntidadSeleccionada As Boolean
@@ -527,10 +528,11 @@ Public Class ctlEntidad
 
     Public Property HelpContextIdGrilla() As Int32
         Set(ByVal value As Int32)
-            grdListaDinamica.HelpContextId = value
+            prvIntHelpContextIdGrilla = value
+            If grdListaDinamica IsNot Nothing Then grdListaDinamica.HelpContextId = value
         End Set
         Get
-            HelpContextIdGrilla = grdListaDinamica.HelpContextId
+            HelpContextIdGrilla = prvIntHelpContextIdGrilla
         End Get
     End Property
 
@@ -954,6 +956,7 @@ Err_Renamed:
             prvPerdioFocoControl = True
             grdListaDinamica = CrearGrdListaDinamica()
             prvGrdListaVisible = IIf(grdListaDinamica Is Nothing, False, True)
+            If prvGrdListaVisible Then grdListaDinamica.HelpContextId = prvIntHelpContextIdGrilla
         End If
 
 Err_Renamed:
@@ -1040,6 +1043,7 @@ Err_Renamed:
         RaiseEvent ConsultarEntidad_sender(Me, 2)
         prvHayCambioClick = True
         Call DisplayGrillaForma()
+        prvHayCambioClick = False
         ' The values just loaded count as unchanged, so the next LostFocus does not query.
         prvBlnHayCambio = False
     End Sub
@@ -1086,7 +1090,7 @@ Err_Renamed:
         End If
         prvNoExisteEntidad = False
         ' Read before LLenarControles, which sets DispararEntidadSeleccionada to False and then
-        ' True.
+        ' restores it.
         blnDispararEntidadSeleccionada = DispararEntidadSeleccionada
         'Arma la grilla
         If AdoRecordset.recordCount = 1 Then
@@ -1126,6 +1130,7 @@ Err_Renamed:
                 RaiseEvent Cancelar()
             End If
             frmEntidad.Close()
+            frmEntidad.Dispose()
             frmEntidad = Nothing
             AdoRecordset = Nothing
         End If
@@ -1171,6 +1176,7 @@ Err_Renamed:
                 prvPerdioFocoControl = True
                 grdListaDinamica = CrearGrdListaDinamica()
                 prvGrdListaVisible = IIf(grdListaDinamica Is Nothing, False, True)
+                If prvGrdListaVisible Then grdListaDinamica.HelpContextId = prvIntHelpContextIdGrilla
             End If
         Else
             prvNoExisteEntidad = True
@@ -1184,8 +1190,8 @@ Err_Renamed:
         On Error Resume Next
         If GblEsValidoRecordSet(rec) Then
             ' Turned off so the Desc write below does not raise EntidadSeleccionada from
-            ' txtDesc_TextChanged. It is set back to True afterwards whatever the value was
-            ' before.
+            ' txtDesc_TextChanged. It is set back to its previous value afterwards.
+            Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
             DispararEntidadSeleccionada = False
             prvBlnHayCambio = True
             ' Clear runs before prvHayCambioClick is set, so clearing a loaded entity can still
@@ -1199,7 +1205,7 @@ Err_Renamed:
             ' A negative NumParametroRowid means there is no rowid column and Rowid is 0.
             Rowid = IIf(prvShtNumParametroRowid < 0, 0, rec.Fields(prvShtNumParametroRowid).Value)
             prvHayCambioClick = False
-            DispararEntidadSeleccionada = True
+            DispararEntidadSeleccionada = blnDispararAnterior
         End If
     End Sub
 
