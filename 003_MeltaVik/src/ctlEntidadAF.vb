@@ -392,12 +392,12 @@ Partial Public Class ctlEntidadAF
     End Sub
 
     Private Sub UserControl_KeyDownByVal(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        RaiseEvent KeyDown(eventArgs.KeyCode, eventArgs)
+        RaiseEvent KeyDown(eventSender, eventArgs)
     End Sub
 
     Private Sub UserControl_KeyUp(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         NuestroKeyUp(Me.ActiveControl, eventArgs.KeyCode, eventArgs.Shift)
-        RaiseEvent KeyUp(eventArgs.KeyCode, eventArgs)
+        RaiseEvent KeyUp(eventSender, eventArgs)
     End Sub
 
     Public Overrides Property Font() As System.Drawing.Font
@@ -1124,9 +1124,9 @@ L0:
 #Region "Control ID ADICION"
 
     Private Sub txtIdAdicion_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIdAdicion.GotFocus
-        HelpContextId = txtID.HelpContextId
+        HelpContextId = txtIdAdicion.HelpContextId
 
-        WhatsThisHelpID = txtID.HelpContextId
+        WhatsThisHelpID = txtIdAdicion.HelpContextId
 
         If prvIntControlInicial Then LeerDatosActivo()
     End Sub
@@ -1174,7 +1174,7 @@ L0:
         txtIdAdicion_Validate(e.Cancel)
     End Sub
 
-    Private Sub txtIdAdicion_Validate(ByVal Cancel As Boolean)
+    Private Sub txtIdAdicion_Validate(ByRef Cancel As Boolean)
         On Error GoTo L0
         Dim blnControl As Boolean
         blnControl = True
@@ -1281,7 +1281,7 @@ L0:
     End Sub
 
 
-    Private Sub txtDesc_Validate(ByVal Cancel As Boolean)
+    Private Sub txtDesc_Validate(ByRef Cancel As Boolean)
         On Error GoTo L0
         Dim blnControl As Boolean
         blnControl = True
@@ -1324,12 +1324,13 @@ L0:
         If ForzarExista Then
             LeerDatosActivo()
         Else
+            prvIntControlInicial = EnumAFControl.EnumAFControlNada
             RaiseEvent ConsultarEntidad(1)
-            ' Makes LLenarControles clear first and keeps LimpioEntidad quiet. If nothing is found
-            ' or the dialog is cancelled, this stays True and LimpioEntidad remains suppressed
-            ' until a later fill resets it.
+            ' Makes LLenarControles clear first and keeps LimpioEntidad quiet. It is reset after
+            ' the lookup, also when nothing is found or the dialog is cancelled.
             prvHayCambioClick = True
             DisplayControl()
+            prvHayCambioClick = False
             prvBlnHayCambioIdAF = False    ''1.2.72 - 29/04/2011
 
         End If
@@ -1412,11 +1413,20 @@ L0:
             If pubRecEntidad.RecordCount(False) = 1 Then
                 Clear()
 
+                ' As in LLenarControles: off while the fields are written, so the Desc write does
+                ' not raise EntidadSeleccionada.
+                Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
+                DispararEntidadSeleccionada = False
+
                 ID = pubRecEntidad.Fields(prvIntNumParametroId, False).Value
 
-                Rowid = IIf(prvIntNumParametroRowid < 0, 0, pubRecEntidad.Fields(prvIntNumParametroRowid, False).Value)
+                Id_Adicion = pubRecEntidad.Fields(prvIntNumParametroIdAdicion, False).Value
 
                 Desc = pubRecEntidad.Fields(prvIntNumParametroDesc, False).Value
+
+                DispararEntidadSeleccionada = blnDispararAnterior
+
+                Rowid = IIf(prvIntNumParametroRowid < 0, 0, pubRecEntidad.Fields(prvIntNumParametroRowid, False).Value)
             End If
 
         End If
@@ -1461,6 +1471,7 @@ L0:
             RaiseEvent ConsultarEntidad(2)
             prvHayCambioClick = True
             DisplayControl()
+            prvHayCambioClick = False
         End If
 
     End Sub
@@ -1483,7 +1494,7 @@ L0:
 
             Case ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadTextID
 
-                Return txtIdAdicion
+                Return txtID
 
             Case ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadTextDesc
 
@@ -1508,8 +1519,8 @@ L0:
 
         Else
             prvNoExisteEntidad = False
-            ' Copied before LLenarControles, which always leaves the property True. The event
-            ' after a fill therefore follows the setting in force when the lookup started.
+            ' Copied before LLenarControles, which turns the property off while it fills. The
+            ' event after a fill therefore follows the setting in force when the lookup started.
             blnDispararEntidadSeleccionada = Me.DispararEntidadSeleccionada
 
             ' One record fills the fields directly; more than one opens frmEntidadVb6 so the user
@@ -1547,6 +1558,7 @@ L0:
                 End If
 
                 frmTB.Close()
+                frmTB.Dispose()
                 frmTB = Nothing
 
                 ' Only the dialog path drops the recordset. After a single match, pubRecEntidad
@@ -1562,8 +1574,9 @@ L0:
 
         ' Turned off so that txtDesc_Change does not raise EntidadSeleccionada halfway through the
         ' fill; it would otherwise do so once sub-code and description are both filled.
-        ' DisplayControl raises the event once afterwards. The property is left True on exit,
-        ' whatever it was before.
+        ' DisplayControl raises the event once afterwards. The property gets its previous value
+        ' back on exit.
+        Dim blnDispararAnterior As Boolean = Me.DispararEntidadSeleccionada
         Me.DispararEntidadSeleccionada = False
 
         If prvHayCambioClick Then Clear()
@@ -1594,7 +1607,7 @@ L0:
 
         prvHayCambioClick = False
 
-        Me.DispararEntidadSeleccionada = True
+        Me.DispararEntidadSeleccionada = blnDispararAnterior
 
     End Sub
 
@@ -1691,6 +1704,8 @@ L0:
 
 
         End Select
+
+        toolTipCtlEntidadAF.SetToolTip(cmdEntidad, VarToolTipCommand)
 
         toolTipCtlEntidadAF.SetToolTip(txtID, VarToolTipTextTxtId)
 
