@@ -1233,6 +1233,7 @@ L0:
         RaiseEvent ConsultarEntidad(2)
         prvHayCambioClick = True
         DisplayGrillaForma()
+        prvHayCambioClick = False
         prvBlnHayCambio = False
     End Sub
     Public Function pubCombo() As Object
@@ -1315,7 +1316,7 @@ L0:
                     rec.Filter = rec.Fields(m_NumParametroDesc).Name + " like '" & Replace(Trim(txtDesc.Text), "'", "''") & "%'"
                 End If
             End If
-            ' Copied before LLenarControles, which always leaves the property True.
+            ' Copied before LLenarControles, which turns the property off while it fills.
             DispararEntidadSel = DispararEntidadSeleccionada
             If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(rec) Then
                 If rec.RecordCount() = 1 Then
@@ -1351,7 +1352,7 @@ L0:
             RaiseEvent EntidadNoExiste()
         Else
             prvNoExisteEntidad = False
-            ' Copied before LLenarControles, which always leaves the property True.
+            ' Copied before LLenarControles, which turns the property off while it fills.
             DispararEntidadSel = DispararEntidadSeleccionada
 
             If (AdoRecordset.RecordCount() = 1) Then
@@ -1381,6 +1382,7 @@ L0:
                     RaiseEvent Cancelar()
                 End If
                 frm.Close()
+                frm.Dispose()
                 frm = Nothing
                 ' The recordset is released after every dialog, so the host must supply a new one
                 ' in each ConsultarEntidad.
@@ -1393,11 +1395,12 @@ L0:
     ''' Fills ID, Desc and Rowid from the current row of rec. DispararEntidadSeleccionada is set to
     ''' False so the TextChanged handlers raise no EntidadSeleccionada while the boxes are written.
     ''' prvHayCambioClick is set to True so they raise no LimpioEntidad. On exit the flag is set
-    ''' back to True whatever it was before, so callers that need the host's setting copy it first.
+    ''' back to the value it had before.
     ''' </summary>
     Private Sub LLenarControles(ByRef rec As UnoEEDatos.clsRecordset)
         On Error Resume Next
         If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(rec) Then
+            Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
             DispararEntidadSeleccionada = False
             ID = ""
             prvHayCambioClick = True
@@ -1416,7 +1419,7 @@ L0:
                 Rowid = rec.Fields(m_NumParametroRowid).Value
             End If
             prvHayCambioClick = False
-            DispararEntidadSeleccionada = True
+            DispararEntidadSeleccionada = blnDispararAnterior
         End If
     End Sub
 
@@ -1447,9 +1450,8 @@ L0:
 
     Private Sub RemoverGrillaDinamica()
         If prvGrdListaVisible Then
-            ' Removes by the name "TempDataList_xx1" from pubParent, so pubParent must be set
-            ' before any grid is shown.
-            pubParent.Controls.Remove("TempDataList_xx1")
+            ' Removes the grid from pubParent, so pubParent must be set before any grid is shown.
+            pubParent.Controls.Remove(grdListaDinamica)
             prvGrdListaVisible = False
         End If
     End Sub
@@ -1477,8 +1479,9 @@ L0:
         Dim objPropiedades As PROPIEDADESGRILLA
         If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(AdoRecordset) Then
             If AdoRecordset.RecordCount() = 1 Then
+                Dim DispararEntidadSel As Boolean = DispararEntidadSeleccionada
                 LLenarControles(AdoRecordset)
-                If DispararEntidadSeleccionada Then
+                If DispararEntidadSel Then
                     RaiseEvent EntidadSeleccionada()
                 End If
                 Return Nothing
