@@ -912,8 +912,8 @@ Cancel_Renamed:
     'EVENTOS DEL TEXTBOX TXTIDDETALLE:
 
     Private Sub txtIdDetalleExt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIdDetalleExt.GotFocus
-        HelpContextId = txtID.HelpContextId
-        WhatsThisHelpID = txtID.HelpContextId
+        HelpContextId = txtIdDetalleExt.HelpContextId
+        WhatsThisHelpID = txtIdDetalleExt.HelpContextId
         If Not prvIntControlInicial = EnumExtControl.EnumExtControlNada Then
             LeerDatosActivo()
         End If
@@ -1126,6 +1126,7 @@ Cancel_Renamed:
             RaiseEvent ConsultarEntidad(1)
             prvHayCambioClick = True
             DisplayControl()
+            prvHayCambioClick = False
             ' Treats the shown ID as set by code, so the next typed change clears the dependent
             ' fields.
             prvBlnHayCambioIdExt = False
@@ -1195,11 +1196,12 @@ error_Renamed:
                 Clear()
                 ' As in LLenarControles: off while detail and description are written, so the
                 ' Desc write does not raise EntidadSeleccionada before Rowid is set.
+                Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
                 DispararEntidadSeleccionada = False
                 ID = pubRecEntidad.Fields(prvIntNumParametroId).Value
                 Id_DetalleExt = pubRecEntidad.Fields(prvIntNumParametroIdDetalleExt).Value
                 Desc = pubRecEntidad.Fields(prvIntNumParametroDesc).Value
-                DispararEntidadSeleccionada = True
+                DispararEntidadSeleccionada = blnDispararAnterior
                 ' A negative column number means there is no row id column. IIf evaluates both
                 ' branches, so the field read still errors; On Error Resume Next skips the line
                 ' and Rowid keeps the 0 set by Clear.
@@ -1243,6 +1245,7 @@ error_Renamed:
             RaiseEvent ConsultarEntidad(2)
             prvHayCambioClick = True
             DisplayControl()
+            prvHayCambioClick = False
         End If
     End Sub
 
@@ -1258,7 +1261,7 @@ errVersion:
             Case ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadBoton
                 ObtenerControl = cmdEntidad
             Case ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadTextID
-                ObtenerControl = txtIdDetalleExt
+                ObtenerControl = txtID
             Case ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadTextDesc
                 ObtenerControl = txtDesc
         End Select
@@ -1312,6 +1315,7 @@ errVersion:
                     RaiseEvent Cancelar()
                 End If
                 frmEntidad.Close()
+                frmEntidad.Dispose()
                 frmEntidad = Nothing
                 ' The recordset is dropped only on the dialog path; with one record it stays in
                 ' pubRecEntidad.
@@ -1323,7 +1327,9 @@ errVersion:
     Private Sub LLenarControles()
         ' While the fields are written, the Desc setter runs txtDesc_Change, which would raise
         ' EntidadSeleccionada once detail and description are both filled. Turning the flag off
-        ' keeps that raise to the one DisplayControl makes, and it is turned back on at the end.
+        ' keeps that raise to the one DisplayControl makes, and it gets its previous value back at
+        ' the end.
+        Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
         DispararEntidadSeleccionada = False
 
         If prvHayCambioClick Then
@@ -1344,7 +1350,7 @@ errVersion:
         prvBlnHayCambioIdExt = False
         prvBlnHayCambioIdExt_Detalle = False
         prvHayCambioClick = False
-        DispararEntidadSeleccionada = True
+        DispararEntidadSeleccionada = blnDispararAnterior
     End Sub
 
     ''' <summary>
@@ -1413,6 +1419,7 @@ errVersion:
                 ctlTextID = LoadResString(102) & " " & strTextCtlModoEntidad
                 ctlTextDesc = LoadResString(105) & " " & strTextCtlModoEntidad
         End Select
+        toolTipEntidadExt.SetToolTip(cmdEntidad, ctlTextCmd)
         toolTipEntidadExt.SetToolTip(txtID, ctlTextID)
         toolTipEntidadExt.SetToolTip(txtDesc, ctlTextDesc)
     End Sub
