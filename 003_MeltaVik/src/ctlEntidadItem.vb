@@ -217,6 +217,7 @@ Public Class ctlEntidadItem
                 RaiseEvent Cancelar()
             End If
             FrmEntidad.Close()
+            FrmEntidad.Dispose()
             FrmEntidad = Nothing
         End If
     End Sub
@@ -1078,6 +1079,7 @@ Public Class ctlEntidadItem
         On Error GoTo l0
         prvIntControlInicial = EnumItemControl.EnumItemControlNada
         Dim blnContinue As Boolean = True
+        Dim blnGuardaPuesta As Boolean = False
         ' Handlers may set the ByRef flag to False to skip the lookup; LostFocusDesc is still
         ' raised.
         RaiseEvent ControlActivo(blnContinue)
@@ -1088,11 +1090,13 @@ Public Class ctlEntidadItem
                 ' Set around LeerDatosItem so that a LostFocus raised while its dialog is open
                 ' does not start a nested lookup.
                 prvBlnEjecutoBucarEntidadDesc = True
+                blnGuardaPuesta = True
                 If prvIntControlInicial <> EnumItemControl.EnumItemControlNada Then LeerDatosItem()
                 prvBlnEjecutoBucarEntidadDesc = False
             End If
         End If
 l0:
+        If blnGuardaPuesta Then prvBlnEjecutoBucarEntidadDesc = False
         RaiseEvent LostFocusDesc(Me, Nothing)
     End Sub
 
@@ -1220,15 +1224,15 @@ l0:
     End Sub
 
     ''' <summary>
-    ''' Does nothing when ID, Desc and Rowid are all empty. prvHayCambioClick is reset only if
-    ''' LLenarControles runs, so when no single row is loaded it stays True and LimpioEntidad stays
-    ''' suppressed.
+    ''' Does nothing when ID, Desc and Rowid are all empty. prvHayCambioClick is True while the
+    ''' result is shown and is cleared afterwards, so LimpioEntidad is suppressed only during the fill.
     ''' </summary>
     Public Sub LlenarAutomaticamente()
         If GblEsBlanco(txtID.Text) And GblEsBlanco(txtDesc.Text) And Rowid = 0 Then Exit Sub
         RaiseEvent ConsultarEntidad(EnumTipoDeConsulta.EnumLeerCorto, ModoEntidad)
         prvHayCambioClick = True
         DisplayControl(EnumTipoDeConsulta.EnumLeerCorto)
+        prvHayCambioClick = False
         ' Cleared so that leaving txtID does not repeat the lookup for the loaded value.
         prvBlnHayCambio = False
     End Sub
@@ -1324,6 +1328,7 @@ l0:
                     RaiseEvent Cancelar()
                 End If
                 FrmEntrega.Close()
+                FrmEntrega.Dispose()
                 FrmEntrega = Nothing
             End If
         End If
@@ -1335,6 +1340,7 @@ l0:
     Private Sub LLenarControles()
         ' Turned off so txtDesc_TextChanged does not raise EntidadSeleccionada while the fields
         ' are filled. The callers raise it once afterwards when required.
+        Dim blnDispararPrevio As Boolean = DispararEntidadSeleccionada
         DispararEntidadSeleccionada = False
         Clear()
         ' While this is True, the TextChanged handlers do not raise LimpioEntidad for the clearing
@@ -1350,7 +1356,7 @@ l0:
             Rowid = pubRecEntidad.Fields(m_NumParametroRowid).Value
         End If
         prvHayCambioClick = False
-        DispararEntidadSeleccionada = True
+        DispararEntidadSeleccionada = blnDispararPrevio
     End Sub
 
     Private Sub ColocarToolTipText(ByRef ModoEntidad As ctlEntidadItem.EnumEntidad)
@@ -1392,6 +1398,7 @@ l0:
                 strToolTiptxtDesc = ModEntidad.LoadResString(122) & " " & strToolTipModoEntidad
         End Select
 
+        ToolTipCtlEntidad.SetToolTip(cmdEntidad, strToolTipTextCommand)
         ToolTipCtlEntidad.SetToolTip(txtID, strToolTiptxtID)
 
         ToolTipCtlEntidad.SetToolTip(txtDesc, strToolTiptxtDesc)
