@@ -1104,6 +1104,7 @@ L0:
 
     Private Sub txtDesc_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDesc.LostFocus
         Dim bln As Boolean
+        Dim blnGuardaPuesta As Boolean
 
         On Error GoTo L0
 
@@ -1119,6 +1120,7 @@ L0:
             ' The search started here moves focus to the grid or a dialog, which fires this
             ' handler again. The flag makes that nested call do nothing until the outer one ends.
             If Not prvBlnEjecutoBucarEntidadDesc Then
+                blnGuardaPuesta = True
 
                 If prvBlnHayCambio And Not GblEsBlanco(Me.Desc) Then
 
@@ -1192,6 +1194,7 @@ L0:
         RaiseEvent LostFocusDesc()
 
 L0:
+        If blnGuardaPuesta Then prvBlnEjecutoBucarEntidadDesc = False
         rec = Nothing
         GblIconDefaultExt()
     End Sub
@@ -1315,7 +1318,7 @@ L0:
             ' and the grid closes.
             If prvGrdListaVisible Then
 
-                rec = AdoRecordset
+                rec = grdListaDinamica.DataSourceExt
 
                 LLenarControles(rec)
                 If DispararEntidadSeleccionada Then
@@ -1581,6 +1584,8 @@ L0:
 
         DisplayGrillaForma()
 
+        prvHayCambioClick = False
+
         prvBlnHayCambio = False
 
     End Sub
@@ -1695,6 +1700,7 @@ L0:
 
                     End If
                     frm.Close()
+                    frm.Dispose()
                     frm = Nothing
 
 
@@ -1830,12 +1836,14 @@ L0:
     End Sub
 
     Private Sub LLenarControles(ByRef rec As UnoEEDatos.clsRecordset)
+        Dim blnDisparar As Boolean
         On Error Resume Next
         If GblEsValidoRecordSet(rec) Then
 
             ' The description assignment below would raise EntidadSeleccionada from
             ' txtDesc_TextChanged, so it is silenced here. Callers that need the event capture
             ' DispararEntidadSeleccionada before calling this and raise it themselves.
+            blnDisparar = DispararEntidadSeleccionada
             DispararEntidadSeleccionada = False
             Clear()
             ' Suppresses LimpioEntidad while the ID assignment clears the other box.
@@ -1854,7 +1862,7 @@ L0:
             End If
 
             prvHayCambioClick = False
-            DispararEntidadSeleccionada = True
+            DispararEntidadSeleccionada = blnDisparar
 
 
         End If
@@ -1902,6 +1910,8 @@ L0:
             RemoveHandler grdListaDinamica.LostFocus, AddressOf grdListaDinamica_LostFocus
 
             pubParent.Controls.Remove(grdListaDinamica)
+            Dim grdRemovida As UnoeeDataGridView = grdListaDinamica
+            Me.BeginInvoke(New MethodInvoker(AddressOf grdRemovida.Dispose))
             prvGrdListaVisible = False
             prvGrdListaSeleccionada = False
             ' With a code filled in, focus goes to the list button and TAB moves on past the
