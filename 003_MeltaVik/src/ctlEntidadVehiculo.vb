@@ -243,7 +243,7 @@ Partial Public Class ctlEntidadVehiculo
                 RaiseEvent EntidadNoExiste()
             Else
                 prvNoExisteEntidad = False
-                ' Copied first because LLenarControles rewrites the property and leaves it True.
+                ' Copied first because LLenarControles switches the property off while it runs.
                 DispararEntidadSeleccionada = Me.DispararEntidadSeleccionada
                 If pubRecEntidad.RecordCount(False) = 1 Then
                     LLenarControles()
@@ -270,6 +270,7 @@ Partial Public Class ctlEntidadVehiculo
                         RaiseEvent Cancelar()
                     End If
                     frmEntidad.Close()
+                    frmEntidad.Dispose()
                     frmEntidad = Nothing
                 End If
             End If
@@ -1154,11 +1155,11 @@ salir:
             ' Nothing to resolve when both fields are blank and Rowid is 0.
             If clsGenerales.GblEsBlanco(txtID.Text) And clsGenerales.GblEsBlanco(txtDesc.Text) And Rowid = 0 Then Exit Sub
             RaiseEvent ConsultarEntidad(EnumTipoDeConsulta.EnumLeerCorto, ModoEntidad)
-            ' Suppresses LimpioEntidad while the fields are filled. Only LLenarControles sets it
-            ' back to False, so if nothing gets filled it stays True and later edits raise no
-            ' LimpioEntidad.
+            ' Suppresses LimpioEntidad while the fields are filled. It is set back to False once
+            ' the fill is done, whether or not anything was filled.
             prvHayCambioClick = True
             DisplayControl(EnumTipoDeConsulta.EnumLeerCorto)
+            prvHayCambioClick = False
             prvBlnHayCambio = False
         End Sub
 
@@ -1210,7 +1211,7 @@ ERR_Renamed:
                 RaiseEvent EntidadNoExiste()
             Else
                 prvNoExisteEntidad = False
-                ' Captured before LLenarControles, which rewrites the property and leaves it True.
+                ' Captured before LLenarControles, which switches the property off while it runs.
                 ' The snapshot decides whether EntidadSeleccionada is raised.
                 DispararEntidadSeleccionada = Me.DispararEntidadSeleccionada
                 If pubRecEntidad.RecordCount(False) = 1 Then
@@ -1257,6 +1258,7 @@ ERR_Renamed:
                             RaiseEvent Cancelar()
                         End If
                         frmEntidad.Close()
+                        frmEntidad.Dispose()
                         frmEntidad = Nothing
                     End If
                 End If
@@ -1271,8 +1273,9 @@ ERR_Renamed:
 
         Private Sub LLenarControles()
             ' The property is switched off so that the Desc assignment below cannot raise
-            ' EntidadSeleccionada through txtDesc_TextChanged. It is left True at the end whatever
-            ' the host had set, which is why callers copy it before calling here.
+            ' EntidadSeleccionada through txtDesc_TextChanged. The host's value is restored at the
+            ' end.
+            Dim blnDispararPrevio As Boolean = DispararEntidadSeleccionada
             DispararEntidadSeleccionada = False
             Clear()
             prvHayCambioClick = True
@@ -1288,7 +1291,7 @@ ERR_Renamed:
                 Rowid = pubRecEntidad.Fields(m_NumParametroRowid).Value
             End If
             prvHayCambioClick = False
-            DispararEntidadSeleccionada = True
+            DispararEntidadSeleccionada = blnDispararPrevio
         End Sub
 
         Private Sub ColocarToolTipText(ByVal ModoEntidad As EnumVehiculoEntidad)
@@ -1332,6 +1335,7 @@ ERR_Renamed:
                     prvTipCtlTextId = ModEntidad.LoadResString(113) & " " & prvTipCtlTextMam
                     prvTipCtlTextDesc = ""
             End Select
+            TooltipCtlEntidadVehiculo.SetToolTip(cmdEntidad, prvTipCtlTextCommand)
             TooltipCtlEntidadVehiculo.SetToolTip(txtID, prvTipCtlTextId)
             ' The txtDesc tooltip is always emptied here, replacing any ToolTipTexttxtDesc value.
             TooltipCtlEntidadVehiculo.SetToolTip(txtDesc, prvTipCtlTextDesc)
