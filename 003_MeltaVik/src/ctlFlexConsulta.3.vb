@@ -167,6 +167,12 @@ errProperty:
 
             Exit Property
 errInicio:
+            Dim excError As Exception = Err.GetException()
+            If ctlFlexGridInternoConsulta.pubObjEstructuraConsulta IsNot Nothing AndAlso
+                    ctlFlexGridInternoConsulta.pubObjEstructuraConsulta.pubRecEstructura IsNot Nothing Then
+                ctlFlexGridInternoConsulta.pubObjEstructuraConsulta.pubRecEstructura.Filter = ""
+            End If
+            Throw excError
         End Set
 
     End Property
