@@ -505,6 +505,7 @@ Err_Renamed:
             ToolHabilitar("bSelectorCampo", True, True, False, "")
             ResizeControles()
         End With
+        frmSelectorCampos.Dispose()
         frmSelectorCampos = Nothing
     End Sub
 
@@ -582,6 +583,7 @@ Err_Renamed:
             frmZoom.PubStrVersion = PubStrVersion
             frmZoom.pubCtlFlexGridInternoConsulta = ctlFlexGridInternoConsulta
             frmZoom.ShowDialog()
+            frmZoom.Dispose()
         End If
         frmZoom = Nothing
     End Sub
@@ -595,6 +597,7 @@ Err_Renamed:
             .pubCtlFlexInterno = ctlFlexGridInternoConsulta
             .ShowDialog()
         End With
+        frmFormulasCalculadas.Dispose()
         frmFormulasCalculadas = Nothing
         Exit Sub
 Err_Renamed:
@@ -605,6 +608,7 @@ Err_Renamed:
         Dim frmFormatoFilas As New frmFormatoFilas
         frmFormatoFilas.pubCtlFlexInterno = ctlFlexGridInternoConsulta
         frmFormatoFilas.ShowDialog()
+        frmFormatoFilas.Dispose()
         frmFormatoFilas = Nothing
     End Sub
 
