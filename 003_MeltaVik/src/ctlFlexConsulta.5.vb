@@ -35,7 +35,7 @@ Partial Public Class ctlFlexConsulta
                     .FileName = Mid(.FileName, 1, Len(.FileName) - 4)
                 End If
             End If
-            .ShowDialog()
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             strFile = .FileName
         End With
 
@@ -50,6 +50,7 @@ Partial Public Class ctlFlexConsulta
                     ' spaces survive.
                     odoExcelFile = CreateObject("Excel.Application")
                     Shell(odoExcelFile.Path & "\excel.exe " & Chr(34) & strFile & Chr(34), vbMaximizedFocus)
+                    odoExcelFile.Quit()
                     odoExcelFile = Nothing
                 End If
 
@@ -65,6 +66,7 @@ Partial Public Class ctlFlexConsulta
 
                 odoExcelFile = CreateObject("Excel.Application")
                 Shell(odoExcelFile.Path & "\excel.exe " & Chr(34) & strFile & Chr(34), vbMaximizedFocus)
+                odoExcelFile.Quit()
                 odoExcelFile = Nothing
 
             Case 4        ' Formato pdf
@@ -74,6 +76,7 @@ Partial Public Class ctlFlexConsulta
         Exit Sub
 
 exportarManual:
+        Dim strMensajeError As String = Err.Description
         ' Error handling is reset so that failures inside this fallback propagate to the caller.
         On Error GoTo 0
 
@@ -82,13 +85,15 @@ exportarManual:
 
             odoExcelFile.Visible = True
             With odoExcelFile.Workbooks
-                If .Open(strFile) Then
+                If Not .Open(strFile) Is Nothing Then
 
                 End If
             End With
 
             odoExcelFile = Nothing
 
+        Else
+            MsgBox(strMensajeError)
         End If
 
         odoExcelFile = Nothing
@@ -126,6 +131,7 @@ exportarManual:
         ' gives Ceiling(150) + 1 = 151.xls.
         strfile02 = System.IO.Path.GetTempPath + CStr(CInt(Math.Ceiling(Rnd() * 500)) + 1) & ".xls"
 
+        Try
         With ctlFlexGridInternoConsulta.FlexGrid
             ' When header row 0 and row 1 both show the system Control color, row 0 becomes
             ' LightGray so the header stands out in the sheet. The change stays on the grid
@@ -165,9 +171,9 @@ exportarManual:
 
         objWorksheet.Cells.Style.Alignment.Horizontal = SpreadsheetHorizontalAlignment.Center
         objWorksheet.HeaderFooterOptions.OddHeader.Left = prvStrCia & vbCrLf & prvStrNit
-        ' &B is the header code for bold. The title is part of the format string itself, so any
-        ' braces in it are read as format items.
-        objWorksheet.HeaderFooterOptions.OddHeader.Center = String.Format("{0}" & strTituloView, "&B")
+        ' &B is the header code for bold. The title is passed as a format argument, so any
+        ' braces in it are printed as written.
+        objWorksheet.HeaderFooterOptions.OddHeader.Center = String.Format("{0}{1}", "&B", strTituloView)
         ' &D and &T print the date and time at the moment of output.
         objWorksheet.HeaderFooterOptions.OddHeader.Right = "&D" & vbCrLf & "&T"
 
@@ -180,11 +186,13 @@ exportarManual:
         'Se genera el documento PDF
         objWorkbook.ExportToPdf(strFile)
 
-        ' The temporary copy is deleted only after the PDF is written. There is no Try block, so
-        ' an earlier exception leaves both the file and the preparing indicator in place.
+        Finally
+        ' The temporary copy is deleted once the PDF is written or when an earlier step fails, and
+        ' the preparing indicator is hidden in both cases.
         File.Delete(strfile02)
 
         Call OcultarPreparando()
+        End Try
 
         strTituloView = Nothing
         strfile02 = Nothing
@@ -231,6 +239,7 @@ exportarManual:
             .LLenarFilasFlexGrid()
             .ShowDialog()
         End With
+        frmSelectorDec.Dispose()
         frmSelectorDec = Nothing
     End Sub
 
@@ -342,6 +351,7 @@ exportarManual:
         End If
         strfile02 = System.IO.Path.GetTempPath + CStr(CInt(Math.Ceiling(Rnd() * 500)) + 1) & ".xls"
 
+        Try
         With ctlFlexGridInternoConsulta.FlexGrid
             If .Rows(0).StyleFixedDisplay.BackColor = .Rows(1).StyleFixedDisplay.BackColor And .Rows(0).StyleFixedDisplay.BackColor.Name = "Control" Then
                 .Rows(0).StyleFixedDisplay.BackColor = Color.LightGray
@@ -373,7 +383,7 @@ exportarManual:
 
         objWorksheet.Cells.Style.Alignment.Horizontal = SpreadsheetHorizontalAlignment.Center
         objWorksheet.HeaderFooterOptions.OddHeader.Left = prvStrCia & vbCrLf & prvStrNit
-        objWorksheet.HeaderFooterOptions.OddHeader.Center = String.Format("{0}" & strTituloView, "&B")
+        objWorksheet.HeaderFooterOptions.OddHeader.Center = String.Format("{0}{1}", "&B", strTituloView)
         objWorksheet.HeaderFooterOptions.OddHeader.Right = "&D" & vbCrLf & "&T"
 
         objWorksheet.HeaderFooterOptions.OddFooter.Left = PubStrVersion & Chr(9) & Trim(ctlFlexGridInternoConsulta.pubObjEstructuraConsulta.pubStrNotas) & Chr(9)
@@ -382,20 +392,25 @@ exportarManual:
 
         'Se genera el documento PDF
         objWorkbook.ExportToPdf(objStream)
+        objStream.Position = 0
 
         Dim source As New C1.Win.C1Document.C1PdfDocumentSource()
         source.LoadFromStream(objStream)
         ' Set the document source of the viewer with the C1PdfDocumentSource
         With Me.c1FlexViewer
             .DocumentSource = source
-            OcultarPreparando()
         End With
+        source = Nothing
 
+        Finally
+        ' The temporary copy is deleted, the preparing indicator hidden and the layout resumed also
+        ' when an earlier step fails.
+        OcultarPreparando()
         File.Delete(strfile02)
 
         Me.ResumeLayout()
+        End Try
 
-        source = Nothing
         strTituloView = Nothing
         strfile02 = Nothing
         objStream = Nothing

@@ -2,6 +2,7 @@
 ' available here). VB's CreateObject("Excel.Application") finds this class by its full name, as long as
 ' Stubs.Automation.dll lies beside the calling assembly (MeltaVik.dll) or in the program's base directory.
 ' Path and Visible hold values; Workbooks.Open checks that the file exists and keeps it as the open workbook.
+' Quit closes the workbooks it keeps.
 Namespace Excel
 
     Public Class Application
@@ -9,6 +10,11 @@ Namespace Excel
         Public Property Path As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c)
         Public Property Visible As Boolean
         Public ReadOnly Property Workbooks As New Workbooks
+
+        ''' <summary>Ends the automation server: its workbooks are closed.</summary>
+        Public Sub Quit()
+            Workbooks.pubLstArchivos.Clear()
+        End Sub
     End Class
 
     Public Class Workbooks
