@@ -241,6 +241,7 @@ reportarError:
                 .Enabled = blnHabilitado
                 .Visible = blnVisible
             End With
+            CObj(tool.Items(strToolBar)).Checked = blnCheck
         Else
 
         End If
