@@ -109,8 +109,8 @@ Err_Cmd:
         ctlFlexGridInternoConsulta.InicializarColumnaCantidadEditable(pvStrAliasColumna, pvDblValorMinimo, pvDblValorMaximo, pvIntNroDecimales, pvBlnPermiteCambiarDecimales)
     End Sub
     ''' <summary>
-    ''' Errors are skipped under Resume Next, so this always returns True, even when the alias or
-    ''' row does not exist.
+    ''' Errors are skipped under Resume Next, but this returns False when the cell or the recordset
+    ''' cannot be updated, for example when the alias or row does not exist.
     ''' </summary>
     Public Function CambiarDatoRow(ByVal pvObjValor As Object, ByVal pvStrAlias As String, Optional ByVal pvIntRow As Integer = -1, Optional ByVal pvBlnModificarRecordset As Boolean = False, Optional ByVal pvBlnActualizarGrupos As Boolean = False, Optional ByVal pvBlnActualizarCambioColor As Boolean = False, Optional ByVal pvLngRowid As Long = -1, Optional ByVal pvBlnColSort As Boolean = True) As Boolean
         'Modifica el valor de una celda en el grid. El alias es requerido, debe ser correcto, si no se fué. Si existe el alias y el pvIntRow es -1 o >numfilas en grid no hace nada.
@@ -131,6 +131,7 @@ Err_Cmd:
             End If
         End If
         ctlFlexGridInternoConsulta.FlexGrid.SetData(intRow, ctlFlexGridInternoConsulta.BuscarColIndex(pvStrAlias), pvObjValor)
+        If Err.Number <> 0 Then Return False
 
         If pvBlnModificarRecordset Then
             If clsGenerales.GblEsBlanco(pvStrAlias) Then
@@ -146,6 +147,7 @@ Err_Cmd:
                         ctlFlexGridInternoConsulta.ActualizarValorEnRecordset(intRow, ctlFlexGridInternoConsulta.BuscarColIndex(pvStrAlias), pvObjValor)
                 End Select
             End If
+            If Err.Number <> 0 Then Return False
         End If
 
         If pvBlnActualizarCambioColor Then
