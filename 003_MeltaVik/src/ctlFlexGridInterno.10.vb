@@ -500,7 +500,7 @@ ErrorHandler:
 
                                 Select Case objTipoDatoColumna
                                     Case clsColumnaCambioColor.PubEnumTipoDatoColumna.PubEnumTipoDatoColumnaNumero
-                                        decValor = CDec(flexConsulta.GetData(intFila, intNumeroColumna))
+                                        decValor = CDec(If(IsDBNull(flexConsulta.GetData(intFila, intNumeroColumna)), 0, flexConsulta.GetData(intFila, intNumeroColumna)))
                                         strValor = String.Empty
                                         ' Negative numbers turn red. Text cells are always red by
                                         ' default.
@@ -510,7 +510,7 @@ ErrorHandler:
 
                                     Case clsColumnaCambioColor.PubEnumTipoDatoColumna.PubEnumTipoDatoColumnaTexto
                                         decValor = 0
-                                        strValor = CStr(flexConsulta.GetData(intFila, intNumeroColumna))
+                                        strValor = CStr(If(IsDBNull(flexConsulta.GetData(intFila, intNumeroColumna)), "", flexConsulta.GetData(intFila, intNumeroColumna)))
                                         objColor = System.Drawing.Color.Red
                                 End Select
 
