@@ -105,7 +105,6 @@ Err_EncontrarValor:
 
         pubObjEstructuraConsulta.pubRecEstructura.Filter = strFiltroConsulta
         pubObjEstructuraConsulta.pubRecEstructura.AbsolutePosition = lngPosicionReal
-        pubObjEstructuraConsulta.pubRecEstructura.Filter = ""
         Exit Sub
 ' Errors are shown to the user, not raised. The restore above is then skipped.
 Err_BeforeSort:
