@@ -227,6 +227,7 @@ Partial Public Class ctlFlexGridInterno
                 End If
 
             End With
+            frm.Dispose()
         End If
         frm = Nothing
 
