@@ -312,9 +312,12 @@ DescError:
         ' Key code 67 is C, so Ctrl+C copies the current cell of the selected row.
         If e.Control = True And e.KeyCode = 67 Then
             Clipboard.Clear()
-            ' Clipboard.SetText throws on an empty or null value; the error is re-raised to the
-            ' caller after the clipboard has been cleared.
-            Clipboard.SetText(flexConsulta.GetData(flexConsulta.RowSel, flexConsulta.Col), TextDataFormat.Text)
+            ' Clipboard.SetText throws on an empty or null value, so such a cell only clears the
+            ' clipboard.
+            Dim objValor As Object = flexConsulta.GetData(flexConsulta.RowSel, flexConsulta.Col)
+            If Not IsDBNull(objValor) AndAlso CStr(objValor) <> "" Then
+                Clipboard.SetText(objValor, TextDataFormat.Text)
+            End If
         End If
 
         Exit Sub
