@@ -292,6 +292,7 @@ Partial Public Class ctlFlexGridInterno
 flexConsulta_BeforeValidateEdit_Error:
         pubObjEstructuraConsulta.pubRecEstructura.Filter = strFiltro
         pubObjEstructuraConsulta.pubRecEstructura.AbsolutePosition = lngRgstroActual
+        e.Cancel = True
         MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
