@@ -83,17 +83,24 @@ Partial Public Class ctlFlexGridInterno
 
                         Case ModFlexGrid.EnumTipoDato.EnumTipoDatoTasaEditable,
                             ModFlexGrid.EnumTipoDato.EnumTipoDatoMoneyEditable
-                            ' There is no DBNull check here, so an empty cell fails the
-                            ' Decimal conversion and goes to Err_Proc. The numeric branch
-                            ' below works the same way with Double.
-                            curValorActualizado = flexConsulta.GetData(e.Row, e.Col)
-                            ActualizarValorEnRecordset(e.Row, e.Col, curValorActualizado)
+                            ' A DBNull cell is passed on as DBNull, as in the branches above.
+                            ' The numeric branch below works the same way with Double.
+                            If IsDBNull(flexConsulta.GetData(e.Row, e.Col)) Then
+                                ActualizarValorEnRecordset(e.Row, e.Col, flexConsulta.GetData(e.Row, e.Col))
+                            Else
+                                curValorActualizado = flexConsulta.GetData(e.Row, e.Col)
+                                ActualizarValorEnRecordset(e.Row, e.Col, curValorActualizado)
+                            End If
                             RaiseEvent AfterEdit(flexConsulta.GetData(e.Row, BuscarColIndex(prvStrAliasColumnaRowid)), strAliasColumna, e.Row, e.Col, curValorActualizado)
 
                         Case ModFlexGrid.EnumTipoDato.EnumTipoDatoNumericoEditable,
                             ModFlexGrid.EnumTipoDato.EnumTipoDatoCantidadEditable
-                            dblValorActualizado = flexConsulta.GetData(e.Row, e.Col)
-                            ActualizarValorEnRecordset(e.Row, e.Col, dblValorActualizado)
+                            If IsDBNull(flexConsulta.GetData(e.Row, e.Col)) Then
+                                ActualizarValorEnRecordset(e.Row, e.Col, flexConsulta.GetData(e.Row, e.Col))
+                            Else
+                                dblValorActualizado = flexConsulta.GetData(e.Row, e.Col)
+                                ActualizarValorEnRecordset(e.Row, e.Col, dblValorActualizado)
+                            End If
                             RaiseEvent AfterEdit(flexConsulta.GetData(e.Row, BuscarColIndex(prvStrAliasColumnaRowid)), strAliasColumna, e.Row, e.Col, dblValorActualizado)
 
                     End Select
@@ -261,6 +268,7 @@ Err_Proc:
 
                     End If
                 End With
+                objGraphics.Dispose()
             End If
         End If
     End Sub
@@ -338,6 +346,7 @@ Err_Proc:
                 gGraphic = CreateGraphics()
                 ' Width is the header caption's measured width plus 20 pixels of padding.
                 curIncremento = gGraphic.MeasureString(flexConsulta.GetData(0, lngCol), Font).Width + 20
+                gGraphic.Dispose()
 
 
                 prvGroupInfo(lngPos).ctl.Width = curIncremento
@@ -363,8 +372,8 @@ Err_Proc:
     End Sub
 
     ''' <summary>
-    ''' Errors are ignored. Each call adds another filter marker label, and UpdateLayout calls
-    ''' this for every group each time it runs.
+    ''' Errors are ignored. Each call replaces the group's filter marker label, and UpdateLayout
+    ''' calls this for every group each time it runs.
     ''' </summary>
     Private Sub picGrupo_Paint(ByVal sender As Object)
 
@@ -381,10 +390,15 @@ Err_Proc:
             prvGroupInfo(objSender.Tag).ctl.Text = " " & pubObjEstructuraConsulta.CaptionDisplay(pubObjEstructuraConsulta.pubRecEstructura)
         End If
 
+        If prvGroupInfo(objSender.Tag).ctl.Controls.ContainsKey("lblMarcaFiltro") Then
+            prvGroupInfo(objSender.Tag).ctl.Controls("lblMarcaFiltro").Dispose()
+        End If
+
         ' Reads filtro from whatever structure record is current after the lookup above.
         If Not GblEsBlanco(pubObjEstructuraConsulta.pubRecEstructura.Fields("filtro").Value) Then
             Dim lblLabel As New Label
 
+            lblLabel.Name = "lblMarcaFiltro"
             lblLabel.AutoSize = False
             lblLabel.Width = 5
             lblLabel.Height = 5
@@ -399,6 +413,7 @@ Err_Proc:
 
         objSender = Nothing
 Err_Proc:
+        If objGraphics IsNot Nothing Then objGraphics.Dispose()
 
     End Sub
 
