@@ -45,6 +45,7 @@ Partial Public Class ctlFlexGridInterno
         Else
             intWidth = flexConsulta.Cols(intIndexCol).Width
         End If
+        g.Dispose()
 
         edtLabel.Name = "picGrupo" + prvIntNewCtl.ToString
         edtLabel.Tag = intIndex
@@ -221,6 +222,7 @@ Partial Public Class ctlFlexGridInterno
                     PruebaADD1(2) = CInt(sngLeft - (intRowHeight1 * 2 / 3))
                     PruebaADD1(3) = CInt(sngTop + 2 / 3 * intRowHeight1)
                     vEstadoDelGraficoLinea.Add(PruebaADD1)
+                    pnPen.Dispose()
                 End If
 
                 pnPen = New Pen(Color.Black, 1)
@@ -233,6 +235,8 @@ Partial Public Class ctlFlexGridInterno
                 vecEstadoDelGraficoSombra(3) = .Height - 1
                 ' Stored as {left, top, width - 1, height - 1}, matching the outline drawn above.
                 vEstadoDelGraficoSombra.Add(vecEstadoDelGraficoSombra)
+                pnPen.Dispose()
+                objGr.Dispose()
                 '==================================================================
             End With
         Next
@@ -495,6 +499,8 @@ Partial Public Class ctlFlexGridInterno
             Next
         End If
 Salir:
+        If Not pnPen Is Nothing Then pnPen.Dispose()
+        If Not objGr Is Nothing Then objGr.Dispose()
     End Sub
 
 
