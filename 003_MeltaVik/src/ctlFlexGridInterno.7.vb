@@ -189,9 +189,9 @@ Private Function SubTotales(Optional ByVal pvStrAliasColumna As String = "") As 
                 Dim intTotalFilas As Integer
                 Dim intFila As Integer
 
-                ' With a grand total, row 1 is the grand total node and gets no formula values.
+                ' With a grand total at the top, row 1 is the grand total node and gets no formula values.
                 ' Data starts at row 2.
-                intFilaInicio = IIf(pubObjEstructuraConsulta.pubInt_Ind_Gran_Total = 0, 1, 2)
+                intFilaInicio = IIf(pubObjEstructuraConsulta.pubInt_Ind_Gran_Total = 0 Or pubObjEstructuraConsulta.pubInt_Ind_PosicionTotal <> 0, 1, 2)
                 intTotalFilas = flexConsulta.Rows.Count() - 1
 
                 For intFila = intFilaInicio To intTotalFilas
@@ -388,7 +388,8 @@ Private Sub ConfigurarColumnas()
                 intCont = BuscarColIndex(.Fields("alias").GetValue)
 
                 If intCont = -1 Then
-                    Exit Sub
+                    .MoveNext()
+                    Continue Do
                 End If
 
                 intNuevoColIndex = .Fields("colindex").GetValue
@@ -477,10 +478,12 @@ Private Sub ConfigurarColumnas()
 
     End If
 
+    g.Dispose()
     Exit Sub
 
 GblClsBD_Err:
     ' The error is raised again with its number and description and an empty source.
+    g.Dispose()
     Err.Raise(Err.Number, "", Err.Description)
 
 End Sub
