@@ -113,8 +113,8 @@ Partial Public Class ctlFlexGridInterno
                 FormatoFilaFlexGrid(2, IIf(pubObjEstructuraConsulta.pubInt_Ind_PosicionTotal = 0, 1, flexConsulta.Rows.Count - 1), False, False, False)
             End If
 
-            ' With a grand total, row 1 is taken as the total row and the scan starts at row 2.
-            For lngRow = IIf(pubObjEstructuraConsulta.pubInt_Ind_Gran_Total <> 0, 2, 1) To flexConsulta.Rows.Count - 1
+            ' With a grand total at the top, row 1 is taken as the total row and the scan starts at row 2.
+            For lngRow = IIf(pubObjEstructuraConsulta.pubInt_Ind_Gran_Total <> 0 And pubObjEstructuraConsulta.pubInt_Ind_PosicionTotal = 0, 2, 1) To flexConsulta.Rows.Count - 1
                 With flexConsulta.Rows.Item(lngRow)
 
                     ' Only node rows, which are group headers, receive a title.
@@ -133,7 +133,7 @@ Partial Public Class ctlFlexGridInterno
 
         ' The parent column's alias is remembered as the title column, so the next call reads
         ' titles from the column they were just copied into.
-        prvStrAliasTituloGrupo = flexConsulta.Cols.Item(lngColIndexPadre).UserData
+        If (lngColIndexPadre <> -1) Then prvStrAliasTituloGrupo = flexConsulta.Cols.Item(lngColIndexPadre).UserData
 
     End Sub
 
@@ -318,6 +318,7 @@ Err:
 
         Dim lngColIndex As Integer
         Dim intRow As Integer
+        Dim lngUltimaColVisible As Integer
         Dim strLinea As String
         Dim strValor As String
 
@@ -355,6 +356,7 @@ Err:
         ' output.
         For lngColIndex = 1 To flexConsulta.Cols.Count - 1
             If flexConsulta.Cols(lngColIndex).Visible Then
+                lngUltimaColVisible = lngColIndex
                 If pubObjEstructuraConsulta.BuscarEstructura(flexConsulta.Cols.Item(lngColIndex).UserData) Then
                     If pubObjEstructuraConsulta.pubRecEstructura.Fields("ind_tipodato").Value = EnumTipoDato.EnumTipoDatoCadena Or pubObjEstructuraConsulta.pubRecEstructura.Fields("ind_tipodato").Value = EnumTipoDato.EnumTipoDatoCadenaEditable Then
                         colTextoCelda.Add(pubObjEstructuraConsulta.pubRecEstructura.Fields("ind_tipodato").Value, CStr(lngColIndex))
@@ -394,8 +396,8 @@ Err:
                                 strValor = """" & Replace(strValor, """", """""") & """"
                             End If
 
-                            ' The list separator is left off only after the grid's final column.
-                            If Not lngColIndex = flexConsulta.Cols.Count - 1 Then
+                            ' The list separator is left off only after the grid's last visible column.
+                            If Not lngColIndex = lngUltimaColVisible Then
                                 If Not ExisteObjetoEnColeccion(colTextoCelda, CStr(lngColIndex)) Then
                                     strLinea = strLinea & strValor & strSeparadorListas
                                 Else
