@@ -91,9 +91,11 @@ Partial Public Class ctlFlexGridInterno
                 End If
             Else
                 'para Par e Impar
-                .Rows(lngInicio).StyleDisplay.Font = strFont
-                .Rows(lngInicio).StyleDisplay.ForeColor = ColorTranslator.FromOle(pubObjEstructuraConsulta.pubColFormatoFlex(Index).ForeColor)
-                .Rows(lngInicio).StyleDisplay.BackColor = ColorTranslator.FromOle(pubObjEstructuraConsulta.pubColFormatoFlex(Index).Color)
+                For lngFila As Integer = lngInicio To lngFin
+                    .Rows(lngFila).StyleDisplay.Font = strFont
+                    .Rows(lngFila).StyleDisplay.ForeColor = ColorTranslator.FromOle(pubObjEstructuraConsulta.pubColFormatoFlex(Index).ForeColor)
+                    .Rows(lngFila).StyleDisplay.BackColor = ColorTranslator.FromOle(pubObjEstructuraConsulta.pubColFormatoFlex(Index).Color)
+                Next
             End If
         End With
     End Sub
@@ -212,7 +214,8 @@ Partial Public Class ctlFlexGridInterno
         If GblEsValidoRecordSet(recEstructura) Then
             recEstructura.MoveFirst()
             Do While Not recEstructura.EOF
-                flexConsulta.SetData(1, BuscarColIndex(recEstructura.Fields("alias").Value), CalcularFormula(recEstructura.Fields("formula_total").Value, 1))
+                Dim intFilaTotal As Integer = IIf(pubObjEstructuraConsulta.pubInt_Ind_PosicionTotal = 0, 1, flexConsulta.Rows.Count - 1)
+                flexConsulta.SetData(intFilaTotal, BuscarColIndex(recEstructura.Fields("alias").Value), CalcularFormula(recEstructura.Fields("formula_total").Value, intFilaTotal))
                 recEstructura.MoveNext()
             Loop
         End If
