@@ -62,7 +62,7 @@ Err_tool_ToolClick:
             Dim intIndexFila As Integer
             Select Case intNavegar
                 Case EnumNavegar.EnumNavegarPrimero
-                    Do
+                    Do While vlngIncremento < .Rows.Count
                         If .Rows(vlngIncremento).Index <> -1 Then
                             If .Rows(vlngIncremento).IsCollapsed Then
                                 vlngIncremento = vlngIncremento + 1
@@ -78,6 +78,9 @@ Err_tool_ToolClick:
                             Exit Do
                         End If
                     Loop
+                    If vlngIncremento >= .Rows.Count Then
+                        vlngIncremento = 0
+                    End If
                 Case EnumNavegar.EnumNavegarAnterior
                     ' Starts one row above the current row and walks up, stopping at row 0.
                     vlngIncremento = .Row - vlngIncremento
