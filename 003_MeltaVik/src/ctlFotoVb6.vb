@@ -155,6 +155,8 @@ ErrP:
 
         Exit Sub
 ErrP:
+        UnoEEGeneral.clsGenerales.GblIconDefaultExt()
+        MsgBox("No se pudo cargar la imagen: " & Err.Description, MsgBoxStyle.Exclamation, "- Msg:")
 
     End Sub
 
