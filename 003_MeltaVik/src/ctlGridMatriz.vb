@@ -30,6 +30,8 @@ Public Class ctlGridMatriz
     Private prvIntFilaActiva As Integer
     Private prvFntLetraItems As Font
     Private prvBlnMostrarScroll As Boolean = False
+    Private prvSngAlturaScroll As Single
+    Private prvIntAlturaAreaAjustada As Integer
 
 #End Region
 
@@ -77,8 +79,10 @@ Public Class ctlGridMatriz
             prvBlnMostrarScroll = Value
             '
             If prvBlnMostrarScroll = True Then
+                If pnlContenedorGeneral.RowStyles(1).Height = 0 Then pnlContenedorGeneral.RowStyles(1).Height = prvSngAlturaScroll
                 tblPnlScroll.Visible = True
             Else
+                If pnlContenedorGeneral.RowStyles(1).Height > 0 Then prvSngAlturaScroll = pnlContenedorGeneral.RowStyles(1).Height
                 pnlContenedorGeneral.RowStyles(1).Height = 0
                 tblPnlScroll.Visible = False
             End If
@@ -266,6 +270,8 @@ Public Class ctlGridMatriz
             Me.btnDown.Enabled = True
         End If
 
+        Return True
+
     End Function
 
     Public Sub LimpiarMatriz()
@@ -283,9 +289,12 @@ Public Class ctlGridMatriz
         ' The 2 pixels taken from each row leave room for each tile's 1-pixel top and bottom
         ' margin. With a 344-pixel area and 4 rows, rows are 84 pixels and the area becomes 336 so
         ' it holds whole rows. VisibilidadFilas must be above zero.
-        prvIntAlturaFilas = Math.Ceiling(pnlAreaVisible.Height / prvIntVisibilidadRows) - 2
+        If pnlAreaVisible.Height <> prvIntAlturaAreaAjustada Then
+            prvIntAlturaFilas = Math.Ceiling(pnlAreaVisible.Height / prvIntVisibilidadRows) - 2
+        End If
         tblPnlItems.Height = prvIntAlturaFilas
         pnlAreaVisible.Height = prvIntAlturaFilas * prvIntVisibilidadRows
+        prvIntAlturaAreaAjustada = pnlAreaVisible.Height
 
         btnDown.Enabled = False
         btnUp.Enabled = False
@@ -412,6 +421,7 @@ Public Class ctlGridMatriz
         If prvBlnMostrarScroll = True Then
             tblPnlScroll.Visible = True
         Else
+            If pnlContenedorGeneral.RowStyles(1).Height > 0 Then prvSngAlturaScroll = pnlContenedorGeneral.RowStyles(1).Height
             pnlContenedorGeneral.RowStyles(1).Height = 0
             tblPnlScroll.Visible = False
         End If
@@ -465,7 +475,7 @@ Public Class ctlGridMatriz
         ' A remaining count that is a multiple of the column count means the last row is now
         ' empty, so its height and row style are removed. With 3 columns, going from 4 tiles to 3
         ' drops the second row.
-        If (Me.tblPnlItems.Controls.Count Mod tblPnlItems.ColumnCount) = 0 Then
+        If (Me.tblPnlItems.Controls.Count Mod tblPnlItems.ColumnCount) = 0 And Me.tblPnlItems.Controls.Count > 0 Then
 
             Me.prvIntColumnaActiva = tblPnlItems.ColumnCount - 1
             Me.prvIntFilaActiva -= 1
