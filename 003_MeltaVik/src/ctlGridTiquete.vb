@@ -321,7 +321,7 @@ Public Class ctlGridTiquete
 
                 ' One wheel notch down (Delta -120) with 50-pixel rows gives 120 / 120 * 3 * 50 =
                 ' 150 pixels, three rows per notch.
-                intDesplazarY = CInt(((prvConsInt_WHEEL_DELTA / (e.Delta * -1)) * (3 * Me.prvintAltoFilas)))
+                intDesplazarY = CInt((((e.Delta * -1) / prvConsInt_WHEEL_DELTA) * (3 * Me.prvintAltoFilas)))
                 'asigna la distancia que falta para llegar a el final del todo
                 If ((Me.tplItems.Top + Me.tplItems.Height) - Me.pnlContenedor.Height) < intDesplazarY Then
                     intDesplazarY = Me.tplItems.Top + Me.tplItems.Height - Me.pnlContenedor.Height
@@ -333,7 +333,7 @@ Public Class ctlGridTiquete
 
 
             Else
-                intDesplazarY = CInt(((prvConsInt_WHEEL_DELTA / (e.Delta * 1)) * (3 * Me.prvintAltoFilas)))
+                intDesplazarY = CInt((((e.Delta * 1) / prvConsInt_WHEEL_DELTA) * (3 * Me.prvintAltoFilas)))
 
                 If Me.tplItems.Top < 0 Then
 
@@ -357,11 +357,17 @@ Public Class ctlGridTiquete
     ''' </summary>
     Public Sub EliminarUltimaFila()
 
+        Dim objItem As ctlItemTiquete = CType(tplItems.Controls(tplItems.Controls.Count - 1), ctlItemTiquete)
         tplItems.Controls.RemoveAt(tplItems.Controls.Count - 1)
-        Me.tplItems.RowStyles.RemoveAt(Me.tplItems.RowStyles.Count - 1)
+        RemoveHandler objItem.TeclaPress, AddressOf navegacionFilas
+        RemoveHandler objItem.KeyUp, AddressOf ctlGridTiquete_KeyUp
+        objItem.Dispose()
+        If tplItems.Controls.Count > 0 Then
+            Me.tplItems.RowStyles.RemoveAt(Me.tplItems.RowStyles.Count - 1)
 
-        Me.tplItems.RowCount -= 1
-        Me.tplItems.Height -= Me.prvintAltoFilas
+            Me.tplItems.RowCount -= 1
+            Me.tplItems.Height -= Me.prvintAltoFilas
+        End If
 
         _prvArrItems.RemoveAt(_prvArrItems.Count - 1)
         moverultimaFila()
@@ -397,8 +403,16 @@ Public Class ctlGridTiquete
 
     End Sub
     Public Sub LimpiarGridTiquete()
+        For Each objItem As ctlItemTiquete In _prvArrItems
+            RemoveHandler objItem.TeclaPress, AddressOf navegacionFilas
+            RemoveHandler objItem.KeyUp, AddressOf ctlGridTiquete_KeyUp
+            objItem.Dispose()
+        Next
         tplItems.Controls.Clear()
         _prvArrItems.Clear()
+        Me.tplItems.Height = Me.prvintAltoFilas
+        Me.tplItems.Top = 0
+        prvBlnUltimaFinal = False
         tplItems.RowStyles.Clear()
         tplItems.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, Me.prvintAltoFilas))
         tplItems.RowCount = 1
