@@ -70,6 +70,8 @@ Public Class ctlGridView
     End Sub
 
     Public Sub SetDatasource(ByVal pvStrColumnaLLave As String, ByVal pvRstDatos As clsRecordset, Optional ByVal pvBlnLimpiarView As Boolean = True)
+        ' Set before binding, so any focus change raised while binding uses the new key column.
+        pubStrColumnaLlave = pvStrColumnaLLave
         Limpiar()
         If Not pvRstDatos Is Nothing AndAlso Not pvRstDatos.pubObjDtTabla Is Nothing Then
             prvRstDataSource = pvRstDatos
@@ -80,9 +82,6 @@ Public Class ctlGridView
             DirectCast(MainView, TileView).Columns.Clear()
         End If
         moverInicio()
-        ' Set after moverInicio, so any focus change raised there still uses the previous key
-        ' column; MoveFirst then resets the position anyway.
-        pubStrColumnaLlave = pvStrColumnaLLave
     End Sub
 
     Private Sub DatasourceToLower()
@@ -139,7 +138,7 @@ Public Class ctlGridView
                 If Not clsGenerales.GblEsBlanco(pubStrColumnaLlave) Then
                     If Not prvRstDataSource Is Nothing AndAlso e.Item.RowHandle >= 0 Then
                         If (e.Item.RowHandle >= 0 And Not IsDBNull(DirectCast(MainView, ColumnView).GetDataRow(e.Item.RowHandle)(pubStrColumnaLlave))) Then
-                            pvSerPosicion = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & DirectCast(MainView, ColumnView).GetDataRow(e.Item.RowHandle)(pubStrColumnaLlave) & "'", 0, clsRecordset.SearchDirectionEnum.searchDown, clsRecordset.pubEnumStart.StartFromStart)
+                            pvSerPosicion = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & CStr(DirectCast(MainView, ColumnView).GetDataRow(e.Item.RowHandle)(pubStrColumnaLlave)).Replace("'", "''") & "'", 0, clsRecordset.SearchDirectionEnum.searchDown, clsRecordset.pubEnumStart.StartFromStart)
                             prvRstDataSource.AbsolutePosition = pvSerPosicion
                         End If
                     End If
@@ -163,7 +162,7 @@ Public Class ctlGridView
             If Not clsGenerales.GblEsBlanco(pubStrColumnaLlave) Then
                 If Not prvRstDataSource Is Nothing AndAlso e.FocusedRowHandle >= 0 Then
                     If (e.FocusedRowHandle >= 0 And Not IsDBNull(DirectCast(MainView, ColumnView).GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave))) Then
-                        pvSerPosicion = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & DirectCast(MainView, ColumnView).GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave) & "'", 0, clsRecordset.SearchDirectionEnum.searchDown, clsRecordset.pubEnumStart.StartFromStart)
+                        pvSerPosicion = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & CStr(DirectCast(MainView, ColumnView).GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave)).Replace("'", "''") & "'", 0, clsRecordset.SearchDirectionEnum.searchDown, clsRecordset.pubEnumStart.StartFromStart)
                         prvRstDataSource.AbsolutePosition = pvSerPosicion
                     End If
                 End If
