@@ -736,6 +736,7 @@ L0:
                     prvBlnEditarCombo = blnVEditarCombo
                 Else
                     RaiseEvent Salvar()
+                    prvBlnEditarCombo = blnVEditarCombo
                 End If
 
             Else
@@ -746,6 +747,12 @@ L0:
                     cboReporte.Text = strNombreReporte
                 End If
                 RaiseEvent Salvar()
+                If (blnForzarSalvar) Then
+                    If (Not prvBlnSalvarValido) Then
+                        cboReporte.Text = strVUltimoReporte
+                    End If
+                    prvBlnEditarCombo = blnVEditarCombo
+                End If
             End If
 
             ' Passing 1 keeps the current mode after refilling.
