@@ -197,9 +197,13 @@ Public Class ctlItemMatriz
 
     Public WriteOnly Property DatoComplemento As String
         Set(value As String)
-            ' The brackets are always added, so the label is never blank afterwards. Even an empty
-            ' value gets the 25-pixel complement row.
-            Me.lblComplemento.Text = "(" & value & ")"
+            ' The brackets are added only to a non-blank value. A blank value clears the label and
+            ' collapses the complement row.
+            If GblEsBlanco(value) Then
+                Me.lblComplemento.Text = String.Empty
+            Else
+                Me.lblComplemento.Text = "(" & value & ")"
+            End If
             Me.MostrarDatoComplementario()
         End Set
     End Property
@@ -230,9 +234,9 @@ Public Class ctlItemMatriz
             Me.tlpContenedor.RowCount = 2
             Me.tlpContenedor.ColumnCount = 2
 
-            ' Each side is recomputed from the other one, e.g. 150x150 becomes 75 wide and 225
-            ' tall.
-            Me.Size = New Size(CInt(Me.Size.Height / 2), CInt(Me.Size.Width * 1.5))
+            ' The width grows by half and the height is halved, e.g. 150x150 becomes 225 wide and
+            ' 75 tall.
+            Me.Size = New Size(CInt(Me.Size.Width * 1.5), CInt(Me.Size.Height / 2))
 
             tlpContenedor.SetColumn(imgIcono, 0)
             tlpContenedor.SetRow(imgIcono, 0)
@@ -266,12 +270,13 @@ Public Class ctlItemMatriz
             tlpContenedor.RowCount = 3
             tlpContenedor.ColumnCount = 1
 
-            ' Each side is recomputed from the other one, e.g. 75x225 becomes 450 wide and 50
+            ' The horizontal resize is undone, e.g. 225x75 becomes 150 wide and 150
             ' tall.
-            Me.Size = New Size(Me.Size.Height * 2, CInt(Me.Size.Width / 1.5))
+            Me.Size = New Size(CInt(Me.Size.Width / 1.5), Me.Size.Height * 2)
 
             tlpContenedor.SetRow(imgIcono, 0)
             tlpContenedor.SetColumn(imgIcono, 0)
+            tlpContenedor.SetRowSpan(imgIcono, 1)
 
             tlpContenedor.SetRow(lblTitulo, 1)
             tlpContenedor.SetColumn(lblTitulo, 0)
