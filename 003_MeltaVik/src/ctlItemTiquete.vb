@@ -148,7 +148,7 @@ Public Class ctlItemTiquete
 
         Dim pvSIndiceTamano As Size
         'Cuando la longitud del texto excede lo que se puede mostrar dentro de la columna se reduce la fuente
-        Using grafico As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+        Using bmpMedida As New Bitmap(1, 1), grafico As Graphics = Graphics.FromImage(bmpMedida)
 
             pvSIndiceTamano = TextRenderer.MeasureText(Me.lblDescripcion.Text, Me.lblDescripcion.Font)
 
