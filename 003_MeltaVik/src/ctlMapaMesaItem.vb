@@ -219,9 +219,10 @@ Public Class ctlMapaMesaItem
     Private Sub ctlMapaMesaItem_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Disabled tables get a translucent black wash; their children get a lighter white one.
         If Not Me.Enabled And Tipo = prvEnumTipo.Mesa Then
-            Dim mySolidBrush As New SolidBrush(Color.FromArgb(92, 0, 0, 0))
+            Using mySolidBrush As New SolidBrush(Color.FromArgb(92, 0, 0, 0))
 
-            e.Graphics.FillRectangle(mySolidBrush, e.ClipRectangle)
+                e.Graphics.FillRectangle(mySolidBrush, e.ClipRectangle)
+            End Using
         End If
         If Me.Focused Then ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, Color.Black, ButtonBorderStyle.Solid)
     End Sub
@@ -229,8 +230,9 @@ Public Class ctlMapaMesaItem
     Private Sub imgIcono_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles imgIcono.Paint, pnlCheck.Paint, lblEtiqueta.Paint, lblStatus.Paint
         If Not Me.Enabled And Tipo = prvEnumTipo.Mesa
 
-            Dim mySolidBrush As New SolidBrush(Color.FromArgb(192, 255, 255, 255))
-            e.Graphics.FillRectangle(mySolidBrush, e.ClipRectangle)
+            Using mySolidBrush As New SolidBrush(Color.FromArgb(192, 255, 255, 255))
+                e.Graphics.FillRectangle(mySolidBrush, e.ClipRectangle)
+            End Using
 
         End If
     End Sub
