@@ -107,6 +107,7 @@ Public Class ctlMapaMesas
             Return prvRstDatasourceExt
         End Get
         Set(ByVal value As clsRecordset)
+            If Not prvRstDatasourceExt Is Nothing Then RemoveHandler prvRstDatasourceExt.RecordAdded, AddressOf ItemAdicionado
             prvRstDatasourceExt = value
             CrearBotones()
         End Set
@@ -201,6 +202,9 @@ Public Class ctlMapaMesas
             If Not prvLstBotones Is Nothing Then
                 For vinti As Short = 0 To prvLstBotones.Count - 1
                     DescontrolarBoton(prvLstBotones(vinti))
+                    Dim vlocFntItem As Font = prvLstBotones(vinti).Font
+                    prvLstBotones(vinti).Dispose()
+                    vlocFntItem.Dispose()
                 Next
 
                 prvLstBotones.Clear()
@@ -557,7 +561,7 @@ Public Class ctlMapaMesas
             ' The minimum size is enforced again before saving, in case the control ended smaller.
             vlocIntAlto = IIf(pvCtlControl.Size.Height < 40, 40, pvCtlControl.Size.Height)
             vlocIntAncho = IIf(pvCtlControl.Size.Width < 50, 50, pvCtlControl.Size.Width)
-            AjustarValoresDataSource(pvCtlControl.Location.X, pvCtlControl.Location.Y, vlocIntAlto, vlocIntAncho, pvCtlControl.Tag)
+            If prvBlnAjustarTamanio Or prvBlnMovimiento Then AjustarValoresDataSource(pvCtlControl.Location.X, pvCtlControl.Location.Y, vlocIntAlto, vlocIntAncho, pvCtlControl.Tag)
 
             ' DoEdit fires after a drag or resize, or on a right-button release.
             If prvBlnAjustarTamanio Or prvBlnMovimiento Or e.Button = MouseButtons.Right Then RaiseEvent DoEdit(pvCtlControl)
