@@ -519,10 +519,10 @@ Public Class ctlPrint
                 ' 2.54 / 2 = 25.4, gives 80.85mm.
                 lngPos = (CDbl(printDocument.PageLayout.PageSettings.Width.Value) / 2 * 25 - (((pObjRender.TextLength) * 2.54) / 2))
                 pObjRender.X = lngPos.ToString & "mm"
-                ' Y was already set to prvAcumY above, so centred text lands at twice the cursor,
-                ' and the cursor then moves 8mm past it. From prvAcumY 2, the text sits at 4mm and
-                ' the cursor becomes 12.
-                pObjRender.Y = (pObjRender.Y.Value + prvAcumY) & "mm"
+                ' Y was already set to prvAcumY above, so centred text lands at the cursor,
+                ' and the cursor then moves 8mm past it. From prvAcumY 2, the text sits at 2mm and
+                ' the cursor becomes 10.
+                pObjRender.Y = prvAcumY & "mm"
                 prvAcumY = CDbl(pObjRender.Y.Value + 8)
 
             Case TextAlignSettings.taLeftTop
@@ -551,9 +551,10 @@ Public Class ctlPrint
 
     Public Function TextWidth(ByVal pText As String)
         ' Returns pixels measured with a fixed 9pt font, independent of FontName and FontSize.
-        Dim xFont As New System.Drawing.Font("Ms Sans Serif", 9, FontStyle.Regular)
+        Using xFont As New System.Drawing.Font("Ms Sans Serif", 9, FontStyle.Regular)
 
-        TextWidth = TextRenderer.MeasureText(pText, xFont).Width
+            TextWidth = TextRenderer.MeasureText(pText, xFont).Width
+        End Using
 
     End Function
     Public Sub StartDoc()
@@ -592,10 +593,10 @@ Public Class ctlPrint
 
         ' The padding count is lngTextHeight minus 2.54 per footer character, rounded by CInt.
         ' With a 20-character footer in portrait it is 140 - 50.8 = 89.2, so 89 spaces come before
-        ' the page tag. Once the count is negative, PadLeft throws ArgumentOutOfRangeException.
-        ' That happens from 56 footer characters in portrait and from 85 in landscape. [PageNo]
+        ' the page tag. A negative count is raised to zero, which leaves the three base spaces.
+        ' [PageNo]
         ' and [PageCount] are text tags that the C1 document fills in on each page.
-        prvRenderPar2.Text = vbCr & prvFooter & strRelleno2.PadLeft(CInt(lngTextHeight - (prvFooter.Length * 2.54)), CChar(strRelleno2)) & "Pág. [PageNo]/[PageCount]"
+        prvRenderPar2.Text = vbCr & prvFooter & strRelleno2.PadLeft(CInt(Math.Max(0.0, lngTextHeight - (prvFooter.Length * 2.54))), CChar(strRelleno2)) & "Pág. [PageNo]/[PageCount]"
         prvRenderPar2.X = "25mm"
 
         prvObjRenderText.Children.Add(prvRenderPar)
@@ -616,11 +617,11 @@ Public Class ctlPrint
         Next
 
         If prvBlnDrawImage Then
-            ' The image goes 10mm below the cursor, and the cursor then moves by the image height
-            ' only. With prvAcumY 14 and a 50mm picture, the image starts at 24mm and the cursor
-            ' becomes 64.
+            ' The image goes 10mm below the cursor, and the cursor then moves to the image
+            ' bottom. With prvAcumY 14 and a 50mm picture, the image starts at 24mm and the cursor
+            ' becomes 74.
             printDocument.RenderDirect("25mm", CStr(prvAcumY + 10) & "mm", prvRenderImage)
-            prvAcumY = prvAcumY + prvRenderImage.Height.Value
+            prvAcumY = prvAcumY + 10 + prvRenderImage.Height.Value
         End If
 
         ' Prints the grid last set through RenderControl, 5mm below the cursor and 10mm from the
@@ -716,6 +717,7 @@ Public Class ctlPrint
         Else
 
             ' No dialog: prints with the document's current settings and this page range.
+            prtSettings.PrintRange = PrintRange.SomePages
             printDocument.Print(prtSettings)
         End If
 
