@@ -87,6 +87,8 @@ Partial Public Class ctlTecladoAlfabetico
         ' 777 ms is the delay before repeating; 77 ms (next line) is the interval between repeats.
         prvTmrControlEsperaTecla = New Timers.Timer(777)
         prvTmrControlRepeticionTecla = New Timers.Timer(77)
+        prvTmrControlEsperaTecla.SynchronizingObject = Me
+        prvTmrControlRepeticionTecla.SynchronizingObject = Me
 
         For Each lblTeclaSimbolo As Control In tlpSimbolos.Controls
             ' Only labels with a Tag are keys. The Tag must convert to pubEnumTeclasDisponibles,
@@ -153,7 +155,7 @@ Partial Public Class ctlTecladoAlfabetico
                 ' The interval must match the one set in New. Assigning the WithEvents field
                 ' rewires the Handles clause to the new timer.
                 If prvTmrControlEsperaTecla Is Nothing Then
-                    prvTmrControlEsperaTecla = New Timer(777)
+                    prvTmrControlEsperaTecla = New Timer(777) With {.SynchronizingObject = Me}
                 End If
                 prvTmrControlEsperaTecla.Enabled = True
             End If
@@ -174,12 +176,15 @@ Partial Public Class ctlTecladoAlfabetico
     ''' </summary>
     Private Sub prvTmrControlEsperaTecla_Elapsed(sender As Object, e As EventArgs) Handles prvTmrControlEsperaTecla.Elapsed
 
+        ' A tick queued before the key was released finds this timer already stopped.
+        If Not prvTmrControlEsperaTecla.Enabled Then Exit Sub
+
         ' Disabling this timer makes the delay fire once. Otherwise AutoReset would restart the
         ' repeat timer every 777 ms.
         prvTmrControlEsperaTecla.Enabled = False
 
         If prvTmrControlRepeticionTecla Is Nothing Then
-            prvTmrControlRepeticionTecla = New Timer(77)
+            prvTmrControlRepeticionTecla = New Timer(77) With {.SynchronizingObject = Me}
         End If
 
         prvTmrControlRepeticionTecla.Enabled = True
@@ -187,8 +192,7 @@ Partial Public Class ctlTecladoAlfabetico
     End Sub
 
     ''' <summary>
-    ''' Neither timer gets a SynchronizingObject, so Elapsed runs on a thread-pool thread, not the
-    ''' UI thread.
+    ''' Both timers use this control as SynchronizingObject, so Elapsed runs on the UI thread.
     ''' </summary>
     Private Sub prvTmrControlRepeticionTecla_Elapsed(sender As Object, e As EventArgs) Handles prvTmrControlRepeticionTecla.Elapsed
 
