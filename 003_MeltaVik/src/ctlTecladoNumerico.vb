@@ -40,6 +40,8 @@ Public Class ctlTecladoNumerico
         ' it acts 10 times (at 0, 854, 931 … 1470 ms).
         prvTmrControlEsperaTecla = New Timers.Timer(777)
         prvTmrControlRepeticionTecla = New Timers.Timer(77)
+        prvTmrControlEsperaTecla.SynchronizingObject = Me
+        prvTmrControlRepeticionTecla.SynchronizingObject = Me
         ' Every key in the panel shares these handlers. MouseUp on any key stops both timers.
         For Each pvObjControl As Control In UnoeeTableLayoutPanelPrincipal.Controls
             AddHandler pvObjControl.MouseDown, AddressOf OprimirTecla
@@ -123,9 +125,10 @@ Public Class ctlTecladoNumerico
     Private Sub prvTmrControlEsperaTecla_Elapsed(sender As Object, e As EventArgs) Handles prvTmrControlEsperaTecla.Elapsed
         ' The wait timer fires once and stops itself, leaving only the repeat timer running until
         ' MouseUp.
+        If Not prvTmrControlEsperaTecla.Enabled Then Return
         prvTmrControlEsperaTecla.Enabled = False
         If prvTmrControlRepeticionTecla Is Nothing Then
-            prvTmrControlRepeticionTecla = New Timers.Timer(77)
+            prvTmrControlRepeticionTecla = New Timers.Timer(77) With {.SynchronizingObject = Me}
         End If
         prvTmrControlRepeticionTecla.Enabled = True
     End Sub
