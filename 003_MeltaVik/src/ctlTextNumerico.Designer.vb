@@ -9,6 +9,9 @@ Partial Class ctlTextNumerico
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing AndAlso ToolTipCtlTextNumerico IsNot Nothing Then
+                ToolTipCtlTextNumerico.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try
