@@ -44,7 +44,7 @@ Partial Public Class ctlTextNumerico
         ' Boolean default of False.
         Enabled = True
 
-        Font = New AmbientProperties().Font
+        Font = txtNumerico.Font
 
         BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Text = ""
@@ -61,7 +61,7 @@ Partial Public Class ctlTextNumerico
             Tag = IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(ByVal vNewValue As Object)
-            MyBase.Tag = CType(vNewValue, String)
+            MyBase.Tag = vNewValue
         End Set
     End Property
     Public Shadows Property BackColor() As System.Drawing.Color
