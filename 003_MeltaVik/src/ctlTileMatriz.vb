@@ -68,7 +68,7 @@ Partial Public Class ctlTileMatriz
         If prvRstDataSource IsNot Nothing AndAlso e.FocusedRowHandle >= 0 AndAlso (e.FocusedRowHandle >= 0 And Not IsDBNull(TileView1.GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave))) Then
             ' The search runs forward from the first record, so the first matching key wins; keys
             ' are expected to be unique.
-            intRegActual = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & TileView1.GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave) & "'", 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
+            intRegActual = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & CStr(TileView1.GetDataRow(e.FocusedRowHandle)(pubStrColumnaLlave)).Replace("'", "''") & "'", 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
             prvRstDataSource.AbsolutePosition = intRegActual
         End If
     End Sub
