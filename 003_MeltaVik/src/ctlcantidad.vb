@@ -72,7 +72,7 @@ Public Class ctlCantidad
         prvObjBackColor = tdbn.BackColor
         prvObjForeColor = tdbn.ForeColor
         ' Without this the Font getter would return Nothing, since it reads only prvObjFont.
-        Me.Font = New System.Windows.Forms.AmbientProperties().Font
+        Me.Font = tdbn.Font
         Me.Appearance = System.Windows.Forms.BorderStyle.Fixed3D
         Call LocaleInfo(tdbn)
         tdbn.Increment = 0
@@ -371,6 +371,7 @@ Err:
     End Sub
     Private Sub Tdbn_GotFocus(ByVal sender As System.Object, ByVal eventArgs As System.EventArgs)
         ParentForm.BringToFront()
+        RaiseEvent GotFocus(Me, eventArgs)
     End Sub
     Private Sub Tdbn_Leave(ByVal sender As Object, ByVal eventArgs As System.EventArgs)
         Dim RestoreDot As Boolean
@@ -405,10 +406,10 @@ Err:
     Private Sub tdbn_DropDownClosed(sender As Object, e As C1.Win.C1Input.DropDownClosedEventArgs)
         ' TopMost is held only while the drop-down is open. Closing it always sets False, whatever
         ' the form had before.
-        Me.ParentForm.TopMost = False
+        If Me.ParentForm IsNot Nothing Then Me.ParentForm.TopMost = False
     End Sub
 
     Private Sub tdbn_DropDownOpened(sender As Object, e As System.EventArgs)
-        Me.ParentForm.TopMost = True
+        If Me.ParentForm IsNot Nothing Then Me.ParentForm.TopMost = True
     End Sub
 End Class
