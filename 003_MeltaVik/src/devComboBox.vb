@@ -49,9 +49,27 @@ Public Class devComboBox
             End If
         End Get
         Set(ByVal value As Object)
-            ' The setter selects by displayed item. Passing a ValueMember value selects a row only
-            ' if an item with that value exists.
-            SelectedItem = value
+            ' The setter selects the row whose ValueMember value matches; without a valid table it
+            ' selects by displayed item.
+            If clsGenerales.GblEsValidoDataTable(prvDataSource) Then
+                Dim intI As Integer
+                Dim intIndice As Integer = -1
+                For intI = 0 To prvDataSource.Rows.Count - 1
+                    Dim objValor As Object
+                    If Not clsGenerales.GblEsBlanco(prvStrValueMember) Then
+                        objValor = prvDataSource.Rows(intI)(prvStrValueMember)
+                    Else
+                        objValor = prvDataSource.Rows(intI)(0)
+                    End If
+                    If Object.Equals(objValor, value) Then
+                        intIndice = intI
+                        Exit For
+                    End If
+                Next
+                SelectedIndex = intIndice
+            Else
+                SelectedItem = value
+            End If
         End Set
     End Property
 
@@ -109,10 +127,9 @@ Public Class devComboBox
     End Property
 
     Private Sub ConstruirItems()
-        ' When the table fails the check, the current items are not cleared and the list keeps its
-        ' previous contents.
+        ' When the table fails the check, the current items are cleared and the list stays empty.
+        Properties.Items.Clear()
         If clsGenerales.GblEsValidoDataTable(prvDataSource) Then
-            Properties.Items.Clear()
             ' The Short counter limits the table to 32,768 rows. A larger table raises
             ' OverflowException.
             Dim shtIntI As Short
