@@ -21,7 +21,12 @@ Public Class devTileControl
         ' Applies the colors again whenever the application theme changes, so tiles follow the new
         ' skin.
         AddHandler DevExpress.LookAndFeel.UserLookAndFeel.Default.StyleChanged, AddressOf Me.EstiloCambiado
+        AddHandler Me.Disposed, AddressOf Me.ControlLiberado
 
+    End Sub
+
+    Private Sub ControlLiberado(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler DevExpress.LookAndFeel.UserLookAndFeel.Default.StyleChanged, AddressOf Me.EstiloCambiado
     End Sub
 
     Private Sub EstiloCambiado(ByVal sender As Object, ByVal e As EventArgs)
