@@ -49,9 +49,12 @@ Public Class frmConsulta
         strDescripcion = String.Empty
 
         ' System.Timers.Timer raises Elapsed on a thread-pool thread unless a SynchronizingObject
-        ' is set, so controladorTimer runs off the UI thread. It only clears the search buffer and
-        ' beeps.
+        ' is set. The form is set as that object, so controladorTimer runs on the UI thread. It
+        ' only clears the search buffer and beeps. It fires once per start, so it also stops
+        ' when the form is gone before it fires.
         prvTmrTiempoBusq = New System.Timers.Timer(3000)
+        prvTmrTiempoBusq.SynchronizingObject = Me
+        prvTmrTiempoBusq.AutoReset = False
         AddHandler prvTmrTiempoBusq.Elapsed, AddressOf controladorTimer
 
         Me.GridView1.OptionsBehavior.KeepFocusedRowOnUpdate = False
@@ -294,7 +297,7 @@ salir:
             Case prvEnumTipoBusqueda.Texto
                 lgnCriterio = Len(pvStrCriterio)
                 For i As Integer = 0 To Me.GridView1.RowCount - 1
-                    strTextoCelda = CStr(Me.GridView1.GetRowCellValue(i, Me.prvstrColumnaDef))
+                    strTextoCelda = Convert.ToString(Me.GridView1.GetRowCellValue(i, Me.prvstrColumnaDef))
                     ' Each cell is cut to the length of the buffer, so this is a case-insensitive
                     ' prefix match. For example, "ab" matches "Abcd".
                     strTextoCelda = Microsoft.VisualBasic.Left(strTextoCelda, lgnCriterio)
