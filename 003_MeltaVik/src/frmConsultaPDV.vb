@@ -34,9 +34,12 @@ Public Class frmConsultaPDV
         strTag = String.Empty
         strCodigo = String.Empty
         strDescripcion = String.Empty
-        ' No SynchronizingObject is set, so Elapsed is raised on a thread-pool thread and
-        ' controladorTimer must not touch controls.
+        ' SynchronizingObject is the form, so Elapsed is raised on the UI thread, in turn with
+        ' the key handler. It fires once per start, so it also stops when the form is gone
+        ' before it fires.
         prvTmrTiempoBusq = New Timers.Timer(2000) '2 segundos
+        prvTmrTiempoBusq.SynchronizingObject = Me
+        prvTmrTiempoBusq.AutoReset = False
         AddHandler prvTmrTiempoBusq.Elapsed, AddressOf controladorTimer
 
     End Sub
@@ -202,7 +205,7 @@ L0:
             Case prvEnumTipoBusqueda.Texto
                 pvIntLongitud = Len(pvStrCriterio)
                 For intIndFila = 0 To grdConsulta.Rows.Count - 1
-                    pvStrCadena = CStr(grdConsulta.Rows(intIndFila).Cells(prvstrColumnaDef).Value)
+                    pvStrCadena = Convert.ToString(grdConsulta.Rows(intIndFila).Cells(prvstrColumnaDef).Value)
                     ' The match is a case-insensitive prefix test. Values shorter than the prefix
                     ' keep their full text and so never match.
                     If Len(pvStrCadena) >= pvIntLongitud Then
