@@ -91,8 +91,8 @@ hayerror:
                 Case DbType.VarNumeric, DbType.VarNumeric, DbType.Int16, DbType.Int32, DbType.Int64, DbType.Decimal, DbType.Double
 
                     ' Numeric columns are filtered with a comparison; typing 1 then 2 on a column
-                    ' named codigo builds "codigo > 12".
-                    strBuscar = strColumnaDef & " > " & strBusca & ""
+                    ' named codigo builds "codigo >= 12".
+                    strBuscar = strColumnaDef & " >= " & strBusca & ""
                     lngPos = AdoRecordset.Find(strBuscar, 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
                     If lngPos > 0 Then lngPos = (lngPos - 1)
 
