@@ -287,9 +287,8 @@ err:
                 intLong = Len(pvStrCriterio)
 
                 For intContador = 0 To TDBGrid.Rows.Count - 1
-                    ' CStr throws on a DBNull cell, which ends the whole search through the
-                    ' caller's handler.
-                    strCadena = CStr(TDBGrid.Rows(intContador).Cells(prvStrColumnaDef).Value)
+                    ' A DBNull cell is read as an empty string.
+                    strCadena = If(IsDBNull(TDBGrid.Rows(intContador).Cells(prvStrColumnaDef).Value), String.Empty, CStr(TDBGrid.Rows(intContador).Cells(prvStrColumnaDef).Value))
                     ' Cell values are cut to the criterion's length so this is a prefix match. A
                     ' value shorter than the criterion can never match.
                     If strCadena.Length > intLong Then
@@ -322,7 +321,7 @@ err:
     End Sub
 
     ''' <summary>
-    ''' With no SynchronizingObject this runs on a thread-pool thread. Disabling the timer makes the
+    ''' SynchronizingObject is the form, so this runs on the UI thread. Disabling the timer makes the
     ''' 2000 ms window fire once per enable.
     ''' </summary>
     Private Sub prvTimer_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles prvTimer.Elapsed
@@ -334,6 +333,7 @@ err:
         MyBase.New()
         InitializeComponent()
         prvTimer = New Timers.Timer(2000)
+        prvTimer.SynchronizingObject = Me
     End Sub
 
     Private Sub TDBGrid_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles TDBGrid.ColumnHeaderMouseClick

@@ -170,7 +170,7 @@ Public Class EntidadesTests
         Assert.Equal("A1", ctl.ID) : Assert.True(frm.Enabled)
         frm.Close()
     End Sub
-    ' Job 12 (issue 13): the dialog's timer (Elapsed, off the UI thread) empties the type-ahead
+    ' Job 12 (issue 13): the dialog's timer (Elapsed, on the UI thread) empties the type-ahead
     ' buffers 2 s after a key; Escape cancels and leaves the control as it was.
     <Fact>
     Public Sub EntidadEstandar_ElTemporizadorVaciaLaBusquedaYEscapeCancela()
@@ -185,7 +185,8 @@ Public Class EntidadesTests
                                                      Dim grd = DirectCast(f.Controls.Find("TDBGrid", True)(0), DataGridView)
                                                      Teclas(grd, Keys.B)
                                                      fldBusca.SetValue(Nothing, "X")
-                                                     Threading.Thread.Sleep(2500)
+                                                     Dim dtmHasta = Now.AddMilliseconds(2500)
+                                                     Do While Now < dtmHasta : Eventos() : Threading.Thread.Sleep(10) : Loop
                                                      Teclas(grd, Keys.C)
                                                      intFila = grd.CurrentCell.RowIndex
                                                      Teclas(grd, Keys.Escape)
