@@ -11,7 +11,7 @@ Public Class frmEntidadFuncBuscar
             clsGenerales.GblIconWaitExt()
             LeerYLlenarForma()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The default cursor is restored even if loading fails.
             clsGenerales.GblIconDefaultExt()
@@ -39,10 +39,11 @@ Public Class frmEntidadFuncBuscar
         If Not String.IsNullOrEmpty(txtBuscarFunc.Text.Trim) Then
             For Each dtgRow As DataGridViewRow In grdFuncionarios.Rows
                 ' The match is a case-insensitive substring test, and the first matching row wins.
-                If CStr(dtgRow.Cells(prvIntIndexCol_nombre_tercero).Value).ToLower.Contains(txtBuscarFunc.Text.ToLower) Then
+                If Not IsDBNull(dtgRow.Cells(prvIntIndexCol_nombre_tercero).Value) AndAlso CStr(dtgRow.Cells(prvIntIndexCol_nombre_tercero).Value).ToLower.Contains(txtBuscarFunc.Text.ToLower) Then
+                    grdFuncionarios.CurrentCell = dtgRow.Cells(prvIntIndexCol_nombre_tercero)
                     grdFuncionarios.Rows(dtgRow.Index).Selected = True
                     grdFuncionarios.FirstDisplayedScrollingRowIndex = dtgRow.Index
-                    ' Only the search sets this row, and Aceptar relies on it.
+                    ' The search also makes this row the current one, which Aceptar reads.
                     prvRowDataGrid = dtgRow
                     Exit For
                 End If
@@ -52,6 +53,7 @@ Public Class frmEntidadFuncBuscar
     End Sub
 
     Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
+        If grdFuncionarios.CurrentRow IsNot Nothing Then prvRowDataGrid = grdFuncionarios.CurrentRow
         If prvRowDataGrid Is Nothing Then Exit Sub
         ' Each step moves the record set, so when nothing matches it is left on its last row.
         For intIndex As Integer = 0 To pubRecFuncionarios.pubOjbDtView.Count - 1
