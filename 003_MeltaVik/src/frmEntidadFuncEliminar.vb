@@ -25,10 +25,9 @@ Public Class frmEntidadFuncEliminar
             UnoEEGeneral.clsGenerales.GblIconDefaultExt()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' Errors during loading are swallowed, and this restores the default cursor icon
-            ' whether or not loading failed.
+            ' This restores the default cursor icon whether or not loading failed.
             UnoEEGeneral.clsGenerales.GblIconDefaultExt()
         End Try
     End Sub
