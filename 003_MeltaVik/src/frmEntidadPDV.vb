@@ -254,7 +254,7 @@ errHandler:
                 'Recorremos la columna activa comparando cada string  
                 For i = 0 To GDVGrid.DataRowCount - 1
                     'En primer lugar, extraemos de la celda el valor a comparar
-                    pvStrValor = GDVGrid.GetRowCellValue(i, GDVGrid.Columns(prvIntColumDef))
+                    pvStrValor = If(IsDBNull(GDVGrid.GetRowCellValue(i, GDVGrid.Columns(prvIntColumDef))), String.Empty, GDVGrid.GetRowCellValue(i, GDVGrid.Columns(prvIntColumDef)))
 
                     'En segundo lugar, comparamos el giud con el criterio de búsqueda solo
                     'el número de caracteres tecleados
