@@ -55,7 +55,7 @@ Public Class frmEntidadVb6
 
         ' Row 0 holds the grid size, row 3 the form size, row 2 the Cancel position and row 1 the
         ' Accept position, 120 to the left of Cancel.
-        Controles(0, 0) = Controles(3, 0) + 650
+        Controles(0, 0) = Controles(3, 0) - 350
         Controles(0, 1) = Controles(0, 1)
         Controles(3, 0) = Controles(0, 0) + 350
         Controles(3, 1) = Controles(0, 1) + 1020
