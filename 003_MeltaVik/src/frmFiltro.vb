@@ -150,12 +150,13 @@ Public Class frmFiltro
                 For lngIndiceArrayPartidas = LBound(vntPartidas) To UBound(vntPartidas)
                     vntPartida = vntPartidas(lngIndiceArrayPartidas)
 
-                    strCampos = Split(Trim(vntPartida), " ")
-                    ' Parts with a single token add no row.
-                    If UBound(strCampos) <> 0 Then
+                    strCampos = Split(Trim(vntPartida), " ", 3)
+                    ' Parts with fewer than three tokens add no row.
+                    If UBound(strCampos) >= 2 Then
                         rowIterador = pubDt.NewRow
                         rowIterador("Operador") = strCampos(1)
-                        rowIterador("Dato") = Replace(strCampos(2), "'", "")
+                        If Len(strCampos(2)) >= 2 And strCampos(2).StartsWith("'") And strCampos(2).EndsWith("'") Then strCampos(2) = Replace(Mid(strCampos(2), 2, Len(strCampos(2)) - 2), "''", "'")
+                        rowIterador("Dato") = strCampos(2)
                         pubDt.Rows.Add(rowIterador)
                     End If
                 Next lngIndiceArrayPartidas
@@ -231,13 +232,13 @@ ErrProcedure:
 			' Rows with a blank operator or a blank value are left out of the filter.
 			If Not clsGenerales.GblEsBlanco(pubDt.Rows(intIndice).Item(0).ToString) And Not clsGenerales.GblEsBlanco(pubDt.Rows(intIndice).Item(1).ToString) Then
 				Select Case pubIntTipoDato
-					' Date and numeric types go in without quotes.
-					Case 2, 3, 4, 5, 6, 13, 14, 15, 16, 17
+					' Numeric types go in without quotes.
+					Case 3, 4, 5, 6, 14, 15, 16, 17
 						strResultado += "[@alias] " & pubDt.Rows(intIndice).Item(0).ToString & " " & pubDt.Rows(intIndice).Item(1).ToString & prvStrConector
 					Case 7
 						' Type 7 is zero-padded to pubLngNroConsecutivo digits, e.g. 7 with width
 						' 4 gives 0007.
-						strResultado += "[@alias] " & pubDt.Rows(intIndice).Item(0).ToString & " " & Format(pubDt.Rows(intIndice).Item(1).ToString, New String("0"c, pubLngNroConsecutivo)) & prvStrConector
+						strResultado += "[@alias] " & pubDt.Rows(intIndice).Item(0).ToString & " " & Format(CDec(pubDt.Rows(intIndice).Item(1).ToString), New String("0"c, pubLngNroConsecutivo)) & prvStrConector
 					Case Else
 						' Other types are quoted, with single quotes doubled: O'Brien becomes
 						' 'O''Brien'.
