@@ -14,7 +14,7 @@ Partial Public Class frmFormatoFilas
         TabGeneral.SelectedIndex = 0
         If pubCtlFlexInterno.pubBlnTreeView Then
             ' Tab 1 is "Grupo"; it is hidden when the grid is shown as a tree view.
-            TabGeneral.Controls(1).Visible = False
+            TabGeneral.TabPages.RemoveAt(1)
         End If
         LLenarComboLinea()
         LeerFormatoFilas()
@@ -88,7 +88,9 @@ Err_Show:
 
     Private Sub modificarBackColor(ByVal pvTxtEjemplo As Object, ByVal pvTxtBackColor As Object)
         With pvTxtEjemplo
-            colorDlg.ShowDialog()
+            If colorDlg.ShowDialog() <> DialogResult.OK Then
+                Throw New OperationCanceledException()
+            End If
             pvTxtBackColor.Text = FormatColor(System.Drawing.ColorTranslator.ToOle(colorDlg.Color))
             .BackColor = colorDlg.Color
         End With

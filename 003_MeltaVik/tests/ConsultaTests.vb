@@ -507,7 +507,7 @@ Public Class ConsultaTests
                 lstAplicar.Add(cmdAplicar.Enabled)
                 Dim dlgColor = DirectCast(frm.GetType().GetProperty("colorDlg", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), ColorDialog)
                 dlgColor.Color = Color.Yellow
-                AlAbrirDialogoArchivo(Sub(d) d.Close())
+                AlAbrirDialogoArchivo(Sub(d) Controles(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
                 Hallar(Of TabControl)(frm, "TabGeneral").SelectedTab = Hallar(Of TabPage)(frm, "TabPage3")
                 Hallar(Of Button)(frm, "cmdBackColor3").PerformClick()
                 Dim cboLinea1 = Hallar(Of ComboBox)(frm, "cboLinea1")
