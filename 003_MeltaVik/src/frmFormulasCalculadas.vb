@@ -535,10 +535,10 @@ L0:
 
 
     ''' <summary>
-    ''' Every character typed into the help box is replaced with "0".
+    ''' Every character typed into the help box is blocked.
     ''' </summary>
     Private Sub txtAyuda_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAyuda.KeyPress
-        e.KeyChar = "0"c
+        e.Handled = True
     End Sub
 
     Private Sub LLenarComboFormula()
@@ -583,7 +583,7 @@ L0:
         cboFormulas.DisplayMember = "formula"
 
         cboFormulas.SelectedIndex = 0
-        cmdEliminar.Enabled = (cboFormulas.Items.Count > 0)
+        cmdEliminar.Enabled = (cboFormulas.SelectedIndex > 0)
         rsTemp = Nothing
         Exit Sub
 L0:
@@ -733,7 +733,11 @@ LError:
 L0:
         ' The error is raised again with its original number and text so the caller's handler
         ' reports it.
-        Err.Raise(Err.Number, Err.Source, Err.Description)
+        Dim intErrNumero As Integer = Err.Number
+        Dim strErrFuente As String = Err.Source
+        Dim strErrDescripcion As String = Err.Description
+        GblIconDefaultExt()
+        Err.Raise(intErrNumero, strErrFuente, strErrDescripcion)
         Salvar = blnRet
 
     End Function
@@ -758,7 +762,6 @@ L0:
         With pubCtlFlexInterno.pubObjEstructuraConsulta.pubRecEstructura
             .Filter = ""
             .AddNew()
-            .AbsolutePosition = 1
             .Fields("alias").Value = pvStrAlias
             .Fields("caption").Value = pvStrCaption
             .Fields("ind_tipo_origen").Value = pvIntTipoOrigen
