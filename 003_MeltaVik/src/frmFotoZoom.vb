@@ -142,7 +142,7 @@ Public Class frmFotoZoom
                 Image1.Width = cantMayor
             End If
 
-            If Me.Width / Image1.Width > FraFoto.Height / Image1.Height Then
+            If FraFoto.Width / Image1.Width > FraFoto.Height / Image1.Height Then
                 Image1.Width = (Image1.Width * FraFoto.Height) / Image1.Height
                 Image1.Height = FraFoto.Height
             Else
