@@ -74,7 +74,7 @@ Partial Class frmSalvarComo
         '
         'txtNombreConsulta
         '
-        Me.txtNombreConsulta.Cursor = System.Windows.Forms.Cursors.AppStarting
+        Me.txtNombreConsulta.Cursor = System.Windows.Forms.Cursors.IBeam
         Me.txtNombreConsulta.Estilo = clsGeneral.pubEnumEstilo.Ninguno
         Me.txtNombreConsulta.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.txtNombreConsulta.HelpContextId = 0
