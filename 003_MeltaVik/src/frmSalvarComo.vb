@@ -13,11 +13,12 @@ Public Class frmSalvarComo
 
     Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
         On Error GoTo L0
-        ' Set before the save call, so it stays True even if Salvar fails.
-        pubBlnSalvar = True
+        ' Cleared before the save call, so it stays False unless Salvar succeeds.
+        pubBlnSalvar = False
         ' Closes only when Salvar reports success; otherwise the dialog stays open with the typed
         ' name.
         If PubFrmSelector.Salvar(Me.txtNombreConsulta.Text, True, True) Then
+            pubBlnSalvar = True
             Me.Close()
             Me.Dispose()
         End If
