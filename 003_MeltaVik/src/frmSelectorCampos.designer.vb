@@ -286,7 +286,7 @@ Partial Class frmSelectorCampos
         Me.Controls.Add(Me.fgCampos)
         Me.Controls.Add(Me.cmdSalvarComo)
         Me.Controls.Add(fra)
-        Me.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.Font = New System.Drawing.Font("Verdana", 8.0!)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Location = New System.Drawing.Point(60, 300)
