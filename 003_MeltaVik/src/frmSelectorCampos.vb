@@ -307,9 +307,9 @@ L0:
         Dim dragDropEffect As DragDropEffects
         Dim intRefCols As Integer
         Dim intCont As Integer
-        ' ctlFlex starts as an unattached grid and is never Nothing here, so the check below
-        ' always passes and the detail row is removed even when no band matches.
-        Dim ctlFlex As New C1.Win.C1FlexGrid.C1FlexGrid
+        ' ctlFlex stays Nothing when no band matches, so the check below then leaves the detail
+        ' row in place.
+        Dim ctlFlex As C1.Win.C1FlexGrid.C1FlexGrid = Nothing
         Dim blnEncontroCol As Boolean
         Dim intRefColsEnc As Integer
         On Error GoTo L0
@@ -464,10 +464,15 @@ L0:
                     If prvRowBuffer.RowFlexIndPlanTipo = 99 Then
                         intRefCols = CInt(Val(Mid(prvRowBuffer.RowFlexAlias, 3, 2)))
 
+                        ctlFlex = Nothing
                         If intRefCols <> 0 Then
-                            ' Here the parsed number is used directly as the page index instead of
-                            ' being matched against page tags.
-                            ctlFlex = CType(Me.ActiveBar.Pages(intRefCols).Controls.Item(0).Controls.Item(0), C1.Win.C1FlexGrid.C1FlexGrid)
+                            ' Bands are matched by Tag, which CrearBandToolbar sets to the plan
+                            ' type.
+                            For intCont = 0 To Me.ActiveBar.Pages.Count - 1
+                                If CInt(Val(Me.ActiveBar.Pages(intCont).Tag)) = intRefCols Then
+                                    ctlFlex = CType(Me.ActiveBar.Pages(intCont).Controls.Item(0).Controls.Item(0), C1.Win.C1FlexGrid.C1FlexGrid)
+                                End If
+                            Next
                         End If
 
                     Else
@@ -607,9 +612,12 @@ L0:
     Private Sub fgCriterios_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
         On Error GoTo L0
 
-        ' Only criteria rows (plan tipo 99) coming from another list may be dropped on a band.
-        If prvRowBuffer.RowFlexInd <> EnumFlexIndicador.EnumFlexIndicadorCriterios And prvRowBuffer.RowFlexIndPlanTipo = 99 Then
+        ' Only criteria rows (plan tipo 99) coming from another list may be dropped on a band,
+        ' and only on the band whose Tag matches the plan type read from the alias.
+        If prvRowBuffer.RowFlexInd <> EnumFlexIndicador.EnumFlexIndicadorCriterios And prvRowBuffer.RowFlexIndPlanTipo = 99 And CInt(Val(Mid(prvRowBuffer.RowFlexAlias, 3, 2))) = CInt(Val(sender.Parent.Parent.Tag)) Then
             e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
         End If
 
         Exit Sub
