@@ -63,9 +63,9 @@ L0:
                             Err.Raise(501, "CtlFlex", "El valor ingresado (" & .Editor.Text & ") no es un número válido")
                             Exit Sub
                         End If
-                        ' CInt rounds before comparing. With a limit of 2, "2.4" becomes 2 and
-                        ' passes, while "2.6" becomes 3 and is refused.
-                        If CInt(.Editor.Text) > objColNumeroEditable.pubIntNroDecimales Then
+                        ' The value is compared without rounding. With a limit of 2, both "2.4"
+                        ' and "2.6" are refused.
+                        If CDbl(.Editor.Text) > objColNumeroEditable.pubIntNroDecimales Then
                             e.Cancel = True
                             Err.Raise(502, "CtlFlex", "La cantidad de decimales para la columna " & .GetData(e.Row, 0) & " no debe ser mayor que " & CStr(objColNumeroEditable.pubIntNroDecimales))
                             Exit Sub
@@ -78,7 +78,7 @@ L0:
                             Err.Raise(501, "CtlFlex", "El valor ingresado (" & .Editor.Text & ") no es un número válido")
                             Exit Sub
                         End If
-                        If CInt(.Editor.Text) > objColTasaEditable.pubIntNroDecimales Then
+                        If CDbl(.Editor.Text) > objColTasaEditable.pubIntNroDecimales Then
                             e.Cancel = True
                             Err.Raise(502, "CtlFlex", "La cantidad de decimales para la columna " & .GetData(e.Row, 0) & " no debe ser mayor que " & CStr(objColTasaEditable.pubIntNroDecimales))
                             Exit Sub
@@ -91,7 +91,7 @@ L0:
                             Err.Raise(501, "CtlFlex", "El valor ingresado (" & .Editor.Text & ") no es un número válido")
                             Exit Sub
                         End If
-                        If CInt(.Editor.Text) > objColCantidadEditable.pubIntNroDecimales Then
+                        If CDbl(.Editor.Text) > objColCantidadEditable.pubIntNroDecimales Then
                             e.Cancel = True
                             Err.Raise(502, "CtlFlex", "La cantidad de decimales para la columna " & .GetData(e.Row, 0) & " no debe ser mayor que " & CStr(objColCantidadEditable.pubIntNroDecimales))
                             Exit Sub
@@ -104,7 +104,7 @@ L0:
                             Err.Raise(501, "CtlFlex", "El valor ingresado (" & .Editor.Text & ") no es un número válido")
                             Exit Sub
                         End If
-                        If CInt(.Editor.Text) > objColDineroEditable.pubIntNroDecimales Then
+                        If CDbl(.Editor.Text) > objColDineroEditable.pubIntNroDecimales Then
                             e.Cancel = True
                             Err.Raise(502, "CtlFlex", "La cantidad de decimales para la columna " & .GetData(e.Row, 0) & " no debe ser mayor que " & CStr(objColDineroEditable.pubIntNroDecimales))
                             Exit Sub
@@ -125,10 +125,10 @@ L0:
     Private Sub fgSelectorDecimal_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgSelectorDecimal.AfterEdit
         ' Every row is held to 0..4 whatever its column's own limit. Negative values and rows of
         ' non-editable types get no check in ValidateEdit and are fixed only here.
-        If fgSelectorDecimal.GetData(e.Row, EnumCol.EnumColDecimales) > 4 Then
+        If Val(fgSelectorDecimal.GetData(e.Row, EnumCol.EnumColDecimales)) > 4 Then
             fgSelectorDecimal.SetData(e.Row, EnumCol.EnumColDecimales, 4)
         End If
-        If fgSelectorDecimal.GetData(e.Row, EnumCol.EnumColDecimales) < 0 Then
+        If Val(fgSelectorDecimal.GetData(e.Row, EnumCol.EnumColDecimales)) < 0 Then
             fgSelectorDecimal.SetData(e.Row, EnumCol.EnumColDecimales, 0)
         End If
         cmdAplicar.Enabled = True
