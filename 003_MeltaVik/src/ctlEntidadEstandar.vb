@@ -803,10 +803,10 @@ Err_Renamed:
         End If
 
         RaiseEvent ConsultarEntidad(2)
-        ' LLenarControles resets this only when a row is filled. If nothing is filled it stays
-        ' True and keeps LimpioEntidad silent on later edits.
+        ' Keeps LimpioEntidad silent while the lookup fills the fields.
         prvHayCambioClick = True
         Call DisplayGrillaForma()
+        prvHayCambioClick = False
         ' Leaving the fields after this fill does not query again.
         prvBlnHayCambio = False
     End Sub
@@ -845,8 +845,8 @@ Err_Renamed:
             RaiseEvent EntidadNoExiste()
         Else
             prvNoExisteEntidad = False
-            ' Copied before LLenarControles runs, because that call leaves the property True. The
-            ' events below follow the value the host had set.
+            ' Copied before LLenarControles runs, because that call turns the property off while it
+            ' fills. The events below follow the value the host had set.
             Dim prvDispararEntidadSeleccionada As Boolean
             prvDispararEntidadSeleccionada = DispararEntidadSeleccionada
             ' Exactly one row fills the fields directly. Any other count opens frmEntidadEstandar
@@ -898,6 +898,7 @@ Err_Renamed:
                     End If
                 End If
                 objFrm.Close()
+                objFrm.Dispose()
                 objFrm = Nothing
             End If
 
@@ -914,7 +915,8 @@ Err_Renamed:
         If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(rec) Then
             ' Stops txtDesc_TextChanged from raising EntidadSeleccionada while ID and Desc are
             ' filled here. DisplayGrillaForma raises it once itself. On the way out the property
-            ' is set to True, whatever it held before.
+            ' gets back the value it held before.
+            Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
             DispararEntidadSeleccionada = False
             Call Clear()
             ' While this is True, the text-change handlers blank the other field without raising
@@ -928,7 +930,7 @@ Err_Renamed:
                 Me.Rowid = rec.Fields(prvShtNumParametroRowid, False).Value
             End If
             prvHayCambioClick = False
-            DispararEntidadSeleccionada = True
+            DispararEntidadSeleccionada = blnDispararAnterior
         End If
     End Sub
     ''' <summary>
