@@ -443,6 +443,7 @@ Salir:
         RaiseEvent ConsultarEntidad(2)
         prvHayCambioClick = True
         DisplayControl()
+        prvHayCambioClick = False
         ' This marks the filled value as unchanged so the next exit does not query again.
         prvBlnHayCambio = False
     End Sub
@@ -524,6 +525,7 @@ Salir:
                 End If
                 
                 frmFormaConsulta.Close()
+                frmFormaConsulta.Dispose()
                 frmFormaConsulta = Nothing
             End If
             
@@ -532,6 +534,7 @@ Salir:
     
     Private Sub LLenarControles()
         On Error Resume Next
+        Dim blnDispararAnterior As Boolean = DispararEntidadSeleccionada
         DispararEntidadSeleccionada = False
                         
         Call Clear()
@@ -541,7 +544,7 @@ Salir:
         ID = Trim(pubRecEntidad.Fields(m_NumParametroId).Value)
                         
         prvHayCambioClick = False
-        DispararEntidadSeleccionada = True
+        DispararEntidadSeleccionada = blnDispararAnterior
     End Sub
         
 End Class
