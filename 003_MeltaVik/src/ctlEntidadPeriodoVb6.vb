@@ -523,10 +523,10 @@ SALIR:
         RaiseEvent ConsultarEntidad(2)
         RaiseEvent ConsultarEntidadArray_vb6(Index, 2)
 
-        ' This keeps the fill from raising LimpioEntidad. LLenarControles resets it, but only on
-        ' the paths that fill a value.
+        ' This keeps the fill from raising LimpioEntidad, and is reset after the lookup.
         prvHayCambioClick = True
         DisplayControl()
+        prvHayCambioClick = False
 
         prvBlnHayCambio = False
 
@@ -573,7 +573,7 @@ SALIR:
         Else
             Me.prvNoExisteEntidad = False
             ' This is captured before LLenarControles runs, because that routine sets the property
-            ' to False and then to True. The host's setting at entry therefore decides whether
+            ' to False while it fills. The host's setting at entry therefore decides whether
             ' EntidadSeleccionada is raised.
             blnDispParaEntidadSeleccionada = Me.DispararEntidadSeleccionada
 
@@ -619,6 +619,7 @@ SALIR:
                 End If
 
                 fm.Close()
+                fm.Dispose()
                 fm = Nothing
 
                 ' The recordset is released only after the pick list. In the single-record and
@@ -636,6 +637,7 @@ SALIR:
     ''' </summary>
     Private Sub LLenarControles()
 
+        Dim blnDispararAnterior As Boolean = Me.DispararEntidadSeleccionada
         Me.DispararEntidadSeleccionada = False
         Call Clear()
 
@@ -644,7 +646,7 @@ SALIR:
         ID = Trim(pubRecEntidad.Fields(m_NumParametroId).Value)
         prvHayCambioClick = False
 
-        Me.DispararEntidadSeleccionada = True
+        Me.DispararEntidadSeleccionada = blnDispararAnterior
     End Sub
 
     Private Sub mskPeriodo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mskPeriodo.KeyUp
