@@ -146,6 +146,17 @@ Public Class EntidadesEspecialesTests
         frm.Close()
     End Sub
 
+    ' Job 17: the only asset loads with its sub-code and keeps its Rowid.
+    <Fact>
+    Public Sub EntidadAF_CargarUnicaEntidadLlenaSubcodigoYRowid()
+        Dim ctl As New ctlEntidadAF
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.pubRecEntidad = Registros(CamposExt, 4, "AF-11", "2", "Prensa")
+        Dim frm = Mostrar(ctl)
+        ctl.CargarUnicaEntidad()
+        Assert.Equal("AF-11", ctl.ID) : Assert.Equal("002", ctl.Id_Adicion) : Assert.Equal("Prensa", ctl.Desc) : Assert.Equal(4, ctl.Rowid)
+        frm.Close()
+    End Sub
+
     ' Jobs 17 and 22 (frmEntidadVb6): several assets, the second row is picked in the dialog.
     <Fact>
     Public Sub EntidadAF_VariasFilasSeEligenEnElDialogo()

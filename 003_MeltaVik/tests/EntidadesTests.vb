@@ -312,6 +312,7 @@ Public Class EntidadesTests
         txtId.Text = "A1"
         txtOtro.Focus() : Eventos()
         Assert.Equal(7, ctl.Rowid)
+        Assert.False(ctl.DispararEntidadSeleccionada)
         ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextDesc).Text = "Otra"
         Assert.Equal("", ctl.ID) : Assert.Equal(0, ctl.Rowid)
         frm.Close()
@@ -332,6 +333,14 @@ Public Class EntidadesTests
         Assert.Equal("2", ctl.IdPlan) : Assert.Equal("", ctl.ID) : Assert.Equal(1, intClick)
         Assert.Equal(-1S, ctl.BuscarCombo("ZZ"))
         Assert.Equal(-1, cbo.SelectedIndex)
+        ' The list button opens the grid on the host's form; a second click takes the row and closes it.
+        ctl.VisibleLista = True : ctl.pubParent = frm
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.AdoRecordset = Registros(5, "D01", "Uno", 6, "D02", "Dos")
+        Dim cmdLista = DirectCast(Hallar(ctl, "cmdLista"), Button)
+        cmdLista.PerformClick()
+        Assert.Single(frm.Controls.OfType(Of UnoeeDataGridView)())
+        cmdLista.PerformClick()
+        Assert.Empty(frm.Controls.OfType(Of UnoeeDataGridView)())
         frm.Close()
     End Sub
 
