@@ -293,6 +293,13 @@ Public Class EntidadesEspecialesTests
         Assert.Equal({ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula, ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula}, lstModos.ToArray())
         Assert.Equal(1, intNoExiste)
         Assert.Equal("ABC123", ctl.ID) : Assert.Equal("Camión", ctl.Desc) : Assert.Equal(31, ctl.Rowid)
+        ' After an automatic fill that finds nothing, an edit still raises LimpioEntidad.
+        Dim intLimpio As Integer
+        AddHandler ctl.LimpioEntidad, Sub() intLimpio += 1
+        Hallar(ctl, "txtID").Text = "XYZ999"
+        ctl.LlenarAutomaticamente()
+        Hallar(ctl, "txtID").Text = "XYZ99"
+        Assert.Equal(2, intLimpio)
         frm.Close()
     End Sub
 
@@ -319,6 +326,16 @@ Public Class EntidadesEspecialesTests
         DirectCast(Hallar(frmQuitar, "btnAceptar"), Button).PerformClick()
         Assert.Equal("Ana Gómez", Hallar(ctl, "txtFunc").Text)
         Assert.Equal("11", ctl.pubStrRowidTercero) : Assert.Equal("F1", ctl.pubStrIdFuncionarios)
+        ' A row picked in the grid after a search is the one added.
+        DirectCast(Hallar(ctl, "btnMas"), Button).PerformClick()
+        Dim frmElegir = System.Windows.Forms.Application.OpenForms.OfType(Of frmEntidadFuncBuscar)().Last()
+        Hallar(frmElegir, "txtBuscarFunc").Text = "luis"
+        Teclas(Hallar(frmElegir, "txtBuscarFunc"), Keys.S)
+        Dim grdElegir = DirectCast(Hallar(frmElegir, "grdFuncionarios"), DataGridView)
+        grdElegir.CurrentCell = grdElegir.Rows(2).Cells(grdElegir.Columns("Col_f_nombre_tercero").Index)
+        DirectCast(Hallar(frmElegir, "btnAceptar"), Button).PerformClick()
+        Assert.Equal("Ana Gómez;Marta Ríos", Hallar(ctl, "txtFunc").Text)
+        Assert.Equal("11;23", ctl.pubStrRowidTercero) : Assert.Equal("F1;F9", ctl.pubStrIdFuncionarios)
         frm.Close()
     End Sub
 

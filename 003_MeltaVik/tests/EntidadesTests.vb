@@ -136,6 +136,14 @@ Public Class EntidadesTests
         Assert.Equal({0S}, lstTipos.ToArray())
         Assert.Equal("B3", ctl.ID) : Assert.Equal("Barranquilla", ctl.Desc) : Assert.Equal(11, ctl.Rowid)
         Assert.Empty(frm.Controls.OfType(Of UnoeeDataGridView)())
+        ' The list button takes the row left in the filtered list too.
+        ctl.Clear() : txtId.Focus() : Eventos()
+        txtId.Text = "B"
+        txtDesc.Focus() : Eventos()
+        txtId.Text = ""
+        txtDesc.Text = "Bar"
+        DirectCast(ctl.ObtenerControl(ctlEntidadVb6.EnumControlEntidad.EnumControlEntidadCmdLista), Button).PerformClick()
+        Assert.Equal("B3", ctl.ID) : Assert.Equal("Barranquilla", ctl.Desc) : Assert.Equal(11, ctl.Rowid)
         frm.Close()
     End Sub
     ' Job 12
