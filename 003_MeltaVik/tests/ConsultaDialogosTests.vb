@@ -153,6 +153,7 @@ Public Class ConsultaDialogosTests
         ctl.Paragraph = "Informe mensual"
         ctl.Header = "Ventas"
         ctl.Paragraph = "Línea 1"
+        ctl.Footer = "Informe mensual de ventas por bodega - Mi Empresa S.A.S. - NIT 900.123.456-7 - Calle 10 # 20-30"
         ctl.EndDoc()
         Assert.Equal(1, ctl.PageCount)
         Assert.Equal(1, intTrasEncabezado)

@@ -120,10 +120,16 @@ Public Class ConsultaTests
         Assert.EndsWith("1,750.50", CStr(flex.GetDataDisplay(intTotal, 3)))
         Assert.Equal(4, flex.Rows.Count)
 
-        Dim strLineas = IO.File.ReadAllLines(Exportar(ctl, ".txt", 1))
+        Dim strArchivo = Exportar(ctl, ".txt", 1)
+        Dim strLineas = IO.File.ReadAllLines(strArchivo)
         Assert.Equal("Código" & vbTab & "Nombre" & vbTab & "Valor" & vbTab, strLineas(0))
         Assert.Contains(strLineas, Function(l) l.StartsWith("B2" & vbTab & "Pan" & vbTab) AndAlso l.Contains("250.50"))
         Assert.Equal(4, strLineas.Length)
+        ' A second export cancelled in the save dialog writes no file.
+        Dim tmr = AlAbrirDialogoArchivo(Sub(d) d.Close())
+        Boton(ctl, "bExportar")
+        tmr.Stop()
+        Assert.False(IO.File.Exists(IO.Path.ChangeExtension(strArchivo, Nothing)))
     End Sub
 
     ' Job 25 (issues 19, 27): a right press on the Ciudad header, a drag to the group bar and a release group the rows

@@ -340,6 +340,8 @@ Public Class EntradaNumericaTests
         rec.Fields("ind_tipodato").Value = 5 : rec.Fields("nro_decimal").Value = 2 ' tasa
         rec.Update()
         Assert.Equal("#,##0.00%", Modulo("ModFlexGrid", "FormatoColumna", rec, "tasa", Type.Missing, Type.Missing))
+        rec.Fields("nro_decimal").Value = 0 : rec.Update()
+        Assert.Equal("#,##0%", Modulo("ModFlexGrid", "FormatoColumna", rec, "tasa", Type.Missing, Type.Missing))
 
         Dim ctlCant As New ctlCantidad()
         Modulo("ModEntidad", "FormatearCtlCantidad", ctlCant, "###0.00", 2S, 5.5, "")
