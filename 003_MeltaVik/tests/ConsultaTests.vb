@@ -190,6 +190,9 @@ Public Class ConsultaTests
         Dim strCsv = IO.File.ReadAllText(Exportar(ctl, ".csv", 2))
         Assert.Contains("""Código"",""Nombre"",""Valor""", strCsv)
         Assert.Contains("""B2"",""Pan"",", strCsv)
+        ' With the last column hidden, no line ends in a separator.
+        ctl.pubVSFlexConsulta.Cols(3).Visible = False
+        Assert.Contains("""B2"",""Pan""", IO.File.ReadAllLines(Exportar(ctl, ".csv", 2)))
         Dim strXls = Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(Exportar(ctl, ".xls", 3)))
         Assert.Contains("Gran total", strXls)
         Assert.Contains("Pan", strXls)
@@ -204,17 +207,25 @@ Public Class ConsultaTests
     <Fact>
     Public Sub Consulta_ColorDeColumnaSegunValor()
         Dim lstValores As New List(Of Decimal)
+        ' A row without a value is coloured as 0, with no message.
+        Dim rsDatos = Datos()
+        rsDatos.AddNew({"codigo", "nombre"}, {"C3", "Sal"})
+        Dim msgs As New List(Of String)
+        Dim tmrMsg = CerrarMensaje(msgs)
         Dim ctl = Consulta(Sub(c)
                                c.PubStrColumnasCambioColor = "valor"
                                AddHandler c.CambiarColorColumna, Sub(strCol As String, intTipo As clsColumnaCambioColor.PubEnumTipoDatoColumna, decValor As Decimal, strTexto As String, ByRef objColor As Color)
                                                                      lstValores.Add(decValor)
                                                                      If decValor > 1000 Then objColor = Color.Green
                                                                  End Sub
-                           End Sub)
+                           End Sub, rsDatos:=rsDatos)
+        tmrMsg.Stop()
+        Assert.Empty(msgs)
         Dim flex = ctl.pubVSFlexConsulta
         Dim intFilaA1 = Enumerable.Range(1, flex.Rows.Count - 1).Single(Function(r) CStr(flex.GetData(r, 1)) = "A1")
         Dim intFilaB2 = Enumerable.Range(1, flex.Rows.Count - 1).Single(Function(r) CStr(flex.GetData(r, 1)) = "B2")
         Assert.Contains(1500D, lstValores)
+        Assert.Contains(0D, lstValores)
         Assert.Equal(Color.Green.ToArgb(), flex.GetCellStyle(intFilaA1, 3).ForeColor.ToArgb())
         Assert.NotEqual(Color.Green.ToArgb(), flex.GetCellStyle(intFilaB2, 3).ForeColor.ToArgb())
         Assert.NotEqual(Color.Red.ToArgb(), flex.GetCellStyle(intFilaB2, 3).ForeColor.ToArgb())
