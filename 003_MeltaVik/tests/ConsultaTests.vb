@@ -371,6 +371,13 @@ Public Class ConsultaTests
         Assert.Equal(12.5, CDbl(ValorEnDatos(rsDatos, 2, "cant")))
         Assert.Equal(5.0, CDbl(ValorEnDatos(rsDatos, 1, "cant")))
         Assert.Equal({New Object() {2L, "cant", 12.5}}, lstValores)
+        ' A rate column refuses text that is not a number, and the editor stays open.
+        ctl = Consulta(Sub(c)
+                           c.PubStrAliasColumnaRowid = "rowid"
+                           c.InicializarColumnaTasaEditable("cant")
+                       End Sub, Estructura({"rowid", "Id", 3, 0}, {"codigo", "Código", 1, 0}, {"cant", "Tasa", 16, 0}), DatosEditables())
+        Assert.Single(Editar(ctl, "B2", "cant", "abc"))
+        Assert.NotNull(ctl.pubVSFlexConsulta.Editor)
     End Sub
 
     ' Job 28: CambiarDatoRow writes a cell and, when asked, the recordset row of that grid row.
