@@ -6,6 +6,8 @@ Partial Class frmEntidadPDV
         MyBase.New()
         InitializeComponent()
         prvTmrTiempoBusq = New System.Timers.Timer(2000)
+        prvTmrTiempoBusq.SynchronizingObject = Me
+        prvTmrTiempoBusq.AutoReset = False
     End Sub
     'Form reemplaza a Dispose para limpiar la lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _
