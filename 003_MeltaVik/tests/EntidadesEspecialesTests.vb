@@ -254,6 +254,11 @@ Public Class EntidadesEspecialesTests
         DirectCast(Hallar(ctl, "command1"), Button).PerformClick()
         Assert.Equal("t3", ctl.Tag) : Assert.Equal("CAL", ctl.Codigo) : Assert.Equal("Cali", ctl.Descripcion)
         Assert.Equal(3, rs.AbsolutePosition)
+        ' A row with no code before the match does not stop the search.
+        ctl.AdoRecordset = Registros({"f_tag", "f_codigo", "f_desc"}, "t0", Nothing, "Sin código", "t3", "CAL", "Cali")
+        tmr = AlAbrir(Of frmConsulta)(Sub(f) Teclas(Hallar(f, "grdConsulta1"), Keys.C, Keys.Enter))
+        DirectCast(Hallar(ctl, "command1"), Button).PerformClick()
+        Assert.Equal("t3", ctl.Tag)
         frm.Close()
     End Sub
 
