@@ -471,6 +471,19 @@ Public Class ConsultaTests
         tmr.Stop()
         Assert.True(ctl.FindForm().Enabled)
         Assert.Equal("[@alias] > 100 AND [@alias] < 500", CStr(flexFiltro.GetData(0, intCol)).Trim())
+        ' A value of two words is loaded back whole, so accepting it again unchanged keeps the filter.
+        intCol = ctl.BuscarColIndex("nombre")
+        x = Enumerable.Range(0, flexFiltro.Width).Last(Function(i) flexFiltro.HitTest(i, 3).Column = intCol) - 4
+        For Each blnNueva In {True, False}
+            flexFiltro.Select(0, intCol)
+            tmr = AlAbrir(Of frmFiltro)(Sub(frm)
+                                           If blnNueva Then frm.pubDt.Rows.Add("<>", "Pan de yuca")
+                                           DirectCast(frm.Controls.Find("cmdAceptar", True)(0), Button).PerformClick()
+                                       End Sub)
+            Clic(flexFiltro, x, 3)
+            tmr.Stop()
+        Next
+        Assert.Equal("[@alias] <> 'Pan de yuca'", CStr(flexFiltro.GetData(0, intCol)).Trim())
         Boton(ctl, "bFiltro")
         Assert.False(flexFiltro.Visible)
     End Sub
