@@ -69,7 +69,7 @@ Public Class ConsultaDialogosTests
         Dim ctl = Consulta()
         AddHandler ctl.Salvar, Sub() If ctl.ctlInfo.PubBlnValidarNombreConsulta Then ctl.ctlInfo.PubBlnSalvarValido = False
         Dim lstAceptar As New List(Of Boolean), lstMensajes As List(Of String) = Nothing, blnAbiertoTrasFallo As Boolean
-        Dim frmSalvar As frmSalvarComo = Nothing, blnSelectorHabilitado As Boolean
+        Dim frmSalvar As frmSalvarComo = Nothing, blnSelectorHabilitado As Boolean, blnSelectorAbierto As Boolean
         AlAbrir(Of frmSelectorCampos)(Sub(sel)
                                           AlAbrir(Of frmSalvarComo)(Sub(frm)
                                                                         frmSalvar = frm
@@ -83,7 +83,15 @@ Public Class ConsultaDialogosTests
                                                                     End Sub)
                                           Hallar(Of Button)(sel, "cmdSalvarComo").PerformClick()
                                           blnSelectorHabilitado = sel.Enabled AndAlso sel.Visible
-                                          Hallar(Of Button)(sel, "cmdCerrar").PerformClick()
+                                          ' A failed save closed from the title bar leaves the selector open with its edits.
+                                          AlAbrir(Of frmSalvarComo)(Sub(frm)
+                                                                        Hallar(frm, "txtNombreConsulta").Text = "Ventas Q2"
+                                                                        Clic(frm, "cmdAceptar")
+                                                                        frm.Close()
+                                                                    End Sub)
+                                          Hallar(Of Button)(sel, "cmdSalvarComo").PerformClick()
+                                          blnSelectorAbierto = Not sel.IsDisposed
+                                          If blnSelectorAbierto Then Hallar(Of Button)(sel, "cmdCerrar").PerformClick()
                                       End Sub)
         Herramienta(ctl, "tool", "bSelectorCampo")
         Assert.Equal({False, False, True}, lstAceptar)
@@ -92,6 +100,7 @@ Public Class ConsultaDialogosTests
         Assert.False(frmSalvar.pubBlnSalvar)
         Assert.True(frmSalvar.IsDisposed)
         Assert.True(blnSelectorHabilitado)
+        Assert.True(blnSelectorAbierto)
         Assert.True(ctl.FindForm().Enabled)
     End Sub
 
