@@ -476,14 +476,20 @@ Partial Public Class UnoEEComboBoxVb6
     End Sub
 
     ''' <summary>
-    ''' KeyAscii is passed as a converted copy, so a handler that changes it does not change the key
-    ''' that is typed.
+    ''' A handler that sets KeyAscii to 0 drops the key; another value changes the key that is
+    ''' typed.
     ''' </summary>
     Private Sub UnoEEComboBoxVb6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If prvBlnLocked Then
             e.KeyChar = String.Empty
         End If
-        RaiseEvent KeyPress_vb6(CShort(Asc(e.KeyChar)))
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        If KeyAscii = 0 Then
+            e.Handled = True
+        ElseIf KeyAscii <> Asc(e.KeyChar) Then
+            e.KeyChar = Chr(KeyAscii)
+        End If
     End Sub
 
     Private Sub ResetComboBox()
@@ -502,10 +508,12 @@ Partial Public Class UnoEEComboBoxVb6
             e.Graphics.TextRenderingHint = TextRenderingHint.AntiAlias
 
             Dim combo As ComboBox = TryCast(sender, ComboBox)
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Bounds)
-            If e.Index >= 0 Then
-                e.Graphics.DrawString(combo.Items(e.Index).ToString(), e.Font, New SolidBrush(combo.ForeColor), New Point(e.Bounds.X, e.Bounds.Y))
-            End If
+            Using brFondo As New SolidBrush(Color.White), brTexto As New SolidBrush(combo.ForeColor)
+                e.Graphics.FillRectangle(brFondo, e.Bounds)
+                If e.Index >= 0 Then
+                    e.Graphics.DrawString(combo.Items(e.Index).ToString(), e.Font, brTexto, New Point(e.Bounds.X, e.Bounds.Y))
+                End If
+            End Using
             e.DrawFocusRectangle()
 
         End If
