@@ -458,7 +458,13 @@ Partial Public Class UnoEEMaskedTextBoxVb6
         If Asc(e.KeyChar) = 32 Then
             e.KeyChar = Chr(0)
         Else
-            RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+            Dim KeyAscii As Short = Asc(e.KeyChar)
+            RaiseEvent KeyPress_vb6(KeyAscii)
+            If KeyAscii = 0 Then
+                e.Handled = True
+            ElseIf KeyAscii <> Asc(e.KeyChar) Then
+                e.KeyChar = Chr(KeyAscii)
+            End If
         End If
     End Sub
     Private Sub UnoEEMaskedTextBoxVb6_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus
