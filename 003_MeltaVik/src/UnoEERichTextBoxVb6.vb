@@ -247,9 +247,15 @@ Public Class UnoEERichTextBoxVb6
     End Property
 
     Private Sub UnoEERichTextBoxVb6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        ' KeyAscii receives a computed value, so a handler that assigns to it changes neither
-        ' e.KeyChar nor the typed key. Asc uses the ANSI code page, so "A" gives 65.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes e.KeyChar. Asc
+        ' uses the ANSI code page, so "A" gives 65.
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        If KeyAscii = 0 Then
+            e.Handled = True
+        ElseIf KeyAscii <> Asc(e.KeyChar) Then
+            e.KeyChar = Chr(KeyAscii)
+        End If
     End Sub
 
     Private Sub UnoEERichTextBoxVb6_Leave(sender As Object, e As EventArgs) Handles Me.Leave
