@@ -198,6 +198,8 @@ Public Class ControlesBasicosTests
         lst.Selected(2) = True
         Assert.Equal("C", lst.List(2))
         Assert.Equal(1S, lst.SelCount)
+        lst.AddItem("C")
+        Assert.False(lst.Selected(3))
 
         Dim chl As New UnoEECheckedListBoxVb6 With {.Top = 150}
         frm.Controls.Add(chl)

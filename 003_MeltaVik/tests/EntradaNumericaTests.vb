@@ -86,6 +86,8 @@ Public Class EntradaNumericaTests
         ctl.MaxValue = 100
         Enfocar(tdbn2) : Enfocar(txt)
         Assert.Equal({True}, lstRango)
+        tdbn2.MinValue = -100 : tdbn2.MaxValue = 10 : tdbn2.Value = -50
+        Assert.False(tdbn2.InvalidRange)
     End Sub
 
     <Fact> ' Job 2 (issue 22): typing in the visible box keeps the range and raises Change

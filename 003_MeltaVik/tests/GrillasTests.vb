@@ -42,6 +42,9 @@ Public Class GrillasTests
         Assert.Equal("y", g.TextMatrix(2, 2))
         Assert.Equal(15.0, g.ValueMatrix(1, 1))
         Assert.Equal(0.0, g.ValueMatrix(2, 1))
+        g.Cell(ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor, 1, 1) = Color.Red
+        g.Cell(ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor, 2, 1) = Color.Blue
+        Assert.Equal(Color.Red, g.Cell(ctlFlexConsulta.EnumCellPropertySettings.flexcpBackColor, 1, 1))
         Assert.Throws(Of OverflowException)(Function() g.IsCollapsed(CLng(Integer.MaxValue) + 1))
     End Sub
 
