@@ -11,6 +11,7 @@ Public Class UnoEEHScrollBarVb6
     Private prvHelpContextId As Integer
     Private prvLngIDAyuda As Long
     Private prvIntIndex As Short
+    Private prvBlnArrastrando As Boolean
 
 #Region "Implementación de la Interface"
     Property BackColor As Long Implements IControlVb6.BackColor
@@ -136,10 +137,19 @@ Public Class UnoEEHScrollBarVb6
     Public Event Change_vb6()
 
     ''' <summary>
-    ''' Scroll fires several times for one user action, including EndScroll, so Change_vb6 can be
-    ''' raised more than once per action. Setting Value in code does not raise Scroll.
+    ''' Change_vb6 is raised from ValueChanged, so setting Value in code raises it; while the thumb
+    ''' is dragged it is held back and raised once at EndScroll.
     ''' </summary>
     Private Sub UnoEEHScrollBarVb6_Scroll(sender As Object, e As ScrollEventArgs) Handles Me.Scroll
-        RaiseEvent Change_vb6()
+        If e.Type = ScrollEventType.ThumbTrack Then
+            prvBlnArrastrando = True
+        ElseIf e.Type = ScrollEventType.EndScroll AndAlso prvBlnArrastrando Then
+            prvBlnArrastrando = False
+            RaiseEvent Change_vb6()
+        End If
+    End Sub
+
+    Private Sub UnoEEHScrollBarVb6_ValueChanged(sender As Object, e As EventArgs) Handles Me.ValueChanged
+        If Not prvBlnArrastrando Then RaiseEvent Change_vb6()
     End Sub
 End Class
