@@ -37,7 +37,7 @@ Public Class ctlCantidadVb6
             Return IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(ByVal value As Object)
-            MyBase.Tag = CStr(value)
+            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
         End Set
     End Property
 
