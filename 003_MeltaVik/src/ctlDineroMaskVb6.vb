@@ -31,9 +31,9 @@ Partial Public Class ctlDineroMaskVb6
             Return IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(ByVal value As Object)
-            ' CStr turns Nothing into an empty string, and throws InvalidCastException for a value
-            ' that cannot convert to text.
-            MyBase.Tag = CStr(value)
+            ' CStr turns Nothing into an empty string; a value that CStr cannot convert is kept as
+            ' its ToString() text.
+            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
         End Set
     End Property
 
