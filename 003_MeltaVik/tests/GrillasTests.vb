@@ -360,6 +360,8 @@ Public Class GrillasTests
             Dim blnHallado As Boolean
             arbol.ExisteNodo(arbol.Nodes(0), 9, blnHallado, Nothing)
             Assert.False(blnHallado)
+            Assert.NotNull(arbol.NodesVb6.Add("R", 2, "S", "Siguiente"))
+            Assert.Equal(1, arbol.NodesVb6("S").IndexVbnet)
         Finally
             frm.Close()
         End Try
