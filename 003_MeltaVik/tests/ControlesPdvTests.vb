@@ -86,6 +86,10 @@ Public Class ControlesPdvTests
         tmr.Interval = 0
         Assert.Equal(1, tmr.Interval)
         Assert.False(tmr.Enabled)
+        tmr.Enabled = True
+        tmr.Enabled = False
+        tmr.Interval = 20
+        Assert.False(tmr.Enabled)
     End Sub
 
     ' Job 68
