@@ -329,6 +329,8 @@ Public Class ControlesBasicosTests
         tab.TabVisible(1) = False
         Assert.Equal(5L, tab.Tabs)
         Assert.Equal("P1", tab(1))
+        tab.Tabs = 6
+        Assert.Equal(6L, tab.Tabs)
 
         Dim dx As New UnoEETabControlDXVb6 With {.Top = 200}
         For i = 0 To 2 : dx.TabPages.Add(New UnoEETabPageDXVb6()) : Next
