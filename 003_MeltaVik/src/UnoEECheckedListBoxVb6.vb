@@ -219,9 +219,9 @@ Partial Public Class UnoEECheckedListBoxVb6
         End Get
         Set(value As Object)
             prvObjDataSource = value
-            ' value must not be Nothing, because GetType is called on it. Only a clsRecordset,
-            ' matched by type name, is bound. Any other object is stored but not bound.
-            If GblCadenasIguales(value.GetType.Name, "clsRecordset") Then
+            ' Only a clsRecordset, matched by type name, is bound. Any other object, or Nothing, is
+            ' stored but not bound.
+            If value IsNot Nothing AndAlso GblCadenasIguales(value.GetType.Name, "clsRecordset") Then
                 If GblEsValidoRecordSet(prvObjDataSource) Then
 
                     MyBase.DataSource = prvObjDataSource.pubObjDtTabla
