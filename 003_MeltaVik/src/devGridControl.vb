@@ -71,6 +71,7 @@ Public Class devGridControl
 
     Public Overloads Sub SetDatasource(pvStrColumnaLLave As String, pvRstDatos As clsRecordset)
 
+        pubStrColumnaLlave = pvStrColumnaLLave
         Limpiar()
         If GblEsValidoRecordSet(pvRstDatos) Then
             prvRstDataSource = pvRstDatos
@@ -81,7 +82,6 @@ Public Class devGridControl
             DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Tile.TileView).Columns.Clear()
         End If
         moverInicio()
-        pubStrColumnaLlave = pvStrColumnaLLave
     End Sub
 
     ''' <summary>
@@ -132,7 +132,7 @@ Public Class devGridControl
             If Not GblEsBlanco(pubStrColumnaLlave) Then
                 If Not prvRstDataSource Is Nothing AndAlso e.Item.RowHandle >= 0 Then
                     If e.Item.RowHandle >= 0 And Not IsDBNull(DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Base.ColumnView).GetDataRow(e.Item.RowHandle).Item(pubStrColumnaLlave)) Then
-                        lngFind = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Base.ColumnView).GetDataRow(e.Item.RowHandle).Item(pubStrColumnaLlave) & "'", 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
+                        lngFind = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & CStr(DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Base.ColumnView).GetDataRow(e.Item.RowHandle).Item(pubStrColumnaLlave)).Replace("'", "''") & "'", 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
                         prvRstDataSource.AbsolutePosition = lngFind
                     End If
                 End If
@@ -164,7 +164,7 @@ Public Class devGridControl
                 If e.FocusedRowHandle >= 0 And Not IsDBNull(DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Base.ColumnView).GetDataRow(e.FocusedRowHandle).Item(pubStrColumnaLlave)) Then
                     ' Searches from the first record, so the first record whose key equals the
                     ' row's value becomes current.
-                    lngFind = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Base.ColumnView).GetDataRow(e.FocusedRowHandle).Item(pubStrColumnaLlave) & "'", 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
+                    lngFind = prvRstDataSource.Find(pubStrColumnaLlave & " = '" & CStr(DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Base.ColumnView).GetDataRow(e.FocusedRowHandle).Item(pubStrColumnaLlave)).Replace("'", "''") & "'", 0, clsRecordset.SearchDirectionEnum.adSearchForward, clsRecordset.pubEnumStart.adBookmarkFirst)
                     prvRstDataSource.AbsolutePosition = lngFind
                 End If
             End If
