@@ -222,6 +222,8 @@ Public Class ControlesBasicosTests
         dcb.SelectedIndex = 1
         Assert.Equal("Luis", dcb.Text)
         Assert.Equal("02", dcb.SelectedValue)
+        dcb.SelectedValue = "01"
+        Assert.Equal("Ana", dcb.Text)
         frm.Close()
     End Sub
 

@@ -376,6 +376,9 @@ Public Class ControlesPdvTests
         t.EliminarUltimaFila()
         t.EliminarUltimaFila()
         Assert.Throws(Of ArgumentOutOfRangeException)(Sub() t.EliminarUltimaFila())
+        ' A ticket emptied line by line takes new lines again.
+        t.AddFila("Té", "x1", "$1,000", g1, 1000, 0)
+        Assert.Equal(g1, t(0).ItemGUID)
 
         ' The lite ticket ignores a removal on an empty list and shows only the last records that fit.
         Dim l As New ctlGridTiqueteLite()

@@ -305,6 +305,10 @@ Public Class GrillasTests
             gv.FocusedRowHandle = 2
             Assert.Equal(3, intFinal)
             Assert.Equal("03", rs2.Fields("codigo").Value)
+            ' Bound again with another key column to a table without the old one.
+            grid.SetDatasource("codigo", Tres())
+            grid.SetDatasource("id", Datos({"id", "nombre"}, {"07", "Oeste"}))
+            Assert.Equal("Oeste", grid.DataSourceExt.Fields("nombre").Value)
         Finally
             frm.Close()
         End Try
