@@ -997,6 +997,18 @@ Err_AnchoTexto2:
         vbAltCtrlMask = 6
     End Enum
 
+    ''' <summary>
+    ''' Hands the KeyAscii that the KeyPress_vb6 handlers left back to the key event: 0 drops the
+    ''' key, another code replaces the typed character.
+    ''' </summary>
+    Public Sub DevolverKeyAscii(ByVal e As KeyPressEventArgs, ByVal KeyAscii As Integer)
+        If KeyAscii = 0 Then
+            e.Handled = True
+        ElseIf KeyAscii <> Asc(e.KeyChar) Then
+            e.KeyChar = Chr(KeyAscii)
+        End If
+    End Sub
+
     Public Function EquivShiftConstants(vlrModifierKeys As Keys) As ShiftConstantsVb6
         ' Only an exact modifier set matches. Keys with a key code mixed in fall through to None
         ' (0). Control with Alt gives 6.

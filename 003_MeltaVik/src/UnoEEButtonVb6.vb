@@ -312,11 +312,7 @@ Partial Public Class UnoEEButtonVb6
         ' drops the key; another value changes the typed character.
         Dim KeyAscii As Short = Asc(e.KeyChar)
         RaiseEvent KeyPress_vb6(KeyAscii)
-        If KeyAscii = 0 Then
-            e.Handled = True
-        ElseIf KeyAscii <> Asc(e.KeyChar) Then
-            e.KeyChar = Chr(KeyAscii)
-        End If
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Public Event KeyUp_vb6(ByRef KeyCode As Short, ByRef Shift As Short)

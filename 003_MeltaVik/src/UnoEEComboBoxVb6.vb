@@ -485,11 +485,7 @@ Partial Public Class UnoEEComboBoxVb6
         End If
         Dim KeyAscii As Short = Asc(e.KeyChar)
         RaiseEvent KeyPress_vb6(KeyAscii)
-        If KeyAscii = 0 Then
-            e.Handled = True
-        ElseIf KeyAscii <> Asc(e.KeyChar) Then
-            e.KeyChar = Chr(KeyAscii)
-        End If
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub ResetComboBox()

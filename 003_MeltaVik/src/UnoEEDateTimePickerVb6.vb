@@ -699,11 +699,7 @@ Partial Public Class UnoEEDateTimePickerVb6
         ' A handler that sets KeyAscii to 0 drops the key; another value changes e.KeyChar.
         Dim KeyAscii As Short = Asc(e.KeyChar)
         RaiseEvent KeyPress_vb6(KeyAscii)
-        If KeyAscii = 0 Then
-            e.Handled = True
-        ElseIf KeyAscii <> Asc(e.KeyChar) Then
-            e.KeyChar = Chr(KeyAscii)
-        End If
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
 
         RaiseEvent CallbackKeyDown_vb6(Asc(e.KeyChar), EquivShiftConstants(Control.ModifierKeys), "", Me.Value)
 

@@ -200,11 +200,7 @@ Public Class UnoEEFormVb6
     Private Sub UnoEEFormVb6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         RaiseEvent KeyPress_vb6(KeyAscii)
-        If KeyAscii = 0 Then
-            e.Handled = True
-        ElseIf KeyAscii <> Asc(e.KeyChar) Then
-            e.KeyChar = Chr(KeyAscii)
-        End If
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
         'LEO EL TAB PARA SACAR DE LA GRILLA.................
         If CStr(e.KeyChar) = vbTab Then
             'Si encuentra en alguna celda de la grilla, hace un enter en Grid

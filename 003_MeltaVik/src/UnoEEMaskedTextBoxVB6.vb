@@ -460,11 +460,7 @@ Partial Public Class UnoEEMaskedTextBoxVb6
         Else
             Dim KeyAscii As Short = Asc(e.KeyChar)
             RaiseEvent KeyPress_vb6(KeyAscii)
-            If KeyAscii = 0 Then
-                e.Handled = True
-            ElseIf KeyAscii <> Asc(e.KeyChar) Then
-                e.KeyChar = Chr(KeyAscii)
-            End If
+            ModGenerales.DevolverKeyAscii(e, KeyAscii)
         End If
     End Sub
     Private Sub UnoEEMaskedTextBoxVb6_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus

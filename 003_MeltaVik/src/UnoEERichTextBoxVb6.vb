@@ -251,11 +251,7 @@ Public Class UnoEERichTextBoxVb6
         ' uses the ANSI code page, so "A" gives 65.
         Dim KeyAscii As Integer = Asc(e.KeyChar)
         RaiseEvent KeyPress_vb6(KeyAscii)
-        If KeyAscii = 0 Then
-            e.Handled = True
-        ElseIf KeyAscii <> Asc(e.KeyChar) Then
-            e.KeyChar = Chr(KeyAscii)
-        End If
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub UnoEERichTextBoxVb6_Leave(sender As Object, e As EventArgs) Handles Me.Leave
