@@ -137,9 +137,10 @@ Partial Public Class UnoEETabControlDXVb6
     End Sub
 
     Private Sub UnoEETabControlDXVb6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        ' Asc(e.KeyChar) is an expression, so a handler that changes KeyAscii does not change the
-        ' key that was pressed.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes the typed character.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub UnoEETabControlDXVb6_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Leave

@@ -332,8 +332,10 @@ Public Class UnoEETabControlVb6
     End Sub
 
     Private Sub UnoEETabControlVb6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        ' KeyAscii is a computed value here, so a handler's change to it does not reach e.KeyChar.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes the typed character.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub UnoEETabControlVb6_Leave(sender As Object, e As EventArgs) Handles Me.Leave

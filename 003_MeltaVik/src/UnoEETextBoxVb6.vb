@@ -370,13 +370,14 @@ Public Class UnoEETextBoxVb6
 
     Private Sub UnoEETextBoxVb6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
 
-        ' Asc(e.KeyChar) is an expression, so assignments to KeyAscii in handlers do not reach
-        ' e.KeyChar. The key cannot be replaced or suppressed here.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes the typed character.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
 
         ' Index is a writable property passed ByRef, so a handler that assigns its argument writes
         ' the new value back to Index. The same applies to the other array events.
-        RaiseEvent KeyPressArray_vb6(Index, Asc(e.KeyChar))
+        RaiseEvent KeyPressArray_vb6(Index, KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
 
     End Sub
 

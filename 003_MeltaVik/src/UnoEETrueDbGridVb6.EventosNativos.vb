@@ -32,7 +32,9 @@ Partial Public Class UnoEETrueDbGridVb6
 
     'Routed Events for UnoEETrueDbGridVb6_KeyPress
     Private Sub UnoEETrueDbGridVb6_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        RaiseEvent KeyPress_Vb6(Asc(e.KeyChar))
+        Dim KeyAscii As Integer = Asc(e.KeyChar)
+        RaiseEvent KeyPress_Vb6(KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     'Routed Events for UnoEETrueDbGridVb6_KeyUp

@@ -64,9 +64,10 @@ Imports System.Reflection
     End Sub
 
     Private Sub UnoEEUserControlVb6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        ' Asc's result is a temporary value, so setting KeyAscii in a handler does not change or
-        ' suppress the key that was pressed.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes the typed character.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub UnoEEUserControlVb6_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp

@@ -268,8 +268,10 @@ Partial Public Class cmdConsultaVb6
 
     Private Sub command1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         ' Asc gives the character code in the current code page, so "A" arrives as 65. Setting
-        ' KeyAscii to 0 in a handler does not suppress the key, because only the copy changes.
-        RaiseEvent KeyPress_vb6(CShort(Asc(e.KeyChar)))
+        ' KeyAscii to 0 in a handler suppresses the key.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub command1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)

@@ -154,8 +154,10 @@ Partial Public Class ctlEntidadAFVb6
     End Sub
     Private Sub ctlEntidadVehiculo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' Asc gives the character code in the current ANSI code page.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
-        RaiseEvent KeyPressArray_vb6(Me.Index, Asc(e.KeyChar))
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        RaiseEvent KeyPressArray_vb6(Me.Index, KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
     Private Sub ctlEntidadVehiculo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         RaiseEvent KeyUp_vb6(e.KeyCode, ModGenerales.EquivShiftConstants(Control.ModifierKeys))

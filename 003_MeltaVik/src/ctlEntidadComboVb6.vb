@@ -195,8 +195,10 @@ Public Class ctlEntidadComboVb6
     Private Sub ctlEntidadComboVb6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         ' Asc maps the character through the current ANSI code page. It does not give the Unicode
         ' code point.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
-        RaiseEvent KeyPressArray_vb6(Index, Asc(e.KeyChar))
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        RaiseEvent KeyPressArray_vb6(Index, KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub ctlEntidadComboVb6_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp

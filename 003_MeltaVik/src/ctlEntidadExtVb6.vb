@@ -183,8 +183,10 @@ Partial Public Class ctlEntidadExtVb6
 
     Private Sub ctlEntidadExtvb6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' Asc maps KeyChar through the current ANSI code page, not to its Unicode value.
-        RaiseEvent KeyPress_vb6(CShort(Asc(e.KeyChar)))
-        RaiseEvent KeyPressArray_vb6(Me.Index, CShort(Asc(e.KeyChar)))
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        RaiseEvent KeyPressArray_vb6(Me.Index, KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub ctlEntidadExtvb6_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp

@@ -181,11 +181,12 @@ Public Class ctlEntidadMonedaVb6
     End Sub
 
     Private Sub ctlEntidadMonedavb6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
-        ' Asc gives the code in the current ANSI code page, not the Unicode value. Setting
-        ' KeyAscii in a handler does not change or suppress the typed key.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' Asc gives the code in the current ANSI code page, not the Unicode value.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
 
-        RaiseEvent KeyPressArray_vb6(Index, Asc(e.KeyChar))
+        RaiseEvent KeyPressArray_vb6(Index, KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub ctlEntidadMonedavb6_KeyUp(sender As Object, e As KeyEventArgs) Handles MyBase.KeyUp

@@ -2288,8 +2288,10 @@ L0:
 
     Private Sub ctlEntidadVb6_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Me.KeyPress
 
-        ' The key is passed as a computed value, so handlers cannot replace or cancel it.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
+        ' A handler that sets KeyAscii to 0 drops the key; another value changes the typed character.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
 
     End Sub
 

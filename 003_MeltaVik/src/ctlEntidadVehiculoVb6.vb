@@ -234,10 +234,11 @@ Public Class ctlEntidadVehiculoVb6
 
     Private Sub ctlEntidadVehiculoVb6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' Asc gives the character code in the system ANSI code page, not the Unicode code point
-        ' that AscW would return. For example, "A" gives 65. The value travels as a temporary, so
-        ' a handler that rewrites KeyAscii does not alter e.KeyChar or cancel the keystroke.
-        RaiseEvent KeyPress_vb6(Asc(e.KeyChar))
-        RaiseEvent KeyPressArray_Vb6(Me.Index, Asc(e.KeyChar))
+        ' that AscW would return. For example, "A" gives 65.
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        RaiseEvent KeyPress_vb6(KeyAscii)
+        RaiseEvent KeyPressArray_Vb6(Me.Index, KeyAscii)
+        ModGenerales.DevolverKeyAscii(e, KeyAscii)
     End Sub
 
     Private Sub ctlEntidadVehiculoVb6_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp

@@ -60,6 +60,12 @@ Public Class ControlesBasicosTests
         txt.Text = "XY"
         otro.Focus() : Eventos()
         Assert.True(otro.Focused)
+        ' A KeyPress_vb6 handler that sets KeyAscii to 0 drops the key.
+        AddHandler txt.KeyPress_vb6, Sub(ByRef KeyAscii As Short) If KeyAscii = Asc("x") Then KeyAscii = 0
+        txt.Text = ""
+        txt.Focus() : Eventos()
+        SendKeys.SendWait("axb") : Eventos()
+        Assert.Equal("ab", txt.Text)
         frm.Close()
     End Sub
 
