@@ -998,6 +998,15 @@ Err_AnchoTexto2:
     End Enum
 
     ''' <summary>
+    ''' The text a Vb6 control keeps in Tag: CStr for Nothing, strings, numbers, dates and Char
+    ''' arrays, ToString() for any other object.
+    ''' </summary>
+    Public Function TagComoTexto(ByVal value As Object) As String
+        If value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char() Then Return CStr(value)
+        Return value.ToString()
+    End Function
+
+    ''' <summary>
     ''' Hands the KeyAscii that the KeyPress_vb6 handlers left back to the key event: 0 drops the
     ''' key, another code replaces the typed character.
     ''' </summary>

@@ -109,7 +109,7 @@ Public Class UnoEEFormVb6
             Return IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(ByVal value As Object)
-            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(value)
         End Set
     End Property
 

@@ -31,7 +31,7 @@ Public Class UnoEETextBoxVb6
         End Get
         Set(value As Object)
             ' Values are stored through CStr, so non-string objects are kept as text.
-            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(value)
         End Set
     End Property
 

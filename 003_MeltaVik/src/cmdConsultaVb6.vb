@@ -198,7 +198,7 @@ Partial Public Class cmdConsultaVb6
         End Get
         Set(ByVal value As Object)
             ' The value is stored as a string, so setting 5 and reading it back gives "5".
-            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(value)
         End Set
     End Property
 

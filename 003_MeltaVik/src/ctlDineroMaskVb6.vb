@@ -33,7 +33,7 @@ Partial Public Class ctlDineroMaskVb6
         Set(ByVal value As Object)
             ' CStr turns Nothing into an empty string; a value that CStr cannot convert is kept as
             ' its ToString() text.
-            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(value)
         End Set
     End Property
 

@@ -51,7 +51,7 @@ Partial Public Class ctlDineroVb6
         Set(ByVal Value As Object)
             ' The value is stored as its string form, so reading Tag back never returns the
             ' original object type.
-            MyBase.Tag = If(Value Is Nothing OrElse TypeOf Value Is IConvertible OrElse TypeOf Value Is Char(), CStr(Value), Value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(Value)
         End Set
     End Property
 

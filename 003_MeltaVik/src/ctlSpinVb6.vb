@@ -20,7 +20,7 @@ Public Class ctlSpinVb6
         Set(ByVal value As Object)
             ' Whatever is assigned is stored as its string form, so a number set here reads back
             ' as text.
-            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(value)
         End Set
     End Property
 

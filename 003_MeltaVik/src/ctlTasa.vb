@@ -195,7 +195,7 @@ Public Class ctlTasa
             Tag = IIf(IsNothing(MyBase.Tag), String.Empty, MyBase.Tag)
         End Get
         Set(ByVal Value)
-            MyBase.Tag = If(Value Is Nothing OrElse TypeOf Value Is IConvertible OrElse TypeOf Value Is Char(), CStr(Value), Value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(Value)
         End Set
     End Property
 

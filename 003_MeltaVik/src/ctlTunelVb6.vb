@@ -30,7 +30,7 @@ Public Class ctlTunelVb6
         Set(ByVal value As Object)
             ' Every value is stored as its string form, so reading Tag back gives a String, not
             ' the object that was assigned.
-            MyBase.Tag = If(value Is Nothing OrElse TypeOf value Is IConvertible OrElse TypeOf value Is Char(), CStr(value), value.ToString())
+            MyBase.Tag = ModGenerales.TagComoTexto(value)
         End Set
     End Property
     Public Shadows Property BackColor() As System.Int64 Implements IControlVb6.BackColor
