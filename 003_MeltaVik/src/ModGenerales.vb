@@ -998,6 +998,19 @@ Err_AnchoTexto2:
     End Enum
 
     ''' <summary>
+    ''' The control carried in a drag's data, which DragDrop_vb6 hands on as its Source; Nothing
+    ''' when the data holds no control.
+    ''' </summary>
+    Public Function ObtenerControlArrastrado(ByVal pData As IDataObject) As Control
+        If pData Is Nothing Then Return Nothing
+        For Each strFormato As String In pData.GetFormats()
+            Dim ctlArrastrado As Control = TryCast(pData.GetData(strFormato), Control)
+            If ctlArrastrado IsNot Nothing Then Return ctlArrastrado
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' The text a Vb6 control keeps in Tag: CStr for Nothing, strings, numbers, dates and Char
     ''' arrays, ToString() for any other object.
     ''' </summary>

@@ -315,18 +315,9 @@ Public Class UnoEEGroupBoxDXVb6
     Private Sub UnoEEGroupBoxVb6_DragDrop( _
           ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Dim ptCliente As Point = Me.PointToClient(New Point(e.X, e.Y))
-        RaiseEvent DragDrop_vb6(ObtenerControlArrastrado(e.Data), CSng(ptCliente.X), CSng(ptCliente.Y))
+        RaiseEvent DragDrop_vb6(ModGenerales.ObtenerControlArrastrado(e.Data), CSng(ptCliente.X), CSng(ptCliente.Y))
 
     End Sub
-
-    Private Function ObtenerControlArrastrado(ByVal pData As IDataObject) As Control
-        If pData Is Nothing Then Return Nothing
-        For Each strFormato As String In pData.GetFormats()
-            Dim ctlArrastrado As Control = TryCast(pData.GetData(strFormato), Control)
-            If ctlArrastrado IsNot Nothing Then Return ctlArrastrado
-        Next
-        Return Nothing
-    End Function
 
     Public WriteOnly Property MousePointer() As Short
         Set(value As Short)

@@ -269,15 +269,6 @@ Public Class UnoEEGroupBoxVb6
     Private Sub UnoEEGroupBoxVb6_DragDrop(sender As Object, e As DragEventArgs) Handles Me.DragDrop
         ' Source is the dragged control carried in the data; X and Y are client coordinates.
         Dim ptCliente As Point = Me.PointToClient(New Point(e.X, e.Y))
-        RaiseEvent DragDrop_vb6(ObtenerControlArrastrado(e.Data), CSng(ptCliente.X), CSng(ptCliente.Y))
+        RaiseEvent DragDrop_vb6(ModGenerales.ObtenerControlArrastrado(e.Data), CSng(ptCliente.X), CSng(ptCliente.Y))
     End Sub
-
-    Private Function ObtenerControlArrastrado(ByVal pData As IDataObject) As Control
-        If pData Is Nothing Then Return Nothing
-        For Each strFormato As String In pData.GetFormats()
-            Dim ctlArrastrado As Control = TryCast(pData.GetData(strFormato), Control)
-            If ctlArrastrado IsNot Nothing Then Return ctlArrastrado
-        Next
-        Return Nothing
-    End Function
 End Class
