@@ -1479,9 +1479,8 @@ L0:
         Dim objPropiedades As PROPIEDADESGRILLA
         If UnoEEGeneral.clsGenerales.GblEsValidoRecordSet(AdoRecordset) Then
             If AdoRecordset.RecordCount() = 1 Then
-                Dim DispararEntidadSel As Boolean = DispararEntidadSeleccionada
                 LLenarControles(AdoRecordset)
-                If DispararEntidadSel Then
+                If DispararEntidadSeleccionada Then
                     RaiseEvent EntidadSeleccionada()
                 End If
                 Return Nothing
