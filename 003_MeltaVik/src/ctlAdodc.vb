@@ -438,6 +438,16 @@ Partial Public Class ctlAdodc
 
 
     ''' <summary>
+    ''' After a button's move fails: clears the navigation flags and joins MoverPosicion again, as
+    ''' the move would have done on success.
+    ''' </summary>
+    Private Sub ReanudarNavegacion()
+        prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
+        prvObjRecordset.PubBlnDesdeCtlAdodc = False
+        AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
+    End Sub
+
+    ''' <summary>
     ''' Order matters. WillMove can cancel, then the move, then RecordChangeComplete, then the bound
     ''' controls refresh, and MoveComplete comes last.
     ''' </summary>
@@ -476,11 +486,7 @@ Partial Public Class ctlAdodc
         Exit Sub
 
 Err:
-        If pvBlnSinManejador Then
-            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
-            prvObjRecordset.PubBlnDesdeCtlAdodc = False
-            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
-        End If
+        If pvBlnSinManejador Then ReanudarNavegacion()
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMoveFirst, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -516,11 +522,7 @@ Err:
         Exit Sub
 
 Err:
-        If pvBlnSinManejador Then
-            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
-            prvObjRecordset.PubBlnDesdeCtlAdodc = False
-            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
-        End If
+        If pvBlnSinManejador Then ReanudarNavegacion()
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMovePrevious, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -559,11 +561,7 @@ Err:
         Exit Sub
 
 Err:
-        If pvBlnSinManejador Then
-            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
-            prvObjRecordset.PubBlnDesdeCtlAdodc = False
-            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
-        End If
+        If pvBlnSinManejador Then ReanudarNavegacion()
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMoveNext, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
@@ -598,11 +596,7 @@ Err:
         Exit Sub
 
 Err:
-        If pvBlnSinManejador Then
-            prvObjRecordset.PubBlnDesdeCtlAdodcPorNavegacion = False
-            prvObjRecordset.PubBlnDesdeCtlAdodc = False
-            AddHandler prvObjRecordset.MoverPosicion, AddressOf MoverPosicion
-        End If
+        If pvBlnSinManejador Then ReanudarNavegacion()
         RaiseEvent MoveComplete(EventReasonEnum.adRsnMoveLast, Err(), adStatus, prvObjRecordset)
         RaiseEvent AdodcError(Err.Number, Err.Description, Err.LastDllError, Err.Source, Err.HelpFile, Err.HelpContext, True)
     End Sub
