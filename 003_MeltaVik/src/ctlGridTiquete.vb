@@ -352,6 +352,15 @@ Public Class ctlGridTiquete
     End Sub
 
     ''' <summary>
+    ''' Undoes what the add joined to a removed line and releases it.
+    ''' </summary>
+    Private Sub DescartarItem(ByVal objItem As ctlItemTiquete)
+        RemoveHandler objItem.TeclaPress, AddressOf navegacionFilas
+        RemoveHandler objItem.KeyUp, AddressOf ctlGridTiquete_KeyUp
+        objItem.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Expects at least one row, because RemoveAt on an empty collection throws. The last remaining
     ''' row is then selected.
     ''' </summary>
@@ -359,9 +368,7 @@ Public Class ctlGridTiquete
 
         Dim objItem As ctlItemTiquete = CType(tplItems.Controls(tplItems.Controls.Count - 1), ctlItemTiquete)
         tplItems.Controls.RemoveAt(tplItems.Controls.Count - 1)
-        RemoveHandler objItem.TeclaPress, AddressOf navegacionFilas
-        RemoveHandler objItem.KeyUp, AddressOf ctlGridTiquete_KeyUp
-        objItem.Dispose()
+        DescartarItem(objItem)
         If tplItems.Controls.Count > 0 Then
             Me.tplItems.RowStyles.RemoveAt(Me.tplItems.RowStyles.Count - 1)
 
@@ -404,9 +411,7 @@ Public Class ctlGridTiquete
     End Sub
     Public Sub LimpiarGridTiquete()
         For Each objItem As ctlItemTiquete In _prvArrItems
-            RemoveHandler objItem.TeclaPress, AddressOf navegacionFilas
-            RemoveHandler objItem.KeyUp, AddressOf ctlGridTiquete_KeyUp
-            objItem.Dispose()
+            DescartarItem(objItem)
         Next
         tplItems.Controls.Clear()
         _prvArrItems.Clear()
