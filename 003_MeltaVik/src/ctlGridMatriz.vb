@@ -418,13 +418,8 @@ Public Class ctlGridMatriz
         ' color is put back here.
         btnUp.FlatAppearance.BorderColor = Color.LightGray
 
-        If prvBlnMostrarScroll = True Then
-            tblPnlScroll.Visible = True
-        Else
-            If pnlContenedorGeneral.RowStyles(1).Height > 0 Then prvSngAlturaScroll = pnlContenedorGeneral.RowStyles(1).Height
-            pnlContenedorGeneral.RowStyles(1).Height = 0
-            tblPnlScroll.Visible = False
-        End If
+        ' The scroll row is shown or collapsed as the property setter does.
+        MostrarScroll = prvBlnMostrarScroll
 
         ' Row height depends on the laid-out area height, so the grid is reset at load.
         LimpiarMatriz()
