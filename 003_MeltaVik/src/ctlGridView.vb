@@ -73,13 +73,13 @@ Public Class ctlGridView
         ' Set before binding, so any focus change raised while binding uses the new key column.
         pubStrColumnaLlave = pvStrColumnaLLave
         Limpiar()
+        If Not MainView Is Nothing AndAlso TypeOf MainView Is TileView And pvBlnLimpiarView Then
+            DirectCast(MainView, TileView).Columns.Clear()
+        End If
         If Not pvRstDatos Is Nothing AndAlso Not pvRstDatos.pubObjDtTabla Is Nothing Then
             prvRstDataSource = pvRstDatos
             DatasourceToLower()
             DataSource = prvRstDataSource.pubOjbDtView
-        End If
-        If Not MainView Is Nothing AndAlso TypeOf MainView Is TileView And pvBlnLimpiarView Then
-            DirectCast(MainView, TileView).Columns.Clear()
         End If
         moverInicio()
     End Sub

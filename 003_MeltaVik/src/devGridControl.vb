@@ -73,14 +73,14 @@ Public Class devGridControl
 
         pubStrColumnaLlave = pvStrColumnaLLave
         Limpiar()
+        If Not Me.MainView Is Nothing And TypeOf Me.MainView Is DevExpress.XtraGrid.Views.Tile.TileView Then
+            DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Tile.TileView).Columns.Clear()
+        End If
         If GblEsValidoRecordSet(pvRstDatos) Then
             prvRstDataSource = pvRstDatos
             Me.DataSource = prvRstDataSource.pubObjDtTabla
         End If
 
-        If Not Me.MainView Is Nothing And TypeOf Me.MainView Is DevExpress.XtraGrid.Views.Tile.TileView Then
-            DirectCast(Me.MainView, DevExpress.XtraGrid.Views.Tile.TileView).Columns.Clear()
-        End If
         moverInicio()
     End Sub
 

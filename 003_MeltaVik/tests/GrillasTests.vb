@@ -297,6 +297,9 @@ Public Class GrillasTests
             dev.SetDatasource(New List(Of String) From {"nombre"}, Datos({"codigo", "nombre"}, {"09", "Oeste"}))
             Assert.Equal(1, vista.RowCount)
             Assert.Equal("nombre", DirectCast(vista.TileTemplate(0), TileViewItemElement).Column.FieldName)
+            ' Bound by key column, the tile view keeps the new table's columns.
+            dev.SetDatasource("codigo", Tres())
+            Assert.NotNull(vista.Columns("nombre"))
 
             Dim rs2 As clsRecordset = Tres()
             Dim intFinal As Integer = -1
@@ -309,6 +312,10 @@ Public Class GrillasTests
             grid.SetDatasource("codigo", Tres())
             grid.SetDatasource("id", Datos({"id", "nombre"}, {"07", "Oeste"}))
             Assert.Equal("Oeste", grid.DataSourceExt.Fields("nombre").Value)
+            Dim mosaico As New ctlGridView With {.MainView = New TileView}
+            pnl.Controls.Add(mosaico)
+            mosaico.SetDatasource("codigo", Tres())
+            Assert.NotNull(DirectCast(mosaico.MainView, TileView).Columns("nombre"))
         Finally
             frm.Close()
         End Try
