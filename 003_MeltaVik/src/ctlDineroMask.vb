@@ -72,6 +72,7 @@ Public Class ctlDineroMask
 
         prvStrSimbolo = const_Simbolo
         prvStrFormat = "###,###,###,###,##0.00"
+        prvIntNumValDecimal = 2
         prvStrDisplayFormat = "###,###,###,###,##0.00;;Null"
         ' The flag is read in Tdbn2_ValueChanged, so any ValueChanged raised while formats are
         ' applied does not raise Change to the host. It must be reset afterwards or Change stays

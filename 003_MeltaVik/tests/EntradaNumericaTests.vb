@@ -108,6 +108,17 @@ Public Class EntradaNumericaTests
         Assert.Equal({987.65D}, lstCambios)
     End Sub
 
+    <Fact> ' Job 2: the decimals of the format are typed in the visible box
+    Public Sub DineroMask_DecimalesDelFormatoSeTeclean()
+        Dim ctl As New ctlDineroMask()
+        Dim txt = Salida(ctl)
+        Dim tdbn = Hallar(Of TextBox)(ctl, "tdbn")
+        Enfocar(tdbn) : tdbn.SelectAll()
+        SendKeys.SendWait("12.34")
+        Enfocar(txt)
+        Assert.Equal(12.34D, ctl.Value)
+    End Sub
+
     ' Delete reaches ProcessCmdKey through the key-down preprocessing of the message loop, as a key press does.
     Private Shared Sub Suprimir(ctl As Control)
         ctl.PreProcessMessage(Message.Create(ctl.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
