@@ -251,13 +251,13 @@ Public Class ctlDineroMask
             Dim prtStrTMP As String
             If Not EsCadenaVacia(value) Then
                 ' The decimal count is taken after the later of the last comma and the last
-                ' period. This only happens when both appear. Example: "###,##0.00" has the comma
-                ' at 4 and the period at 8, so Mid from 9 gives "00" and 2 decimals. "##0.00" has
-                ' no comma, so it gives 0 decimals. An empty value leaves the previous count
-                ' unchanged.
+                ' period. This only happens when a period appears. Example: "###,##0.00" has the
+                ' comma at 4 and the period at 8, so Mid from 9 gives "00" and 2 decimals. "##0.00"
+                ' gives 2 decimals as well. "#,##0" has no period, so it gives 0 decimals. An empty
+                ' value leaves the previous count unchanged.
                 prtIntPos = InStrRev(value, ",", -1)
                 prtIntPos2 = InStrRev(value, ".", -1)
-                If prtIntPos <> 0 And prtIntPos2 <> 0 Then
+                If prtIntPos2 <> 0 Then
                     If prtIntPos < prtIntPos2 Then prtIntPos = prtIntPos2
                 Else
                     prtIntPos = 0

@@ -117,6 +117,11 @@ Public Class EntradaNumericaTests
         SendKeys.SendWait("12.34")
         Enfocar(txt)
         Assert.Equal(12.34D, ctl.Value)
+        ctl.Format = "##0.00"
+        Enfocar(tdbn) : tdbn.SelectAll()
+        SendKeys.SendWait("56.78")
+        Enfocar(txt)
+        Assert.Equal(56.78D, ctl.Value)
     End Sub
 
     ' Delete reaches ProcessCmdKey through the key-down preprocessing of the message loop, as a key press does.
