@@ -471,7 +471,6 @@ Public Class ctlEntidadMoneda
     End Property
     Public Property IdMonedaASugerir() As String
         Get
-            IdMonedaBase = m_StrIdMonedaASugerir
             IdMonedaASugerir = m_StrIdMonedaASugerir
         End Get
         Set(ByVal Value As String)

@@ -274,7 +274,7 @@ Public Class EntidadesTests
                                       End Sub
         AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short, ByRef o As Object)
                                             lstTipos.Add(t)
-                                            ctl.AdoRecordset = Registros(3, "EUR", "Euro")
+                                            ctl.AdoRecordset = If(ctl.IdMoneda = "USD", Registros(2, "USD", "Dólar"), Registros(3, "EUR", "Euro"))
                                         End Sub
         AddHandler ctl.LeerTasas, Sub()
                                       intTasas += 1
@@ -299,6 +299,13 @@ Public Class EntidadesTests
         Next
         Assert.Equal(1, intTasas)
         Assert.Equal(1.08D, ctl.ValorBase) : Assert.Equal(4321.5D, ctl.ValorLocal)
+        ' The host reads the currency to suggest; choosing the base currency then asks no base rate.
+        Dim strSugerida = ctl.IdMonedaASugerir
+        txtId.Focus() : Eventos()
+        txtId.Text = "USD"
+        txtOtro.Focus() : Eventos()
+        Assert.Equal("USD", ctl.IdMoneda)
+        Assert.False(ctl.ObtenerControl(ctlEntidadMoneda.EnumControlEntidadMoneda.EnumControlEntidadMonedaGTBase).Enabled)
         frm.Close()
     End Sub
     ' Job 10: a code the host does not find raises EntidadNoExiste and keeps the focus on the code;
