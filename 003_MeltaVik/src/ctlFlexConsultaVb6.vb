@@ -238,7 +238,9 @@ Partial Public Class ctlFlexConsultaVb6
                                                        ByVal pvIntTipoDato As clsColumnaCambioColor.PubEnumTipoDatoColumna, _
                                                        ByVal pvDecValueCol As Decimal, ByVal pvStrTextCol As String, ByRef prColor As System.Drawing.Color) Handles MyBase.CambiarColorColumna
 
-        RaiseEvent CambiarColorColumna_vb6(pvStrNombreCol, pvIntTipoDato, pvDecValueCol, pvStrTextCol, ColorTranslator.ToOle(prColor))
+        Dim lngColor As Long = ColorTranslator.ToOle(prColor)
+        RaiseEvent CambiarColorColumna_vb6(pvStrNombreCol, pvIntTipoDato, pvDecValueCol, pvStrTextCol, lngColor)
+        prColor = ModGenerales.ColorTranslatorVB6(lngColor)
     End Sub
 
     ''' <summary>

@@ -64,8 +64,9 @@ Public Class ConsultaTests
         Return Enumerable.Range(1, flex.Rows.Count - 1).Single(Function(r) CStr(flex.GetData(r, ctl.BuscarColIndex("codigo"))) = strCodigo)
     End Function
 
-    Private Shared Function Consulta(Optional antes As Action(Of ctlFlexConsulta) = Nothing, Optional rsEstructura As clsRecordset = Nothing, Optional rsDatos As clsRecordset = Nothing) As ctlFlexConsulta
-        Dim ctl As New ctlFlexConsulta With {.Width = 600, .Height = 400}
+    Private Shared Function Consulta(Optional antes As Action(Of ctlFlexConsulta) = Nothing, Optional rsEstructura As clsRecordset = Nothing, Optional rsDatos As clsRecordset = Nothing, Optional ctl As ctlFlexConsulta = Nothing) As ctlFlexConsulta
+        If ctl Is Nothing Then ctl = New ctlFlexConsulta
+        ctl.Width = 600 : ctl.Height = 400
         Mostrar(ctl)
         ' The host keeps the report's settings string that Salvar hands it and gives it back on LeerYLlenarForma.
         Dim strParametros As String = ""
@@ -229,6 +230,17 @@ Public Class ConsultaTests
         Assert.Equal(Color.Green.ToArgb(), flex.GetCellStyle(intFilaA1, 3).ForeColor.ToArgb())
         Assert.NotEqual(Color.Green.ToArgb(), flex.GetCellStyle(intFilaB2, 3).ForeColor.ToArgb())
         Assert.NotEqual(Color.Red.ToArgb(), flex.GetCellStyle(intFilaB2, 3).ForeColor.ToArgb())
+        ' The VB6 layer: the OLE colour that a CambiarColorColumna_vb6 handler sets reaches the cell.
+        flex = Consulta(Sub(c)
+                            c.PubStrColumnasCambioColor = "valor"
+                            AddHandler DirectCast(c, ctlFlexConsultaVb6).CambiarColorColumna_vb6, Sub(strCol As String, intTipo As clsColumnaCambioColor.PubEnumTipoDatoColumna, dblValor As Double, strTexto As String, ByRef lngColor As Long)
+                                                                                                     If dblValor > 1000 Then lngColor = ColorTranslator.ToOle(Color.Green)
+                                                                                                 End Sub
+                        End Sub, ctl:=New ctlFlexConsultaVb6).pubVSFlexConsulta
+        intFilaA1 = Enumerable.Range(1, flex.Rows.Count - 1).Single(Function(r) CStr(flex.GetData(r, 1)) = "A1")
+        intFilaB2 = Enumerable.Range(1, flex.Rows.Count - 1).Single(Function(r) CStr(flex.GetData(r, 1)) = "B2")
+        Assert.Equal(Color.Green.ToArgb(), flex.GetCellStyle(intFilaA1, 3).ForeColor.ToArgb())
+        Assert.NotEqual(Color.Green.ToArgb(), flex.GetCellStyle(intFilaB2, 3).ForeColor.ToArgb())
     End Sub
 
     ' Issue 13: the inner grid taking the focus raises ObtuvoFoco to the host.
