@@ -388,11 +388,17 @@ Public Class ctlFormula
         Dim intOperaStart As Integer
         Dim intReturn As Integer
 
-        ' Only a surplus of '(' is reported here. The message gets the number still open, so 3
-        ' opened and 1 closed puts 2 in place of "%".
+        ' A surplus of '(' gets the number still open, so 3 opened and 1 closed puts 2 in place of
+        ' "%". A surplus of ')' gets the unbalanced message, as in cmdValidar.
         If mvarIntParentesisAbiertosTotal > mvarIntParentesisCerradosTotal Then
             mvarStrErrorValidacion = ReemplazarCadenaEnTexto(LeerRecursoCadena(107), "%", Trim(Str(mvarIntParentesisAbiertosTotal - mvarIntParentesisCerradosTotal)))
             mvarIntErrorValidacion = 107
+            lngErrMensaje = mvarIntErrorValidacion
+            strMensaje = mvarStrErrorValidacion
+            ValidacionOK = False
+        ElseIf mvarIntParentesisAbiertosTotal < mvarIntParentesisCerradosTotal Then
+            mvarStrErrorValidacion = LeerRecursoCadena(109)
+            mvarIntErrorValidacion = 109
             lngErrMensaje = mvarIntErrorValidacion
             strMensaje = mvarStrErrorValidacion
             ValidacionOK = False

@@ -201,6 +201,10 @@ Public Class ConsultaDialogosTests
         Assert.False(ctl.ValidacionOK(lngNumero, strMensaje))
         Assert.Equal(107, lngNumero)
         Clic(ctl, "cmdValidar")
+        ' A ')' left over after a complete expression.
+        ctl.Iniciar("", "[Rowid42]-[Rowid43])", filas, "nombre", "numero", "tipo", "rowid")
+        Assert.False(ctl.ValidacionOK(lngNumero, strMensaje))
+        Assert.Equal(109, lngNumero)
         ctl.Iniciar("", "[Rowid42][Rowid43]", filas, "nombre", "numero", "tipo", "rowid")
         Assert.False(ctl.ValidacionOK(lngNumero, strMensaje))
         Assert.Equal(103, lngNumero)
