@@ -283,10 +283,10 @@ Partial Public Class ctlFlexConsultaVb6
         ' Starts False, so the message box shows only when an Error_vb6 handler sets it to True.
         Dim prBlnShowMsgBox As Boolean
 
-        ' The code and the text shown come from the VB Err object rather than from e.
-        RaiseEvent Error_vb6(Err.Number, prBlnShowMsgBox)
+        ' The code and the text shown come from the grid's exception in e.
+        RaiseEvent Error_vb6(e.Exception.HResult, prBlnShowMsgBox)
         If prBlnShowMsgBox Then
-            MsgBox(Err.Description, MsgBoxStyle.Critical)
+            MsgBox(e.Exception.Message, MsgBoxStyle.Critical)
         End If
     End Sub
 
