@@ -31,7 +31,7 @@ Public Class ctlEntidad
     ''' </summary>
     Public Event ConsultarEntidad(ByVal TipoDeConsulta As Integer)
     Public Event ConsultarEntidad_sender(ByVal Sender As ctlEntidad, ByVal TipoDeConsulta As Integer)
-    Public Event ControlActivo(ByVal CausesValidation As Boolean)
+    Public Event ControlActivo(ByRef CausesValidation As Boolean)
     Public Event ChangeId(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     Public Event ChangeDesc(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     Public Event KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)

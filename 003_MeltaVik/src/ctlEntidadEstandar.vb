@@ -81,7 +81,7 @@ Public Class ctlEntidadEstandar
     ''' AdoRecordset before returning.
     ''' </summary>
     Public Event ConsultarEntidad(ByVal TipoDeConsulta As Integer)
-    Public Event ControlActivo(ByVal CausesValidation As Boolean)
+    Public Event ControlActivo(ByRef CausesValidation As Boolean)
     Public Event ChangeId(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     Public Event ChangeDesc(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     Public Event KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)

@@ -60,10 +60,17 @@ Public Class EntidadesTests
                                             ctl.AdoRecordset = Registros(7, "A1", "Main")
                                         End Sub
         AddHandler ctl.EntidadSeleccionada, Sub() intSel += 1
+        ' The host's ControlActivo answer decides whether leaving the code looks it up.
+        Dim blnValidar As Boolean
+        AddHandler ctl.ControlActivo, Sub(ByRef c As Boolean) c = blnValidar
         Dim frm = Mostrar(ctl)
         Dim txt As Control = ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextID)
         txt.Focus() : Eventos()
         txt.Text = "A1"
+        ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextDesc).Focus() : Eventos()
+        Assert.Empty(lstTipos)
+        blnValidar = True
+        txt.Focus() : Eventos()
         ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextDesc).Focus() : Eventos()
         Assert.Equal({1}, lstTipos.ToArray())
         Assert.Equal("A1", ctl.ID) : Assert.Equal("Main", ctl.Desc) : Assert.Equal(7, ctl.Rowid)
@@ -176,6 +183,30 @@ Public Class EntidadesTests
         Assert.Equal({0}, lstTipos.ToArray())
         Assert.Single(lstFormas)
         Assert.Equal("A1", ctl.ID) : Assert.True(frm.Enabled)
+        frm.Close()
+    End Sub
+    ' Job 12: leaving a typed code looks it up only when the host's ControlActivo answer allows it.
+    <Fact>
+    Public Sub EntidadEstandar_ControlActivoDecideLaConsulta()
+        Dim ctl As New ctlEntidadEstandar With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2}
+        Dim blnValidar As Boolean, lstTipos As New List(Of Integer)
+        AddHandler ctl.ControlActivo, Sub(ByRef c As Boolean) c = blnValidar
+        AddHandler ctl.ConsultarEntidad, Sub(t)
+                                            lstTipos.Add(t)
+                                            ctl.AdoRecordset = Registros(7, "A1", "Main")
+                                        End Sub
+        Dim txtOtro As TextBox = Nothing
+        Dim frm = MostrarConSalida(ctl, txtOtro)
+        Dim txtId = Hallar(ctl, "txtID")
+        txtId.Focus() : Eventos()
+        txtId.Text = "A1"
+        txtOtro.Focus() : Eventos()
+        Assert.Empty(lstTipos)
+        blnValidar = True
+        txtId.Focus() : Eventos()
+        txtOtro.Focus() : Eventos()
+        Assert.Equal({1}, lstTipos.ToArray())
+        Assert.Equal("Main", ctl.Desc)
         frm.Close()
     End Sub
     ' Job 12 (issue 13): the dialog's timer (Elapsed, on the UI thread) empties the type-ahead
