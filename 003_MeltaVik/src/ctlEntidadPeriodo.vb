@@ -22,7 +22,7 @@ Partial Public Class ctlEntidadPeriodo
     Public Event EntidadNoExiste()
     Public Event EntidadSeleccionada()
     Public Event ConsultarEntidad(ByVal TipoDeConsulta As Integer)
-    Public Event ControlActivo(ByVal CausesValidation As Boolean)
+    Public Event ControlActivo(ByRef CausesValidation As Boolean)
     Public Event ChangeId()
     Public Event Cancelar()
     

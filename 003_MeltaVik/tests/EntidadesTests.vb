@@ -423,6 +423,30 @@ Public Class EntidadesTests
         frm.Close()
     End Sub
 
+    ' Job 15: leaving a typed period looks it up only when the host's ControlActivo answer allows it.
+    <Fact>
+    Public Sub EntidadPeriodo_ControlActivoDecideLaConsulta()
+        Dim ctl As New ctlEntidadPeriodo
+        Dim blnValidar As Boolean, lstTipos As New List(Of Integer)
+        AddHandler ctl.ControlActivo, Sub(ByRef c As Boolean) c = blnValidar
+        AddHandler ctl.ConsultarEntidad, Sub(t)
+                                            lstTipos.Add(t)
+                                            ctl.pubRecEntidad = Registros(5, "202401", "Enero 2024")
+                                        End Sub
+        Dim txtOtro As TextBox = Nothing
+        Dim frm = MostrarConSalida(ctl, txtOtro)
+        Dim msk = Hallar(ctl, "mskPeriodo")
+        msk.Focus() : Eventos()
+        msk.Text = "202401"
+        txtOtro.Focus() : Eventos()
+        Assert.Empty(lstTipos)
+        blnValidar = True
+        msk.Focus() : Eventos()
+        txtOtro.Focus() : Eventos()
+        Assert.Equal({1}, lstTipos.ToArray())
+        frm.Close()
+    End Sub
+
     ' Job 15
     <Fact>
     Public Sub EntidadPeriodo_PeriodoTecleadoSeLlenaOInexistente()
