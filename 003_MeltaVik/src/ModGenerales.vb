@@ -461,7 +461,7 @@ Error_SeleccionarTexto:
     ''' <remarks></remarks>
     Public Function BuscarComboItemData(ByVal Ctl As System.Windows.Forms.ComboBox, ByVal ItemData As Integer) As System.Int32
         ' Searching moves SelectedIndex through the items, so SelectedIndexChanged fires for each
-        ' one tried. A miss leaves the last item selected.
+        ' one tried. A miss leaves the last item selected and returns -1.
         Dim lngPosCtl As Integer
 
         Try
@@ -473,6 +473,7 @@ Error_SeleccionarTexto:
                     Return lngPosCtl
                 End If
             Next
+            Return -1
         Catch ex As Exception
             ' A null SelectedValue, or any other failure during the scan, returns -1.
             Return -1

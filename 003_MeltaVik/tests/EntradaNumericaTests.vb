@@ -418,6 +418,12 @@ Public Class EntradaNumericaTests
         Assert.Equal(ShiftConstantsVb6.vbAltCtrlMask, EquivShiftConstants(Keys.Control Or Keys.Alt))
         Assert.Equal(MouseButtonConstantsVb6.None, EquivMouseButton(MouseButtons.Left Or MouseButtons.Right))
         Assert.Equal(Left(Environment.UserName, 32), LeerNombreUsuario())
+        ' A combo's ItemData is found at its index; one that no item has gives -1, not the first item.
+        Dim cbo As New ComboBox With {.DisplayMember = "Key", .ValueMember = "Value"}
+        Forma(cbo)
+        cbo.DataSource = New List(Of KeyValuePair(Of String, Integer)) From {New KeyValuePair(Of String, Integer)("Uno", 10), New KeyValuePair(Of String, Integer)("Dos", 20)}
+        Assert.Equal(1, BuscarComboItemData(cbo, 20))
+        Assert.Equal(-1, BuscarComboItemData(cbo, 99))
     End Sub
 
     <Fact> ' Job 90 (issue 4): CloneManual copies the structure and the rows into a new recordset.
