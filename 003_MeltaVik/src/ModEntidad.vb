@@ -151,7 +151,7 @@ ErrCrearYConfigurarGrilla:
             ' With two levels, Top is left unchanged.
             If Propiedades.DosNIveles = True Then
             Else
-                .Top = System.Windows.Forms.Screen.FromControl(Propiedades.usercontrol).Bounds.Location.Y
+                .Top = Propiedades.TopUserControl + Propiedades.ctlId.Height
             End If
 
         End With

@@ -1229,6 +1229,7 @@ Err_Renamed:
             .Alinear = prvEnumAlinear
             .DosNIveles = prvBlnDosNiveles
             .LeftUserControl = Me.Left
+            .TopUserControl = Me.Top
             .usercontrol = Me
             .Width = prvIntWidthGrilla
             .WidthUserControl = Me.Width

@@ -1488,6 +1488,7 @@ L0:
                 objPropiedades.Alinear = m_Alinear
                 objPropiedades.DosNIveles = m_DosNiveles
                 objPropiedades.LeftUserControl = Me.Left
+                objPropiedades.TopUserControl = Me.Top
                 objPropiedades.usercontrol = Me
                 objPropiedades.EstadoVisible = False
                 objPropiedades.Width = m_WidthGrilla

@@ -119,6 +119,32 @@ Public Class EntidadesTests
         Assert.True(frm.Enabled)
         frm.Close()
     End Sub
+    ' Jobs 10 and 14: the list button opens the grid on the host's form just below the code box, and
+    ' filtering by description keeps it there.
+    <Fact>
+    Public Sub Entidad_ListaSeAbreBajoElCodigo()
+        Dim ctl As New ctlEntidad With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2, .Top = 100}
+        AddHandler ctl.ConsultarEntidad, Sub(t) ctl.AdoRecordset = Registros(7, "A1", "Main", 9, "B2", "Bogotá", 11, "B3", "Barranquilla")
+        Dim frm = Mostrar(ctl)
+        ctl.VisibleLista = True : ctl.pubParent = frm
+        Dim txtId As Control = ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextID)
+        ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadCmdLista).PerformClick()
+        Dim grd = frm.Controls.OfType(Of UnoeeDataGridView)().Single()
+        Assert.Equal(ctl.Top + txtId.Height, grd.Top)
+        ctl.ObtenerControl(ctlEntidad.EnumControlEntidad.EnumControlEntidadTextDesc).Text = "B"
+        Assert.Equal(ctl.Top + txtId.Height, grd.Top)
+        frm.Close()
+        ' Job 14: the combo entity's list opens below its code box the same way.
+        Dim cbo As New ctlEntidadCombo With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2, .Top = 100}
+        AddHandler cbo.ConsultarEntidad, Sub(ByRef t As Short) cbo.AdoRecordset = Registros(7, "A1", "Main", 9, "B2", "Bogotá")
+        frm = Mostrar(cbo)
+        cbo.VisibleLista = True : cbo.pubParent = frm
+        cbo.ObtenerControl(ctlEntidadCombo.EnumControlEntidadCombo.EnumControlEntidadComboCmdLista).PerformClick()
+        txtId = cbo.ObtenerControl(ctlEntidadCombo.EnumControlEntidadCombo.EnumControlEntidadComboTextID)
+        Assert.Equal(cbo.Top + txtId.Height, frm.Controls.OfType(Of UnoeeDataGridView)().Single().Top)
+        frm.Close()
+    End Sub
+
     ' Job 11
     <Fact>
     Public Sub EntidadVb6_ListaSeFiltraAlTeclearYEnterElige()
