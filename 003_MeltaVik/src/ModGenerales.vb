@@ -1604,7 +1604,6 @@ Err_AnchoTexto2:
 
             'libera memoria
             If publstControlesTrueDbGrid.Count = 0 Then pubStrHandleControlActivo = ""
-            publstControlesTrueDbGrid = Nothing
         Catch ex As Exception
             'libera objetos
             If Not publstControlesTrueDbGrid Is Nothing Then
