@@ -178,11 +178,21 @@ Public Class UnoEERichTextBoxVb6
     ' Propiedades para simular en el RichTextBox el control REM
     Public Property SelBold() As Boolean
         Get
-            ' SelectionFont is Nothing when the selection spans more than one font, so both the
-            ' getter and the setter throw NullReferenceException there.
-            Return SelectionFont.Bold
+            ' SelectionFont is Nothing when the selection spans more than one font; such a
+            ' selection reads as not bold.
+            Return SelectionFont IsNot Nothing AndAlso SelectionFont.Bold
         End Get
         Set(ByVal Value As Boolean)
+            If SelectionFont Is Nothing AndAlso SelectionLength > 1 Then
+                'La selección tiene varias fuentes: se aplica a cada carácter para conservar su fuente y sus otros estilos
+                Dim intInicio As Integer = SelectionStart, intLargo As Integer = SelectionLength
+                For intPosicion As Integer = intInicio To intInicio + intLargo - 1
+                    Me.Select(intPosicion, 1)
+                    SelBold = Value
+                Next
+                Me.Select(intInicio, intLargo)
+                Exit Property
+            End If
             Dim objFontStyle As FontStyle = SelectionFont.Style
 
             If Value Then

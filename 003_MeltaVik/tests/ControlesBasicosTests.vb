@@ -106,6 +106,16 @@ Public Class ControlesBasicosTests
         Assert.Contains("\b", rtf.SelRTF)
         rtf.Select(5, 5)
         Assert.False(rtf.SelBold)
+        ' Across bold and italic text SelBold reads False; setting it bolds each character, italic kept.
+        rtf.SelectionFont = New Font(rtf.Font, FontStyle.Italic)
+        rtf.Select(0, 10)
+        Assert.False(rtf.SelBold)
+        rtf.SelBold = True
+        rtf.Select(4, 1)
+        Assert.True(rtf.SelBold)
+        rtf.Select(9, 1)
+        Assert.True(rtf.SelBold)
+        Assert.True(rtf.SelectionFont.Italic)
         frm.Close()
     End Sub
 
