@@ -462,8 +462,12 @@ Partial Public Class UnoEEComboBoxVb6
         End If
     End Sub
 
+    Private Sub UnoEEComboBoxVb6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If prvBlnLocked Then prvIntSelectindex = SelectedIndex
+    End Sub
+
     ''' <summary>
-    ''' While locked, a committed pick is undone: the index saved on MouseDown is restored, and the
+    ''' While locked, a committed pick is undone: the index saved on MouseDown or KeyDown is restored, and the
     ''' text reset is queued with BeginInvoke so it runs after the combo box has finished the
     ''' commit. Setting the text directly inside this handler would be replaced by the committed
     ''' item's text.
