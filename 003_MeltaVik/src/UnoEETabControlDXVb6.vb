@@ -438,7 +438,6 @@ Partial Public Class UnoEETabControlDXVb6
                     HeaderLocation = TabHeaderLocation.Bottom
                     HeaderOrientation = TabOrientation.Horizontal
             End Select
-            MyBase.HelpContextId = Value
         End Set
     End Property
 

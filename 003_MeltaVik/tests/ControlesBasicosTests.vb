@@ -355,6 +355,11 @@ Public Class ControlesBasicosTests
         frm.Controls.Add(dx)
         dx.WidthVb6 = 1000
         Assert.Equal(Pixeles(dx, 3 * 615), dx.Width)
+        ' Moving the headers keeps the help id.
+        dx.HelpContextId = 25
+        dx.Alignment = TabAlignment.Bottom
+        Assert.Equal(TabAlignment.Bottom, dx.Alignment)
+        Assert.Equal(25L, dx.HelpContextId)
 
         Dim one As New ctlTabOneVb6 With {.Left = 300}
         frm.Controls.Add(one)
