@@ -475,7 +475,7 @@ Partial Public Class UnoEETabControlDXVb6
         End If
         For Each clspag As XtraTabPage In TabPages.ToList()
             If clspag.PageVisible Then
-                Tab = clspag.TabIndex
+                Tab = TabPages.IndexOf(clspag)
                 prvBolindIniciado = True
                 Exit Sub
             End If

@@ -360,6 +360,11 @@ Public Class ControlesBasicosTests
         dx.Alignment = TabAlignment.Bottom
         Assert.Equal(TabAlignment.Bottom, dx.Alignment)
         Assert.Equal(25L, dx.HelpContextId)
+        ' A page put in front is the first visible one: showing the selected page selects it.
+        Dim pagPrimera As New UnoEETabPageDXVb6()
+        dx.TabPages.Insert(0, pagPrimera)
+        dx.TabVisible(dx.Tab) = True
+        Assert.Same(pagPrimera, dx.SelectedTabPage)
 
         Dim one As New ctlTabOneVb6 With {.Left = 300}
         frm.Controls.Add(one)
