@@ -421,9 +421,10 @@ Public Class ctlCommonDialogVb6
     Public Sub ShowColor()
 
         With ColorDialog1
-            ' Color is copied whether the user accepts or cancels. ToOle gives the OLE integer, so
-            ' pure red becomes 255.
-            .ShowDialog()
+            ' The dialog opens on the stored Color, which takes the chosen colour only when the user
+            ' accepts. ToOle gives the OLE integer, so pure red becomes 255.
+            .Color = ModGenerales.ColorTranslatorVB6(Me.Color)
+            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.Color = ColorTranslator.ToOle(.Color)
         End With
 
@@ -432,9 +433,9 @@ Public Class ctlCommonDialogVb6
     Public Sub ShowFont()
 
         With FontDialog1
-            ' Name, bold, italic and size are copied after either result; strikeout and underline
-            ' keep whatever was last assigned.
-            .ShowDialog()
+            ' Name, bold, italic and size are copied only when the user accepts; strikeout and
+            ' underline keep whatever was last assigned.
+            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.FontName = .Font.Name
             Me.FontBold = .Font.Bold
             Me.FontItalic = .Font.Italic

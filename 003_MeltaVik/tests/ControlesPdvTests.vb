@@ -276,6 +276,24 @@ Public Class ControlesPdvTests
         ElegirArchivo(Nothing)
         dlg.ShowOpen()
         Assert.Equal("", dlg.FileName)
+
+        ' The colour dialog opens on the stored Color (pressing OK keeps it), and a cancel leaves Color as it was.
+        Dim Pulsar = Sub(strBoton As String) AlAbrir(Of Form)(Sub(frm) Buscar(Of Button)(frm, Function(b) b.Text.Replace("&", "") = strBoton).PerformClick(), Function(frm) frm.GetType().Name = "DialogForm")
+        dlg.Color = 255
+        Pulsar("OK")
+        dlg.ShowColor()
+        Assert.Equal(255L, dlg.Color)
+        dlg.Color = &HFF00
+        Pulsar("Cancel")
+        dlg.ShowColor()
+        Assert.Equal(CLng(&HFF00), dlg.Color)
+        ' So does a cancelled font dialog with the font names and sizes.
+        dlg.FontName = "Prueba"
+        dlg.FontSize = 14
+        Pulsar("Cancel")
+        dlg.ShowFont()
+        Assert.Equal("Prueba", dlg.FontName)
+        Assert.Equal(14.0F, dlg.FontSize)
     End Sub
 
     ' Job 76
