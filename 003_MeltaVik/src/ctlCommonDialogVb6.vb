@@ -424,7 +424,11 @@ Public Class ctlCommonDialogVb6
             ' The dialog opens on the stored Color, which takes the chosen colour only when the user
             ' accepts. ToOle gives the OLE integer, so pure red becomes 255.
             .Color = ModGenerales.ColorTranslatorVB6(Me.Color)
-            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            Dim oRet As DialogResult = .ShowDialog()
+            If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
+                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
+            End If
+            If oRet <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.Color = ColorTranslator.ToOle(.Color)
         End With
 
@@ -435,7 +439,11 @@ Public Class ctlCommonDialogVb6
         With FontDialog1
             ' Name, bold, italic and size are copied only when the user accepts; strikeout and
             ' underline keep whatever was last assigned.
-            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            Dim oRet As DialogResult = .ShowDialog()
+            If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
+                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
+            End If
+            If oRet <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.FontName = .Font.Name
             Me.FontBold = .Font.Bold
             Me.FontItalic = .Font.Italic
@@ -466,8 +474,8 @@ Public Class ctlCommonDialogVb6
             .RestoreDirectory = True
 
             Dim oRet As DialogResult = .ShowDialog()
-            ' Only this method honours CancelError. Callers catching it see error number 100, with
-            ' the message read from control string resource 100.
+            ' With CancelError, callers catching it see error number 100, with the message read
+            ' from control string resource 100. The other Show methods raise it the same way.
             If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
                 Dim strMessage As String
                 strMessage = ModGenerales.GblLeerRecursoCadenaControles(100L, False)
@@ -488,7 +496,9 @@ Public Class ctlCommonDialogVb6
 
     Public Sub ShowPrinter()
         With PrintDialog1
-            .ShowDialog()
+            If .ShowDialog() = Windows.Forms.DialogResult.Cancel And (CancelError) Then
+                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
+            End If
         End With
     End Sub
 
@@ -497,7 +507,7 @@ Public Class ctlCommonDialogVb6
         With SaveFileDialog1
             .Title = DialogTitle
             ' Preset from FileName. On a cancel the dialog keeps this name, so FileName is
-            ' unchanged and no error is raised.
+            ' unchanged; with CancelError the cancel raises error 100 as in ShowOpen.
             .FileName = FileName
             .Filter = Filter
             .FilterIndex = FilterIndex
@@ -505,7 +515,9 @@ Public Class ctlCommonDialogVb6
             .InitialDirectory = InitDir
             .RestoreDirectory = True
 
-            .ShowDialog()
+            If .ShowDialog() = Windows.Forms.DialogResult.Cancel And (CancelError) Then
+                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
+            End If
             FileName = .FileName
         End With
 

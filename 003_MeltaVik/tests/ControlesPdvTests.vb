@@ -272,13 +272,32 @@ Public Class ControlesPdvTests
             intError = Err.Number
         End Try
         Assert.Equal(100, intError)
+        ' Cancelling the save dialog raises the same error, so the caller does not save; so do the colour, font and print dialogs.
+        intError = 0
+        ElegirArchivo(Nothing)
+        Try
+            dlg.ShowSave()
+        Catch ex As Exception
+            intError = Err.Number
+        End Try
+        Assert.Equal(100, intError)
+        Dim Pulsar = Sub(strBoton As String) AlAbrir(Of Form)(Sub(frm) Buscar(Of Button)(frm, Function(b) b.Text.Replace("&", "") = strBoton).PerformClick(), Function(frm) frm.GetType().Name = "DialogForm")
+        For Each Abrir As Action In New Action() {AddressOf dlg.ShowColor, AddressOf dlg.ShowFont, AddressOf dlg.ShowPrinter}
+            intError = 0
+            Pulsar("Cancel")
+            Try
+                Abrir()
+            Catch ex As Exception
+                intError = Err.Number
+            End Try
+            Assert.Equal(100, intError)
+        Next
         dlg.CancelError = False
         ElegirArchivo(Nothing)
         dlg.ShowOpen()
         Assert.Equal("", dlg.FileName)
 
         ' The colour dialog opens on the stored Color (pressing OK keeps it), and a cancel leaves Color as it was.
-        Dim Pulsar = Sub(strBoton As String) AlAbrir(Of Form)(Sub(frm) Buscar(Of Button)(frm, Function(b) b.Text.Replace("&", "") = strBoton).PerformClick(), Function(frm) frm.GetType().Name = "DialogForm")
         dlg.Color = 255
         Pulsar("OK")
         dlg.ShowColor()
