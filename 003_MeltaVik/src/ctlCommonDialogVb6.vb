@@ -424,11 +424,7 @@ Public Class ctlCommonDialogVb6
             ' The dialog opens on the stored Color, which takes the chosen colour only when the user
             ' accepts. ToOle gives the OLE integer, so pure red becomes 255.
             .Color = ModGenerales.ColorTranslatorVB6(Me.Color)
-            Dim oRet As DialogResult = .ShowDialog()
-            If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
-                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
-            End If
-            If oRet <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If RevisarCancelar(.ShowDialog()) <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.Color = ColorTranslator.ToOle(.Color)
         End With
 
@@ -439,11 +435,7 @@ Public Class ctlCommonDialogVb6
         With FontDialog1
             ' Name, bold, italic and size are copied only when the user accepts; strikeout and
             ' underline keep whatever was last assigned.
-            Dim oRet As DialogResult = .ShowDialog()
-            If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
-                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
-            End If
-            If oRet <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If RevisarCancelar(.ShowDialog()) <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.FontName = .Font.Name
             Me.FontBold = .Font.Bold
             Me.FontItalic = .Font.Italic
@@ -473,14 +465,7 @@ Public Class ctlCommonDialogVb6
             ' resolve as before.
             .RestoreDirectory = True
 
-            Dim oRet As DialogResult = .ShowDialog()
-            ' With CancelError, callers catching it see error number 100, with the message read
-            ' from control string resource 100. The other Show methods raise it the same way.
-            If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
-                Dim strMessage As String
-                strMessage = ModGenerales.GblLeerRecursoCadenaControles(100L, False)
-                Err.Raise(100, "Cancelar", strMessage)
-            End If
+            RevisarCancelar(.ShowDialog())
 
             ' One file, or none after a cancel, gives the full path. Several files give the
             ' multiselect form: the value from DeducirPath, then each bare name, all separated by
@@ -496,9 +481,7 @@ Public Class ctlCommonDialogVb6
 
     Public Sub ShowPrinter()
         With PrintDialog1
-            If .ShowDialog() = Windows.Forms.DialogResult.Cancel And (CancelError) Then
-                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
-            End If
+            RevisarCancelar(.ShowDialog())
         End With
     End Sub
 
@@ -515,12 +498,23 @@ Public Class ctlCommonDialogVb6
             .InitialDirectory = InitDir
             .RestoreDirectory = True
 
-            If .ShowDialog() = Windows.Forms.DialogResult.Cancel And (CancelError) Then
-                Err.Raise(100, "Cancelar", ModGenerales.GblLeerRecursoCadenaControles(100L, False))
-            End If
+            RevisarCancelar(.ShowDialog())
             FileName = .FileName
         End With
 
     End Sub
+
+    ''' <summary>
+    ''' With CancelError, a cancel raises error number 100 to the caller, with the message read from
+    ''' control string resource 100; every Show method goes through here. Returns the dialog's result.
+    ''' </summary>
+    Private Function RevisarCancelar(ByVal oRet As DialogResult) As DialogResult
+        If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
+            Dim strMessage As String
+            strMessage = ModGenerales.GblLeerRecursoCadenaControles(100L, False)
+            Err.Raise(100, "Cancelar", strMessage)
+        End If
+        Return oRet
+    End Function
 
 End Class
