@@ -263,30 +263,17 @@ Public Class ControlesPdvTests
         dlg.ShowOpen()
         Assert.Equal(ruta, dlg.FileName)
 
+        ' With CancelError, cancelling the open dialog raises error 100; so does the save dialog, so the caller does not
+        ' save, and so do the colour, font and print dialogs.
         dlg.CancelError = True
-        ElegirArchivo(Nothing)
-        Dim intError As Integer
-        Try
-            dlg.ShowOpen()
-        Catch ex As Exception
-            intError = Err.Number
-        End Try
-        Assert.Equal(100, intError)
-        ' Cancelling the save dialog raises the same error, so the caller does not save; so do the colour, font and print dialogs.
-        intError = 0
-        ElegirArchivo(Nothing)
-        Try
-            dlg.ShowSave()
-        Catch ex As Exception
-            intError = Err.Number
-        End Try
-        Assert.Equal(100, intError)
         Dim Pulsar = Sub(strBoton As String) AlAbrir(Of Form)(Sub(frm) Buscar(Of Button)(frm, Function(b) b.Text.Replace("&", "") = strBoton).PerformClick(), Function(frm) frm.GetType().Name = "DialogForm")
-        For Each Abrir As Action In New Action() {AddressOf dlg.ShowColor, AddressOf dlg.ShowFont, AddressOf dlg.ShowPrinter}
-            intError = 0
-            Pulsar("Cancel")
+        Dim CancelarArchivo As Action = Sub() ElegirArchivo(Nothing), CancelarDialogo As Action = Sub() Pulsar("Cancel")
+        For Each caso In New(Cancelar As Action, Abrir As Action)() {(CancelarArchivo, AddressOf dlg.ShowOpen), (CancelarArchivo, AddressOf dlg.ShowSave),
+                                                                        (CancelarDialogo, AddressOf dlg.ShowColor), (CancelarDialogo, AddressOf dlg.ShowFont), (CancelarDialogo, AddressOf dlg.ShowPrinter)}
+            Dim intError As Integer = 0
+            caso.Cancelar()
             Try
-                Abrir()
+                caso.Abrir()
             Catch ex As Exception
                 intError = Err.Number
             End Try

@@ -211,29 +211,38 @@ Public Class EntidadesTests
         Assert.Equal("A1", ctl.ID) : Assert.True(frm.Enabled)
         frm.Close()
     End Sub
-    ' Job 12: leaving a typed code looks it up only when the host's ControlActivo answer allows it.
+    ' Jobs 12 and 15: leaving a typed code or period looks it up only when the host's ControlActivo answer allows it.
     <Fact>
-    Public Sub EntidadEstandar_ControlActivoDecideLaConsulta()
-        Dim ctl As New ctlEntidadEstandar With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2}
+    Public Sub EntidadEstandarYPeriodo_ControlActivoDecideLaConsulta()
         Dim blnValidar As Boolean, lstTipos As New List(Of Integer)
+        Dim ctl As New ctlEntidadEstandar With {.NumParametroRowid = 0, .NumParametroId = 1, .NumParametroDesc = 2}
         AddHandler ctl.ControlActivo, Sub(ByRef c As Boolean) c = blnValidar
         AddHandler ctl.ConsultarEntidad, Sub(t)
                                             lstTipos.Add(t)
                                             ctl.AdoRecordset = Registros(7, "A1", "Main")
                                         End Sub
-        Dim txtOtro As TextBox = Nothing
-        Dim frm = MostrarConSalida(ctl, txtOtro)
-        Dim txtId = Hallar(ctl, "txtID")
-        txtId.Focus() : Eventos()
-        txtId.Text = "A1"
-        txtOtro.Focus() : Eventos()
-        Assert.Empty(lstTipos)
-        blnValidar = True
-        txtId.Focus() : Eventos()
-        txtOtro.Focus() : Eventos()
-        Assert.Equal({1}, lstTipos.ToArray())
+        Dim per As New ctlEntidadPeriodo
+        AddHandler per.ControlActivo, Sub(ByRef c As Boolean) c = blnValidar
+        AddHandler per.ConsultarEntidad, Sub(t)
+                                            lstTipos.Add(t)
+                                            per.pubRecEntidad = Registros(5, "202401", "Enero 2024")
+                                        End Sub
+        For Each caso In New(Entidad As Control, Caja As String, Texto As String)() {(ctl, "txtID", "A1"), (per, "mskPeriodo", "202401")}
+            blnValidar = False : lstTipos.Clear()
+            Dim txtOtro As TextBox = Nothing
+            Dim frm = MostrarConSalida(caso.Entidad, txtOtro)
+            Dim txtId = Hallar(caso.Entidad, caso.Caja)
+            txtId.Focus() : Eventos()
+            txtId.Text = caso.Texto
+            txtOtro.Focus() : Eventos()
+            Assert.Empty(lstTipos)
+            blnValidar = True
+            txtId.Focus() : Eventos()
+            txtOtro.Focus() : Eventos()
+            Assert.Equal({1}, lstTipos.ToArray())
+            frm.Close()
+        Next
         Assert.Equal("Main", ctl.Desc)
-        frm.Close()
     End Sub
     ' Job 12 (issue 13): the dialog's timer (Elapsed, on the UI thread) empties the type-ahead
     ' buffers 2 s after a key; Escape cancels and leaves the control as it was.
@@ -446,30 +455,6 @@ Public Class EntidadesTests
         Assert.Equal({0}, lstTipos.ToArray())
         Assert.Single(lstFormas)
         Assert.Equal("202401", ctl.ID) : Assert.True(frm.Enabled)
-        frm.Close()
-    End Sub
-
-    ' Job 15: leaving a typed period looks it up only when the host's ControlActivo answer allows it.
-    <Fact>
-    Public Sub EntidadPeriodo_ControlActivoDecideLaConsulta()
-        Dim ctl As New ctlEntidadPeriodo
-        Dim blnValidar As Boolean, lstTipos As New List(Of Integer)
-        AddHandler ctl.ControlActivo, Sub(ByRef c As Boolean) c = blnValidar
-        AddHandler ctl.ConsultarEntidad, Sub(t)
-                                            lstTipos.Add(t)
-                                            ctl.pubRecEntidad = Registros(5, "202401", "Enero 2024")
-                                        End Sub
-        Dim txtOtro As TextBox = Nothing
-        Dim frm = MostrarConSalida(ctl, txtOtro)
-        Dim msk = Hallar(ctl, "mskPeriodo")
-        msk.Focus() : Eventos()
-        msk.Text = "202401"
-        txtOtro.Focus() : Eventos()
-        Assert.Empty(lstTipos)
-        blnValidar = True
-        msk.Focus() : Eventos()
-        txtOtro.Focus() : Eventos()
-        Assert.Equal({1}, lstTipos.ToArray())
         frm.Close()
     End Sub
 
