@@ -464,6 +464,8 @@ Partial Public Class UnoEEComboBoxVb6
 
     Private Sub UnoEEComboBoxVb6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If prvBlnLocked Then prvIntSelectindex = SelectedIndex
+        ' A key is never part of a clicked pick: the text change it makes raises Change_vb6.
+        prvBlnSelectedIndex = False
     End Sub
 
     ''' <summary>
@@ -591,8 +593,8 @@ Partial Public Class UnoEEComboBoxVb6
 
 
     ''' <summary>
-    ''' A click sets the flag, so the text change that follows it raises Click_vb6 but not
-    ''' Change_vb6.
+    ''' A click sets the flag, so the text change of the item picked after it raises Click_vb6 but
+    ''' not Change_vb6. A key pressed before any pick clears the flag again.
     ''' </summary>
     Private Sub UnoEEComboBoxVb6_Click(sender As Object, e As EventArgs) Handles Me.Click
         prvBlnSelectedIndex = True

@@ -191,7 +191,7 @@ Public Class ControlesBasicosTests
         frm.Close()
     End Sub
 
-    ' Job 61: AddItem/ItemData/ListIndex on the VB6 lists, and a data combo bound to a recordset.
+    ' Job 61: AddItem/ItemData/ListIndex on the VB6 lists (a key typed after a click raises Change_vb6), and a data combo bound to a recordset.
     <Fact>
     Public Sub Listas_AddItemItemDataYListIndex()
         Dim cbo As New UnoEEComboBoxVb6()
@@ -204,6 +204,12 @@ Public Class ControlesBasicosTests
         cbo.ListIndex = 1
         cbo.ListIndex = 7
         Assert.Equal("B", cbo.Text)
+        Dim intCambios = 0
+        AddHandler cbo.Change_vb6, Sub() intCambios += 1
+        RatonReal(cbo, 10, cbo.Height \ 2, True, MouseButtons.Left)
+        RatonReal(cbo, 10, cbo.Height \ 2, False, MouseButtons.Left)
+        SendKeys.SendWait("x") : Eventos()
+        Assert.Equal(1, intCambios)
 
         Dim lst As New UnoEEListBoxVb6 With {.SelectionMode = SelectionMode.MultiSimple, .Top = 40}
         frm.Controls.Add(lst)
