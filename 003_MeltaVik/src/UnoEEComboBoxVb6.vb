@@ -256,7 +256,7 @@ Partial Public Class UnoEEComboBoxVb6
     ''' <summary>
     ''' When the list is empty, the selection always becomes -1, whatever value is given. A value
     ''' past the last item is ignored. The flag is set before the assignment so that the TextChanged
-    ''' it causes does not raise Change_vb6.
+    ''' it causes does not raise Change_vb6, and cleared after it in case the text did not change.
     ''' </summary>
     Public Overloads Property ListIndex As Short
         Get
@@ -266,10 +266,12 @@ Partial Public Class UnoEEComboBoxVb6
             If Me.Items.Count = 0 Then
                 prvBlnSelectedIndex = True
                 MyBase.SelectedIndex = -1
+                prvBlnSelectedIndex = False
             Else
                 If value <= Me.Items.Count - 1 Then
                     prvBlnSelectedIndex = True
                     MyBase.SelectedIndex = value
+                    prvBlnSelectedIndex = False
                 End If
             End If
         End Set

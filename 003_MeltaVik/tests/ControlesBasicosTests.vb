@@ -191,7 +191,7 @@ Public Class ControlesBasicosTests
         frm.Close()
     End Sub
 
-    ' Job 61: AddItem/ItemData/ListIndex on the VB6 lists (a key typed after a click raises Change_vb6), and a data combo bound to a recordset.
+    ' Job 61: AddItem/ItemData/ListIndex on the VB6 lists (a key typed after a click, or a text set after ListIndex, raises Change_vb6), and a data combo bound to a recordset.
     <Fact>
     Public Sub Listas_AddItemItemDataYListIndex()
         Dim cbo As New UnoEEComboBoxVb6()
@@ -210,6 +210,9 @@ Public Class ControlesBasicosTests
         RatonReal(cbo, 10, cbo.Height \ 2, False, MouseButtons.Left)
         SendKeys.SendWait("x") : Eventos()
         Assert.Equal(1, intCambios)
+        cbo.ListIndex = 1 : cbo.ListIndex = 1
+        cbo.Text = "Gris"
+        Assert.Equal(2, intCambios)
 
         Dim lst As New UnoEEListBoxVb6 With {.SelectionMode = SelectionMode.MultiSimple, .Top = 40}
         frm.Controls.Add(lst)
