@@ -490,7 +490,7 @@ Public Class ctlCommonDialogVb6
         With SaveFileDialog1
             .Title = DialogTitle
             ' Preset from FileName. On a cancel the dialog keeps this name, so FileName is
-            ' unchanged; with CancelError the cancel raises error 100 as in ShowOpen.
+            ' unchanged; with CancelError the cancel raises cdlCancel as in ShowOpen.
             .FileName = FileName
             .Filter = Filter
             .FilterIndex = FilterIndex
@@ -505,14 +505,14 @@ Public Class ctlCommonDialogVb6
     End Sub
 
     ''' <summary>
-    ''' With CancelError, a cancel raises error number 100 to the caller, with the message read from
+    ''' With CancelError, a cancel raises error number cdlCancel to the caller, with the message read from
     ''' control string resource 100; every Show method goes through here. Returns the dialog's result.
     ''' </summary>
     Private Function RevisarCancelar(ByVal oRet As DialogResult) As DialogResult
         If oRet = Windows.Forms.DialogResult.Cancel And (CancelError) Then
             Dim strMessage As String
             strMessage = ModGenerales.GblLeerRecursoCadenaControles(100L, False)
-            Err.Raise(100, "Cancelar", strMessage)
+            Err.Raise(ErrorConstants.cdlCancel, "Cancelar", strMessage)
         End If
         Return oRet
     End Function

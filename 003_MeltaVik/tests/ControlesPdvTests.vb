@@ -255,7 +255,7 @@ Public Class ControlesPdvTests
 
     ' Job 75
     <Fact>
-    Public Sub DialogoComun_AbrirDevuelveArchivoYCancelarDaError100()
+    Public Sub DialogoComun_AbrirDevuelveArchivoYCancelarDaErrorCdlCancel()
         Dim dlg As New ctlCommonDialogVb6 With {.Filter = "Texto|*.txt"}
         Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), "a.txt")
         IO.File.WriteAllText(ruta, "x")
@@ -263,7 +263,7 @@ Public Class ControlesPdvTests
         dlg.ShowOpen()
         Assert.Equal(ruta, dlg.FileName)
 
-        ' With CancelError, cancelling the open dialog raises error 100; so does the save dialog, so the caller does not
+        ' With CancelError, cancelling the open dialog raises the class's cdlCancel error; so does the save dialog, so the caller does not
         ' save, and so do the colour, font and print dialogs.
         dlg.CancelError = True
         Dim Pulsar = Sub(strBoton As String) AlAbrir(Of Form)(Sub(frm) Buscar(Of Button)(frm, Function(b) b.Text.Replace("&", "") = strBoton).PerformClick(), Function(frm) frm.GetType().Name = "DialogForm")
@@ -277,7 +277,7 @@ Public Class ControlesPdvTests
             Catch ex As Exception
                 intError = Err.Number
             End Try
-            Assert.Equal(100, intError)
+            Assert.Equal(CInt(ctlCommonDialogVb6.ErrorConstants.cdlCancel), intError)
         Next
         dlg.CancelError = False
         ElegirArchivo(Nothing)
