@@ -433,13 +433,18 @@ Public Class ctlCommonDialogVb6
     Public Sub ShowFont()
 
         With FontDialog1
-            ' Name, bold, italic and size are copied only when the user accepts; strikeout and
-            ' underline keep whatever was last assigned.
+            ' Opens on the stored font (a name or size never set keeps the dialog's own). Name, bold,
+            ' italic, size, strikeout and underline are copied only when the user accepts.
+            .Font = New Font(If(FontName, .Font.Name), If(FontSize > 0, FontSize, .Font.Size),
+                             If(FontBold, FontStyle.Bold, FontStyle.Regular) Or If(FontItalic, FontStyle.Italic, FontStyle.Regular) Or
+                             If(FontStrikeThru, FontStyle.Strikeout, FontStyle.Regular) Or If(FontUnderLine, FontStyle.Underline, FontStyle.Regular))
             If RevisarCancelar(.ShowDialog()) <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.FontName = .Font.Name
             Me.FontBold = .Font.Bold
             Me.FontItalic = .Font.Italic
             Me.FontSize = .Font.Size
+            Me.FontStrikeThru = .Font.Strikeout
+            Me.FontUnderLine = .Font.Underline
             ' Keeps a reference to the dialog's own Font object.
             prvCtlFont = .Font
         End With

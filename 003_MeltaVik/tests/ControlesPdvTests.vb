@@ -300,6 +300,17 @@ Public Class ControlesPdvTests
         dlg.ShowFont()
         Assert.Equal("Prueba", dlg.FontName)
         Assert.Equal(14.0F, dlg.FontSize)
+        ' The font dialog opens on the stored font, and the strikeout and underline the user ticks are read back.
+        dlg.FontName = "DejaVu Sans"
+        dlg.FontBold = True
+        AlAbrir(Of Form)(Sub(frm)
+                             For Each strCaja In {"Strikethrough", "Underlined"}
+                                 RatonReal(Buscar(Of CheckBox)(frm, Function(c) c.Text = strCaja), 5, 5, True, MouseButtons.Left, True)
+                             Next
+                             Buscar(Of Button)(frm, Function(b) b.Text = "OK").PerformClick()
+                         End Sub, Function(frm) frm.GetType().Name = "DialogForm")
+        dlg.ShowFont()
+        Assert.Equal(("DejaVu Sans", 14.0F, True, True, True), (dlg.FontName, dlg.FontSize, dlg.FontBold, dlg.FontStrikeThru, dlg.FontUnderLine))
     End Sub
 
     ' Job 76
