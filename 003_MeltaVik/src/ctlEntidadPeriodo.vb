@@ -542,6 +542,8 @@ Salir:
         prvHayCambioClick = True
         ' The id is read from the record column at index m_NumParametroId, which defaults to 1.
         ID = Trim(pubRecEntidad.Fields(m_NumParametroId).Value)
+        ' The filled value counts as unchanged, so leaving the box again does not query it.
+        prvBlnHayCambio = False
                         
         prvHayCambioClick = False
         DispararEntidadSeleccionada = blnDispararAnterior

@@ -240,6 +240,10 @@ Public Class EntidadesTests
             txtId.Focus() : Eventos()
             txtOtro.Focus() : Eventos()
             Assert.Equal({1}, lstTipos.ToArray())
+            ' Leaving the filled value again, unedited, looks nothing up.
+            txtId.Focus() : Eventos()
+            txtOtro.Focus() : Eventos()
+            Assert.Equal({1}, lstTipos.ToArray())
             frm.Close()
         Next
         Assert.Equal("Main", ctl.Desc)
