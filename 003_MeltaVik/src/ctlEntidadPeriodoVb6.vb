@@ -483,8 +483,7 @@ SALIR:
         End If
 
         DisplayControl()
-        ' DisplayControl may have set the text, and that turns the flag back on. Clearing it here
-        ' stops the next Leave from querying the same value again.
+        ' Cleared also when nothing was filled, so the next Leave does not query the typed value.
         prvBlnHayCambio = False
 
     End Sub
@@ -644,6 +643,8 @@ SALIR:
         prvHayCambioClick = True
         ' The value comes from the column at index m_NumParametroId, which defaults to 1.
         ID = Trim(pubRecEntidad.Fields(m_NumParametroId).Value)
+        ' The filled value counts as unchanged, so leaving the box again does not query it.
+        prvBlnHayCambio = False
         prvHayCambioClick = False
 
         Me.DispararEntidadSeleccionada = blnDispararAnterior

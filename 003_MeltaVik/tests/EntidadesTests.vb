@@ -466,8 +466,11 @@ Public Class EntidadesTests
     <Fact>
     Public Sub EntidadPeriodo_PeriodoTecleadoSeLlenaOInexistente()
         Dim ctl As New ctlEntidadPeriodoVb6
-        Dim intNoExiste As Integer
-        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short) ctl.pubRecEntidad = If(ctl.ID.StartsWith("2024"), Registros(5, "202401", "Enero 2024"), Nothing)
+        Dim intNoExiste As Integer, intConsultas As Integer
+        AddHandler ctl.ConsultarEntidad, Sub(ByRef t As Short)
+                                            intConsultas += 1
+                                            ctl.pubRecEntidad = If(ctl.ID.StartsWith("2024"), Registros(5, "202401", "Enero 2024"), Nothing)
+                                        End Sub
         AddHandler ctl.EntidadNoExiste, Sub() intNoExiste += 1
         Dim txtOtro As TextBox = Nothing
         Dim frm = MostrarConSalida(ctl, txtOtro)
@@ -479,6 +482,10 @@ Public Class EntidadesTests
         Next
         Assert.Equal(1, intNoExiste)
         Assert.Equal("202401", ctl.ID)
+        ' Leaving the filled period again, unedited, looks nothing up.
+        msk.Focus() : Eventos()
+        txtOtro.Focus() : Eventos()
+        Assert.Equal(2, intConsultas)
         frm.Close()
     End Sub
 End Class
