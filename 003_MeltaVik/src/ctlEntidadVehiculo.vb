@@ -396,7 +396,8 @@ Partial Public Class ctlEntidadVehiculo
                         txtID.MaxLength = m_def_MaxLengtVehiculo
                     End If
                 Case EnumVehiculoEntidad.EnumMatricula
-                    If m_EnabledModoMatricula Then
+                    ' Enter gives 13 too, so only Ctrl+M switches to plate mode.
+                    If m_EnabledModoMatricula And (Control.ModifierKeys And Keys.Control) = Keys.Control Then
                         cmdEntidad.Text = m_def_Matricula
                         txtID.MaxLength = m_def_MaxLengtMatricula
                     End If

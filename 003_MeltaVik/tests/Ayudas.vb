@@ -102,6 +102,20 @@ Public Module Ayudas
     End Sub
 
     ''' <summary>
+    ''' Real keys on the X display (xdotool commands such as "type AB" or "key ctrl+m"), with the
+    ''' modifier state a user's keyboard gives, and lets the forms handle them.
+    ''' </summary>
+    Public Sub TeclasReales(ParamArray ordenes As String())
+        For Each strOrden In ordenes
+            Process.Start(New ProcessStartInfo("xdotool", strOrden) With {.UseShellExecute = False}).WaitForExit()
+            For i = 1 To 10
+                Threading.Thread.Sleep(20)
+                System.Windows.Forms.Application.DoEvents()
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Runs accion on the first visible form of type T once it opens (also inside a ShowDialog or
     ''' MsgBox loop). Stop the returned timer if the form may never open.
     ''' </summary>

@@ -305,6 +305,13 @@ Public Class EntidadesEspecialesTests
         ctl.LlenarAutomaticamente()
         Hallar(ctl, "txtID").Text = "XYZ99"
         Assert.Equal(2, intLimpio)
+        ' Enter in the box keeps the mode and the typed serial; Ctrl+M still picks plate mode.
+        DirectCast(Hallar(ctl, "cmdCambiarEntidad"), Button).PerformClick()
+        RatonReal(Hallar(ctl, "txtID"), 5, 5, True, MouseButtons.Left) : RatonReal(Hallar(ctl, "txtID"), 5, 5, False, MouseButtons.Left)
+        TeclasReales("type S1", "key Return")
+        Assert.Equal(ctlEntidadVehiculo.EnumVehiculoEntidad.EnumSerie, ctl.ModoEntidad()) : Assert.StartsWith("S1", ctl.ID)
+        TeclasReales("key ctrl+m")
+        Assert.Equal(ctlEntidadVehiculo.EnumVehiculoEntidad.EnumMatricula, ctl.ModoEntidad())
         frm.Close()
     End Sub
 
