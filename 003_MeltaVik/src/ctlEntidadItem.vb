@@ -385,7 +385,8 @@ Public Class ctlEntidadItem
         Dim Ent As EnumEntidad = ModoEntidad()
         Select Case KeyAscii
             Case 9 'Item
-                If m_EnabledModoItem Then
+                ' Tab gives 9 too, so only Ctrl+I switches to item mode.
+                If m_EnabledModoItem And (Control.ModifierKeys And Keys.Control) = Keys.Control Then
                     cmdEntidad.Text = "&Item"
                     txtID.MaxLength = m_def_MaxLengtItem
                 End If

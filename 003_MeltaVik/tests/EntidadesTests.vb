@@ -305,6 +305,12 @@ Public Class EntidadesTests
         Next
         Assert.Equal({"1:EnumCodBarras", "1:EnumCodBarras"}, lstConsultas.ToArray())
         Assert.Equal("IT-9", ctl.ID) : Assert.Equal("Arroz", ctl.Desc) : Assert.Equal(31, ctl.Rowid)
+        ' Tab in the box keeps the mode and the code; Ctrl+I still picks item mode.
+        RatonReal(txtId, 5, 5, True, MouseButtons.Left) : RatonReal(txtId, 5, 5, False, MouseButtons.Left)
+        TeclasReales("key Tab")
+        Assert.Equal(ctlEntidadItem.EnumEntidad.EnumCodBarras, ctl.ModoEntidad()) : Assert.Equal("IT-9", ctl.ID)
+        TeclasReales("key ctrl+i")
+        Assert.Equal(ctlEntidadItem.EnumEntidad.EnumItem, ctl.ModoEntidad())
         frm.Close()
     End Sub
     ' Jobs 13 and 11 (frmEntidadVb6): several rows open the list, typing finds a row and Enter takes
