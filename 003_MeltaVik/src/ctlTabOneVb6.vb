@@ -408,7 +408,7 @@ Public Class ctlTabOneVb6
 
     Private Sub ctlUnoEETabVb6_Click(sender As System.Object, e As System.EventArgs) Handles ctlUnoEETabVb6.Click
         ' Clicking the tab that is already selected raises no Click_vb6.
-        If prvIntTabAnterior = ctlUnoEETabVb6.SelectedIndex Then
+        If prvIntTabAnterior = prvIntCurrTab Then
             prvBlnNotClick = True
         End If
         If Not prvBlnNotClick Then

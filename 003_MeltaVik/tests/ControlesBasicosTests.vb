@@ -386,6 +386,15 @@ Public Class ControlesBasicosTests
         one.CurrTab = 2
         Assert.Equal("0>2", strCambio)
         Assert.Equal("oculta", one.TabData(1))
+        ' With tab 1 hidden, clicking tab 3 (shown second after tab 2) raises Click_vb6.
+        one.AddTab("D")
+        Dim intClicks As Integer
+        AddHandler one.Click_vb6, Sub() intClicks += 1
+        Dim tabOne = Hallar(Of TabControl)(one, "ctlUnoEETabVb6")
+        Dim rctD = tabOne.GetTabRect(2)
+        RatonReal(tabOne, rctD.X + rctD.Width \ 2, rctD.Y + rctD.Height \ 2, True, MouseButtons.Left, True)
+        Assert.Equal("2>3", strCambio)
+        Assert.Equal(1, intClicks)
         frm.Close()
     End Sub
 
