@@ -636,11 +636,11 @@ Public Class UnoEETabControlVb6
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
     Public Overloads Property HeightVb6 As Single
         Get
-            ' The returned height leaves out the 375-twip tab strip.
+            ' The height leaves out the 375-twip tab strip: the getter subtracts it and the setter adds it.
             Return ModGenerales.PixelsToTwipsYVb6(Me, MyBase.Height) - Me.tabHeight
         End Get
         Set(Value As Single)
-            MyBase.Height = ModGenerales.TwipsToPixelsYVb6(Me, Value,
+            MyBase.Height = ModGenerales.TwipsToPixelsYVb6(Me, Value + Me.tabHeight,
                 ModGenerales.pubEnumPropiedadControl.pubEnumPropiedadControlHeight, MyBase.Height)
         End Set
     End Property

@@ -358,6 +358,9 @@ Public Class ControlesBasicosTests
         Assert.Equal("P1", tab(1))
         tab.Tabs = 6
         Assert.Equal(6L, tab.Tabs)
+        ' HeightVb6 leaves out the tab strip both ways, so a height set reads back the same.
+        tab.HeightVb6 = 3000
+        Assert.Equal(3000.0F, tab.HeightVb6)
 
         Dim dx As New UnoEETabControlDXVb6 With {.Top = 200}
         For i = 0 To 2 : dx.TabPages.Add(New UnoEETabPageDXVb6()) : Next
