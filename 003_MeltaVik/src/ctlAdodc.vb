@@ -680,9 +680,14 @@ Err:
                         If Not objControl.GetType().GetProperty("DataSourceVb6") Is Nothing And Not objControl.GetType().GetProperty("DataField") Is Nothing Then
                             If clsGenerales.GblCadenasIguales(CStr(objControl.DataSourceVb6), Me.Name.ToString) Then
                                 If Not clsGenerales.GblEsBlanco(objControl.DataField.ToString) Then
-                                    ' The field value is assigned unconverted, so a DBNull or
-                                    ' non-boolean value raises an error and ends up in AdodcError.
-                                    objControl.Checked = prvObjRecordset.Fields(objControl.DataField.ToString).Value
+                                    ' The field value is assigned unconverted, so a non-boolean
+                                    ' value raises an error and ends up in AdodcError. A null field
+                                    ' leaves the box unchecked.
+                                    If IsDBNull(prvObjRecordset.Fields(objControl.DataField.ToString).Value) Then
+                                        objControl.Checked = False
+                                    Else
+                                        objControl.Checked = prvObjRecordset.Fields(objControl.DataField.ToString).Value
+                                    End If
                                 End If
                             End If
                         End If
@@ -719,7 +724,11 @@ Err:
                         If Not objControl.GetType().GetProperty("DataSourceVb6") Is Nothing And Not objControl.GetType().GetProperty("DataField") Is Nothing Then
                             If clsGenerales.GblCadenasIguales(CStr(objControl.DataSourceVb6), Me.Name.ToString) Then
                                 If Not clsGenerales.GblEsBlanco(objControl.DataField.ToString) Then
-                                    objControl.Text = prvObjRecordset.Fields(objControl.DataField.ToString).Value
+                                    If IsDBNull(prvObjRecordset.Fields(objControl.DataField.ToString).Value) Then
+                                        objControl.Text = ""
+                                    Else
+                                        objControl.Text = prvObjRecordset.Fields(objControl.DataField.ToString).Value
+                                    End If
                                 End If
                             End If
                         End If
@@ -729,9 +738,13 @@ Err:
                         If Not objControl.GetType().GetProperty("DataSourceVb6") Is Nothing And Not objControl.GetType().GetProperty("DataField") Is Nothing Then
                             If clsGenerales.GblCadenasIguales(CStr(objControl.DataSourceVb6), Me.Name.ToString) Then
                                 If Not clsGenerales.GblEsBlanco(objControl.DataField.ToString) Then
-                                    ' As with the check box, a null date reaches the picker as
-                                    ' DBNull and is reported through AdodcError.
-                                    objControl.Value = prvObjRecordset.Fields(objControl.DataField.ToString).Value
+                                    ' A null date is passed as Nothing, which unchecks the picker
+                                    ' and shows its default date.
+                                    If IsDBNull(prvObjRecordset.Fields(objControl.DataField.ToString).Value) Then
+                                        objControl.Value = Nothing
+                                    Else
+                                        objControl.Value = prvObjRecordset.Fields(objControl.DataField.ToString).Value
+                                    End If
                                 End If
                             End If
                         End If

@@ -18,12 +18,12 @@ Public Class ConsultaDialogosTests
     Private Shared Function Recordset(campos As String(), ParamArray filas As Object()()) As clsRecordset
         Dim rs As New clsRecordset
         For Each strCampo In campos
-            Dim tipo = If(strCampo.StartsWith("s_"), DbType.String, DbType.Int32)
-            rs.Fields.Append(strCampo.Replace("s_", ""), tipo, 40)
+            Dim tipo = If(strCampo.StartsWith("s_"), DbType.String, If(strCampo.StartsWith("t_"), DbType.Date, DbType.Int32))
+            rs.Fields.Append(strCampo.Replace("s_", "").Replace("t_", ""), tipo, 40)
         Next
         rs.Open()
         For Each fila In filas
-            rs.AddNew(campos.Select(Function(c) c.Replace("s_", "")).ToArray(), fila)
+            rs.AddNew(campos.Select(Function(c) c.Replace("s_", "").Replace("t_", "")).ToArray(), fila)
         Next
         rs.MoveFirst()
         Return rs
@@ -119,13 +119,16 @@ Public Class ConsultaDialogosTests
     End Sub
 
     ' Job 44 (issue 4): the data control moves a 3-record recordset and refreshes a bound box; a WillMove
-    ' handler that cancels stops the move.
+    ' handler that cancels stops the move. Null fields empty the check box, masked box and date picker.
     <Fact>
     Public Sub Adodc_NavegaYWillMoveCancela()
         Dim ado As New ctlAdodcVb6 With {.Name = "adoDatos"}
         Dim txt As New UnoEETextBoxVb6 With {.Name = "txtNombre", .DataSourceVb6 = "adoDatos", .DataField = "nombre", .Top = 40}
+        Dim chk As New UnoEECheckBoxVb6 With {.Name = "chkActivo", .DataSourceVb6 = "adoDatos", .DataField = "activo"}
+        Dim msk As New UnoEEMaskedTextBoxVb6 With {.Name = "mskCodigo", .DataSourceVb6 = "adoDatos", .DataField = "codigo"}
+        Dim dtp As New UnoEEDateTimePickerVb6 With {.Name = "dtpFecha", .DataSourceVb6 = "adoDatos", .DataField = "fecha"}
         Dim frm = Mostrar(ado)
-        frm.Controls.Add(txt)
+        frm.Controls.AddRange({chk, msk, dtp, txt})
         Dim lstEventos As New List(Of String), blnCancelar As Boolean
         AddHandler ado.WillMove, Sub(r, ByRef s, rs)
                                      lstEventos.Add("Will" & r)
@@ -133,11 +136,12 @@ Public Class ConsultaDialogosTests
                                  End Sub
         AddHandler ado.MoveComplete, Sub(r, er, ByRef s, rs) lstEventos.Add("Complete" & r)
         AddHandler ado.IrASiguiente, Sub(s, e) lstEventos.Add("Siguiente")
-        txt.DataSource = Recordset({"id", "s_nombre"}, {1, "Café"}, {2, "Pan"}, {3, "Sal"})
+        txt.DataSource = Recordset({"id", "s_nombre", "activo", "s_codigo", "t_fecha"}, {1, "Café", 1, "A1", #1/2/2024#}, {2, "Pan", 1, "B2", #1/3/2024#}, {3, "Sal", Nothing, Nothing, Nothing})
         ModGenerales.AsignaRecordsetAdodc(ado, CObj(txt), True)
         Assert.Equal("Café", txt.Text)
         Clic(ado, "btnSiguiente")
         Assert.Equal("Pan", txt.Text)
+        Assert.Equal(#1/3/2024#, DirectCast(dtp, DateTimePicker).Value)
         Assert.Equal(2, ado.Recordset.AbsolutePosition)
         Assert.Equal({"Will" & ctlAdodc.EventReasonEnum.adRsnMoveNext, "Siguiente", "Complete" & ctlAdodc.EventReasonEnum.adRsnMoveNext}, lstEventos.ToArray())
         blnCancelar = True : lstEventos.Clear()
@@ -147,6 +151,9 @@ Public Class ConsultaDialogosTests
         blnCancelar = False
         Clic(ado, "btnUltimo")
         Assert.Equal("Sal", txt.Text)
+        Assert.False(chk.Checked)
+        Assert.Equal("", msk.Text)
+        Assert.Equal(Today, DirectCast(dtp, DateTimePicker).Value)
         frm.Close()
     End Sub
 
