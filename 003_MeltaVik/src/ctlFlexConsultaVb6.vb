@@ -58,6 +58,7 @@ Partial Public Class ctlFlexConsultaVb6
     Event DblClick_vb6(ByRef Row As Integer)
     Event DblClickArray_vb6(ByRef Index As Short, ByRef Row As Integer)
     Event AfterUserResize_vb6(ByVal Row As Integer, ByVal col As Integer)
+    Event RowColChange_vb6()
 
     Event SelChange_vb6(ByRef Row As Integer) 'tambien se puede leer con la propiedad rw sin parametros
     ''' <summary>
@@ -291,7 +292,7 @@ Partial Public Class ctlFlexConsultaVb6
     End Sub
 
     Private Sub ctlFlexConsultaVb6_RowColChange() Handles MyBase.RowColChange
-        RaiseEvent AfterUserResize_vb6(MyBase.pubVSFlexConsulta.Row, MyBase.pubVSFlexConsulta.Col)
+        RaiseEvent RowColChange_vb6()
     End Sub
 
     Private Sub ctlFlexConsultaVb6_SelChange(ByVal Row As Long) Handles MyBase.SelChange

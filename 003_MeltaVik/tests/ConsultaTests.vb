@@ -243,7 +243,8 @@ Public Class ConsultaTests
         Assert.NotEqual(Color.Green.ToArgb(), flex.GetCellStyle(intFilaB2, 3).ForeColor.ToArgb())
     End Sub
 
-    ' Issue 13: the inner grid taking the focus raises ObtuvoFoco to the host.
+    ' Issue 13: the inner grid taking the focus raises ObtuvoFoco to the host. The Down key moves a row, which
+    ' the VB6 layer reports as RowColChange_vb6 and not as a resize.
     <Fact>
     Public Sub Consulta_FocoEnLaGrillaDisparaObtuvoFoco()
         Dim ctl = Consulta()
@@ -252,6 +253,18 @@ Public Class ConsultaTests
         ctl.pubVSFlexConsulta.Focus()
         System.Windows.Forms.Application.DoEvents()
         Assert.Equal(1, intVeces)
+        Dim ctlVb6 As New ctlFlexConsultaVb6, lstEventos As New List(Of String)
+        AddHandler ctlVb6.RowColChange_vb6, Sub() lstEventos.Add("RowColChange")
+        AddHandler ctlVb6.AfterUserResize_vb6, Sub(r, c) lstEventos.Add("Resize")
+        Dim flex = Consulta(ctl:=ctlVb6).pubVSFlexConsulta
+        flex.Focus()
+        System.Windows.Forms.Application.DoEvents()
+        Dim intFila = flex.Row
+        lstEventos.Clear()
+        SendKeys.SendWait("{DOWN}")
+        System.Windows.Forms.Application.DoEvents()
+        Assert.Equal(intFila + 1, flex.Row)
+        Assert.Equal({"RowColChange"}, lstEventos)
     End Sub
 
     ' Job 27: the preview shows the grid's print document with the host's extra header lines and a top margin
