@@ -501,7 +501,7 @@ Private Sub SortColumnas()
         ' The row is clamped to 0 when there is no current row.
         intTxt2 = IIf(.Row > 0, .Row, 0)
         .Select(intTxt2, 1, intTxt2, .Cols.Count - 1)
-        .Sort(SortFlags.UseColSort, .Selection.c1)
+        .Sort(SortFlags.UseColSort, intTxt1)
     End With
 End Sub
 #End Region
