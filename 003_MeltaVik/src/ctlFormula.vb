@@ -1365,9 +1365,9 @@ Public Class ctlFormula
 
                 mvarStrFormula = strTempo
 
-                ' A replaced operand is selected again at the same start so its new length is
-                ' picked up. Operators and parentheses keep length 1.
-                If mvarStrOperaTipo = constStrOperando Then
+                ' A replaced operand or '(' (both from the operand list) is selected again at the
+                ' same start so its new length and kind are picked up. Operators and ')' keep length 1.
+                If mvarStrOperaTipo = constStrOperando OrElse mvarStrOperaTipo = constStrParentesisAbierto Then
                     blnSeleccionado = False
                     intPosRel = mvarIntOperaStart
                     SeleccionarOpera(intPosRel, blnSeleccionado)

@@ -183,7 +183,7 @@ Public Class ConsultaDialogosTests
         Assert.True(ctl.PageCount > 1)
     End Sub
 
-    ' Job 35: a formula kept by rowid shows by name and number, converts back and validates.
+    ' Job 35: a formula kept by rowid shows by name and number, converts back and validates; modify mode replaces whole tokens.
     <Fact>
     Public Sub Formula_ConvierteYValida()
         Dim filas = Recordset({"rowid", "numero", "s_nombre", "tipo"}, {42, 12, "Ventas", 1}, {43, 3, "Costo", 1}, {50, 20, "Margen", 1})
@@ -217,6 +217,17 @@ Public Class ConsultaDialogosTests
         Assert.Equal(103, lngNumero)
         Assert.Contains("[F3 Costo]", strMensaje)
         Assert.StartsWith("109 ", lstErrores(1))
+        ' Modify mode: the '(' clicked is replaced by "[F3 Costo]", and that whole operand then by "[F12 Ventas]".
+        ctl.Iniciar("", "([Rowid42])-[Rowid43]", filas, "nombre", "numero", "tipo", "rowid")
+        Dim txt As TextBox = Hallar(ctl, "txtFormula"), lst As ListBox = Hallar(ctl, "lstOpera")
+        RatonReal(txt, txt.GetPositionFromCharIndex(0).X + 1, txt.Height \ 2, True, MouseButtons.Left, True)
+        DirectCast(Hallar(ctl, "optModo_1"), RadioButton).PerformClick()
+        For Each i In {4, 3}
+            Dim rc = lst.GetItemRectangle(i)
+            RatonReal(lst, rc.X + 10, rc.Y + rc.Height \ 2, True, MouseButtons.Left, True)
+            RatonReal(lst, rc.X + 10, rc.Y + rc.Height \ 2, True, MouseButtons.Left, True)
+        Next
+        Assert.Equal("[F12 Ventas][F12 Ventas])-[F3 Costo]", txt.Text)
         frm.Close()
     End Sub
     ' A query grid as ctlFlexConsulta shows it: header row 0, column 0 unused, data from row 1.
