@@ -73,8 +73,8 @@ Public Class RenvoZaTreeView
                 Nodes.Add(pvObjtreeNode)
             End If
         Next
-        ' An empty item list leaves no root node, so this indexer throws.
-        Nodes(0).Expand()
+        ' An empty item list leaves no root node to expand.
+        If Nodes.Count > 0 Then Nodes(0).Expand()
     End Sub
 
     ''' <summary>

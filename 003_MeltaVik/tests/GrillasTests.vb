@@ -338,6 +338,9 @@ Public Class GrillasTests
         Assert.Throws(Of KeyNotFoundException)(Function() arbol.GetNode(9))
         items.Add(New Item With {.Id = 1})
         Assert.Throws(Of ArgumentException)(Sub() arbol.LoadItems(items, Function(i) i.Id, Function(i) i.Padre, Function(i) "", Function(i) 0))
+        ' An empty list empties the tree.
+        arbol.LoadItems(New List(Of Item), Function(i) i.Id, Function(i) i.Padre, Function(i) "", Function(i) 0)
+        Assert.Empty(arbol.Nodes)
     End Sub
 
     Private Class ArbolPrueba
