@@ -703,7 +703,7 @@ Public Class ctlPrint
                 .AllowPrintToFile = True
                 .AllowSelection = True
                 .AllowSomePages = True
-                .PrintToFile = True
+                .PrintToFile = False
                 .ShowHelp = True
                 .ShowNetwork = True
                 .PrinterSettings = prtSettings
