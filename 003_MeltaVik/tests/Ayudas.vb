@@ -95,10 +95,7 @@ Public Module Ayudas
         If blnPresionar.HasValue Then XTestFakeButtonEvent(dsp, intBoton, blnPresionar.Value, 0)
         If blnSoltar Then XTestFakeButtonEvent(dsp, intBoton, False, 0)
         XFlush(dsp)
-        For i = 1 To 10
-            Threading.Thread.Sleep(20)
-            System.Windows.Forms.Application.DoEvents()
-        Next
+        EsperarEventos()
     End Sub
 
     ''' <summary>
@@ -108,10 +105,15 @@ Public Module Ayudas
     Public Sub TeclasReales(ParamArray ordenes As String())
         For Each strOrden In ordenes
             Process.Start(New ProcessStartInfo("xdotool", strOrden) With {.UseShellExecute = False}).WaitForExit()
-            For i = 1 To 10
-                Threading.Thread.Sleep(20)
-                System.Windows.Forms.Application.DoEvents()
-            Next
+            EsperarEventos()
+        Next
+    End Sub
+
+    ' Gives the X server's events about 200 ms to arrive and lets the forms handle them.
+    Private Sub EsperarEventos()
+        For i = 1 To 10
+            Threading.Thread.Sleep(20)
+            System.Windows.Forms.Application.DoEvents()
         Next
     End Sub
 
