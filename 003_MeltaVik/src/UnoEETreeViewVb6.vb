@@ -633,13 +633,12 @@ Public Class UnoEETreeViewVb6
 
                 Add = _pvNode
             Catch ex As Exception
-                ' Only the two validation failures set _intNumError and are raised again. Any
-                ' other failure, such as a relative that matches no node, makes Add return Nothing
-                ' without an error.
+                ' The two validation failures are raised with their own numbers. Any other
+                ' failure, such as a relative that matches no node, goes to the caller as it is.
                 If _intNumError <> 0 Then
                     Err.Raise(_intNumError, , ex.Message)
                 End If
-                Exit Function
+                Throw
             End Try
         End Function
 

@@ -371,6 +371,8 @@ Public Class GrillasTests
             arbol.Clic(arbol.NodesVb6("R1"))
             Assert.Equal("R1", strClic)
             Assert.Throws(Of IndexOutOfRangeException)(Function() arbol.NodesVb6.Add(, , "R1", "Otro"))
+            ' A relative that matches no node is an error, not a node left out in silence.
+            Assert.Throws(Of IndexOutOfRangeException)(Function() arbol.NodesVb6.Add("X", 4, "X1", "Huérfano"))
             Dim blnHallado As Boolean
             arbol.ExisteNodo(arbol.Nodes(0), 9, blnHallado, Nothing)
             Assert.False(blnHallado)
