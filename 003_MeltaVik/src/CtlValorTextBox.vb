@@ -40,9 +40,9 @@ Public Class ctlValorTextBox
             ' A Nothing value leaves everything unchanged.
             If Not Value Is Nothing Then
                 If Value.Contains("#") = False Or Value.Contains(",") = False Then
-                    ' Only the mask is replaced in this branch; Text, the value and the digit
-                    ' counts keep what they had.
-                    prvStrMascara = "###,###,###,###,##0"
+                    ' The default mask is set as any other mask is, so Text, the value and the
+                    ' digit counts follow it.
+                    Me.Mascara = "###,###,###,###,##0"
                 Else
                     prvStrMascara = Value
                     prvDecValorReal = Convert.ToDecimal("0")

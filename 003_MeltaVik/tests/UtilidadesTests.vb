@@ -27,6 +27,11 @@ Public Class UtilidadesTests
         Dim ctl As New ValorTextBoxPrueba()
         ctl.Mascara = "0.00"
         Assert.Equal("###,###,###,###,##0", ctl.Mascara)
+        ' The mask put in its place limits the digits, so a digit typed before the last one goes in.
+        ctl.SetValor = "123"
+        ctl.SelectionStart = 1
+        ctl.Teclear("9"c)
+        Assert.Equal(Format(1923D, "###,###,###,###,##0"), ctl.Text)
         Assert.Throws(Of FormatException)(Sub() ctl.SetValor = "abc")
     End Sub
 
