@@ -651,8 +651,6 @@ Err_AnchoTexto2:
                         Dim DataGridViewCellStyle3 As New DataGridViewCellStyle()
                         Dim dataGridViewCellStyle2 As New DataGridViewCellStyle()
 
-                        ' This style also renames the grid to "grdConsulta" and moves it to (8,
-                        ' 8), overwriting its own name and place.
                         .BackgroundColor = Color.FromArgb(CType(CType(81, Byte), Integer), CType(CType(140, Byte), Integer), CType(CType(193, Byte), Integer))
                         .BorderStyle = BorderStyle.None
                         .ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
@@ -679,10 +677,8 @@ Err_AnchoTexto2:
                         .EditMode = DataGridViewEditMode.EditProgrammatically
                         .EnableHeadersVisualStyles = False
                         .GridColor = Color.Snow
-                        .Location = New Point(8, 8)
                         .Margin = New Padding(0)
                         .MultiSelect = False
-                        .Name = "grdConsulta"
                         .ReadOnly = True
                         dataGridViewCellStyle2.Alignment = DataGridViewContentAlignment.MiddleLeft
                         dataGridViewCellStyle2.BackColor = SystemColors.Control

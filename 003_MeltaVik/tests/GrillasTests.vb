@@ -246,6 +246,10 @@ Public Class GrillasTests
                 Assert.InRange(azules(0), 40, 42)
                 Assert.Equal(0, azules(1))
             End Using
+            ' The PDV style keeps the grid's own name and place.
+            g.Name = "grdAvance" : g.Location = New Point(20, 30)
+            g.Estilo = clsGeneral.pubEnumEstilo.PDV
+            Assert.Equal({"grdAvance", "{X=20,Y=30}"}, {g.Name, g.Location.ToString()})
         Finally
             frm.Close()
         End Try
