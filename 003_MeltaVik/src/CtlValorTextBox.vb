@@ -569,9 +569,8 @@ Public Class ctlValorTextBox
         prvintPosActual = Me.SelectionStart
         prvintSeleccionTotal = Me.SelectionLength
 
-        ' Exceptions are swallowed and the function then returns False, so the TextBox applies its
-        ' default behaviour for the key. Unmatched keys also return False, and MyBase.ProcessCmdKey
-        ' is never called.
+        ' Exceptions are swallowed, and the key then goes to MyBase.ProcessCmdKey like an unmatched
+        ' key, so the TextBox and the form's shortcuts handle it as usual.
         Try
             Dim lngBuffer As Integer
             Dim strDecimales As String
@@ -834,7 +833,7 @@ Public Class ctlValorTextBox
             End Select
         Catch ex As Exception
         End Try
-
+        Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
     Public Sub New()
