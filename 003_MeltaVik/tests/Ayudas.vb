@@ -109,6 +109,27 @@ Public Module Ayudas
         Next
     End Sub
 
+    ''' <summary>
+    ''' Gives ctl's form a menu with the shortcut Ctrl+G, presses it on the real keyboard while ctl has
+    ''' the focus, in a host's message loop (DoEvents skips ProcessCmdKey), then closes the form. True
+    ''' when the menu item ran.
+    ''' </summary>
+    Public Function AtajoDeMenu(ctl As Control) As Boolean
+        Dim blnMenu As Boolean, intTic As Integer
+        Dim frm = ctl.FindForm(), mnu As New MenuStrip
+        mnu.Items.Add(New ToolStripMenuItem("Guardar", Nothing, Sub() blnMenu = True) With {.ShortcutKeys = Keys.Control Or Keys.G})
+        frm.Controls.Add(mnu)
+        ctl.Focus()
+        RatonReal(ctl, 5, 5)
+        Dim tmr As New Timer With {.Interval = 300, .Enabled = True}
+        AddHandler tmr.Tick, Sub()
+                                 intTic += 1
+                                 If intTic = 1 Then Process.Start("xdotool", "key ctrl+g").WaitForExit() Else tmr.Stop() : frm.Close()
+                             End Sub
+        System.Windows.Forms.Application.Run(frm)
+        Return blnMenu
+    End Function
+
     ' Gives the X server's events about 200 ms to arrive and lets the forms handle them.
     Private Sub EsperarEventos()
         For i = 1 To 10

@@ -135,10 +135,7 @@ Public Class EntradaNumericaTests
     <Fact>
     Public Sub ValorTextBox_RetrocesoAlFinalDejaElCursorAlFinal()
         Dim ctl As New ctlValorTextBox()
-        Dim blnMenu As Boolean
-        Dim mnu As New MenuStrip
-        mnu.Items.Add(New ToolStripMenuItem("Guardar", Nothing, Sub() blnMenu = True) With {.ShortcutKeys = Keys.Control Or Keys.G})
-        Forma(ctl).Controls.Add(mnu)
+        Forma(ctl)
         ctl.Mascara = "###,###,##0"
         ctl.SetValor = "56789"
         Enfocar(ctl)
@@ -164,16 +161,8 @@ Public Class EntradaNumericaTests
             SendKeys.SendWait("5")
             Assert.Equal(caso(2), ctl.Text)
         Next
-        ' A shortcut of the form's menu works while the box has the focus, in the host's message loop.
-        Dim frm = ctl.FindForm(), intTic As Integer
-        Dim tmr As New Windows.Forms.Timer With {.Interval = 300, .Enabled = True}
-        AddHandler tmr.Tick, Sub()
-                                 intTic += 1
-                                 If intTic = 1 Then Process.Start("xdotool", "key ctrl+g").WaitForExit() Else tmr.Stop() : frm.Close()
-                             End Sub
-        RatonReal(ctl, 5, 5)
-        WinApp.Run(frm)
-        Assert.True(blnMenu)
+        ' A shortcut of the form's menu works while the box has the focus.
+        Assert.True(AtajoDeMenu(ctl))
     End Sub
 
     ' Job 3 (issues 22, 30, 33): a selection replaced by a digit, or removed with Backspace or Delete, pads the decimals
