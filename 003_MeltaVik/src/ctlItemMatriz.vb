@@ -343,7 +343,7 @@ Public Class ctlItemMatriz
             ' Other keys, including arrows inside the grid, are reported and still processed
             ' normally.
             RaiseEvent itemKeyfire(Location, keyData)
-            Return False
+            Return MyBase.ProcessCmdKey(msg, keyData)
 
         End If
 

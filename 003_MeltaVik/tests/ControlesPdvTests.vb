@@ -397,7 +397,8 @@ Public Class ControlesPdvTests
         Assert.True(m.pubPnlItems.Top + m.pubPnlItems.Controls(14).Top >= 0)
         DirectCast(m.pubPnlItems.Controls(13), ctlItemMatriz).RealizarClick()
         Assert.Equal("P14", elegido)
-        frm.Close()
+        ' A shortcut of the form's menu works while an item has the focus.
+        Assert.True(AtajoDeMenu(m.pubPnlItems.Controls(13)))
     End Sub
 
     ' Job 80
