@@ -190,8 +190,8 @@ Public Class ctlItemTiquete
             'Envío la posición en la que está, para saber cuál debe recuperar el foco
             If Me.Location.Y >= (CType(Me.Parent, UnoeeTableLayoutPanel).RowStyles.Count - 1) * prvIntAltura Then
                 RaiseEvent TeclaPress(Me.Location, keyData, Me)
-                ' On the last row the key is consumed. On other rows it falls through to Return
-                ' False, so default navigation also runs.
+                ' On the last row the key is consumed. On other rows it falls through to the
+                ' base, so default navigation also runs.
                 Return True
             Else
                 RaiseEvent TeclaPress(Me.Location, keyData, Me)
@@ -215,7 +215,7 @@ Public Class ctlItemTiquete
 
             Return True
         End If
-        Return False
+        Return MyBase.ProcessCmdKey(msg, keyData)
 
     End Function
 

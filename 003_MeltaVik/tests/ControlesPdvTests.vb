@@ -429,7 +429,8 @@ Public Class ControlesPdvTests
         Assert.Equal(CInt(tabla.Parent.Height / l.AltoFilas), tabla.Controls.Count)
         Assert.Equal(12, l.FilasCant)
         Assert.Equal("Item 12", Buscar(Of Label)(DirectCast(tabla.Controls(tabla.Controls.Count - 1), Control), Function(x) x.Text.StartsWith("Item")).Text)
-        frm.Close()
+        ' A shortcut of the form's menu works while a line has the focus.
+        Assert.True(AtajoDeMenu(t(0)))
     End Sub
 
     ' Job 80: item lines show their quantity with its decimals; payment lines added to a window of
